@@ -1,0 +1,36 @@
+''' <summary>
+''' Defines the various states of medias that can be seen by users
+''' </summary>
+Public Enum ApprovalStatus
+    NotRequired
+    Pending
+    Declined
+    ''' <summary>
+    ''' Granted has the same value as NotRequired (0), so the two cannot be told apart: comparisons
+    ''' and ToString treat them as one, and an unset field reads as both.
+    ''' </summary>
+    Granted = NotRequired
+End Enum
+
+Public Structure AppAddPermission
+    ''' <summary>
+    ''' Policy ID
+    ''' </summary>
+    Public PublishingPolicyID As Integer
+    ''' <summary>
+    ''' Policy name
+    ''' </summary>
+    Public PublishingPolicyName As String
+    ''' <summary>
+    ''' User right to add visible media to apps
+    ''' </summary>
+    Public Restriction As PublishingPolicyAddPermission
+    ''' <summary>
+    ''' Indicates if the app needs administrator approval to be visible
+    ''' </summary>
+    Public ApprovalRequired As Boolean
+    ''' <summary>
+    ''' Indicates if the app is the default one offered to publish media of this policy
+    ''' </summary>
+    Public IsDefault As Boolean
+End Structure

@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ll_Auth_Exit As System.Windows.Forms.LinkLabel
+    Friend WithEvents AudioSyncAdjustmentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txt_AudioSyncOffset As System.Windows.Forms.TextBox
+    Friend WithEvents chk_Auth_UseAutoAuth As System.Windows.Forms.CheckBox
+    Friend WithEvents cb_VideoSource1_Preset_ConstantBitrate As System.Windows.Forms.CheckBox
+    Friend WithEvents cb_VideoSource2_Preset_ConstantBitrate As System.Windows.Forms.CheckBox
+    Friend WithEvents pb_Auth_Home As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_Auth_Loading As System.Windows.Forms.PictureBox
+    Friend WithEvents tp_AudioSync As System.Windows.Forms.TabPage
+    Friend WithEvents pnl_TPAudioSync As System.Windows.Forms.Panel
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents btn_AudioSync_Cancel As SynoNor.CustomButton
+    Friend WithEvents btn_AudioSync_OK As SynoNor.CustomButton
+    Friend WithEvents lbl_AudioSync_Seconds As System.Windows.Forms.Label
+    Friend WithEvents nud_AudioSyncMilliseconds As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents chk_Tmp_UseMicSyncFixHack As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_Tmp_UseMicQPC As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_Tmp_Sync As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mi_ShowPublishCommentsOptionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chk_Settings_PublishComments As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mi_UseLegacyAudioEncoding As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents chk_VideoSource1_FlipVertical As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_VideoSource2_FlipVertical As System.Windows.Forms.CheckBox
+    Friend WithEvents TrayIcon As System.Windows.Forms.NotifyIcon
+    Friend WithEvents cms_NI1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmi_Open As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmi_StartStopRecording As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi_PauseResume As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tmr_NI1 As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mi_EnableDiskSpaceChecking As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mi_UseLegacyStreamingServer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tts_DisableDynamicStreaming As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mi_DisableDynamicStreaming As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_VideoSource1_DynamicStreaming As Label
+    Friend WithEvents lbl_AudioSource_DynamicStreaming As Label
+    Friend WithEvents lbl_VideoSource2_DynamicStreaming As Label
+    Friend WithEvents wv_Auth As Microsoft.Web.WebView2.WinForms.WebView2
+    Private WithEvents globPExtract As System.Diagnostics.Process
+    Private WithEvents frmInitialising As ModalForm
+    Private WithEvents frmServerSettings As ModalForm
+    Private WithEvents frmAuth As ModalForm
+End Class

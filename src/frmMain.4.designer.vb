@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tp_Publish As System.Windows.Forms.TabPage
+    Friend WithEvents pnl_TPPublish As System.Windows.Forms.Panel
+    Friend WithEvents Label85 As System.Windows.Forms.Label
+    Friend WithEvents Label86 As System.Windows.Forms.Label
+    Friend WithEvents txt_Server_FriendlyName As System.Windows.Forms.TextBox
+    Friend WithEvents Label87 As System.Windows.Forms.Label
+    Friend WithEvents Label88 As System.Windows.Forms.Label
+    Friend WithEvents txt_Server_URL As System.Windows.Forms.TextBox
+    Friend WithEvents chk_Server_UseProxy As System.Windows.Forms.CheckBox
+    Friend WithEvents btn_Server_Cancel As CustomButton
+    Friend WithEvents btn_Server_OK As CustomButton
+    Friend WithEvents Label91 As System.Windows.Forms.Label
+    Friend WithEvents btn_Publish_Close As CustomButton
+    Friend WithEvents DGV_Publish As System.Windows.Forms.DataGridView
+    Friend WithEvents btn_Publish_StartStop As CustomButton
+    Friend WithEvents btn_Server_Exit As CustomButton
+    Friend WithEvents pnl_Root As System.Windows.Forms.Panel
+    Friend WithEvents btn_Initialise_AuthSettings As CustomButton
+    Friend WithEvents mi_Help As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mi_ViewDocuments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mi_Licence As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tp_Licence As System.Windows.Forms.TabPage
+    Friend WithEvents txt_Licence As System.Windows.Forms.TextBox
+    Friend WithEvents pnl_Header As System.Windows.Forms.Panel
+    Friend WithEvents pb_HeaderLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_Minimise As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_Close As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_Maximise As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_Grabbar As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_Collapse As System.Windows.Forms.PictureBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mi_ResetEncoder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mi_VideoAdapter_Seperator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label92 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents ll_VideoSource1_Quality_EditPresets As System.Windows.Forms.LinkLabel
+    Friend WithEvents btn_VideoSource1_Quality_AddPreset_Save As CustomButton
+    Friend WithEvents ll_VideoSource2_Quality_EditPresets As System.Windows.Forms.LinkLabel
+    Friend WithEvents btn_VideoSource1_Quality_AddPreset_Close As CustomButton
+    Friend WithEvents pnl_TPVideoQuality1_PresetEditor As CustomPanel
+    Friend WithEvents txt_VideoSource1_Quality_PresetName As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label96 As System.Windows.Forms.Label
+    Friend WithEvents Label97 As System.Windows.Forms.Label
+    Friend WithEvents tmr_Initialise As Timer
+End Class

@@ -1,0 +1,99 @@
+Imports App.Instances
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Private WithEvents frmPublish As ModalForm
+
+    Private WithEvents frmVideoSource1 As ModalForm
+    Private WithEvents frmVideoSourceEditNetworkDevices1 As ModalForm
+    Private WithEvents frmVideoQuality1 As ModalForm
+    Private WithEvents frmVideoQualityEditPresets1 As ModalForm
+
+    Private WithEvents frmVideoSource2 As ModalForm
+    Private WithEvents frmVideoSourceEditNetworkDevices2 As ModalForm
+    Private WithEvents frmVideoQuality2 As ModalForm
+    Private WithEvents frmVideoQualityEditPresets2 As ModalForm
+
+    Private WithEvents frmAudioSource As ModalForm
+    Private WithEvents frmAudioQuality As ModalForm
+    Private WithEvents frmAudioQualityEditPresets As ModalForm
+
+    Private WithEvents frmMoreDetails As ModalForm
+
+    Private WithEvents frmCategories As ModalForm
+
+    Private WithEvents frmLicence As ModalForm
+
+    Private WithEvents frmExtractResources As ModalForm
+
+    Private WithEvents frmAbout As ModalForm
+    Private WithEvents frmDirectXInstall As ModalForm
+
+    Private WithEvents frmScheduler As ModalForm
+    Private WithEvents frmAddScheduledItem As ModalForm
+
+    Private WithEvents frmWorkingFolder As ModalForm
+
+    Private WithEvents frmPIPSettings As ModalForm
+    Private WithEvents frmSerialSettings As ModalForm
+
+    Private WithEvents frmAudioSync As ModalForm
+
+    Private WithEvents Hook As clsKeyboardAndMouseHook
+
+    ''' <summary>
+    ''' Any exception during startup is logged and shown, and then the application exits, so the
+    ''' form is never left running half set up.
+    ''' </summary>
+    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+
+        Try
+            InstanceHolder030.SetValue(Me, StringResolver.GetString(57034))
+            SingletonHolder440.SetValue(InstanceHolder433.GetValue(Me), IntConstants.GetValue(28880) <> 0)
+            ValueAssigner.SetValue(SingletonHolder280.GetValue(Me), SingletonHolder228.GetValue(Me))
+            ValueAssigner.SetValue(SingletonHolder091.GetValue(Me), SingletonHolder424.GetValue(Me))
+
+            ' Controls are prepared and the device lists filled before the stored values are
+            ' applied further down.
+            InitializeControls()
+            FormInvoker.Invoke(Me)
+            PrepareForm()
+            RefreshVideoDevices()
+            BuildDeviceList()
+
+            FlagAssigner.SetValue(InstanceHolder3982.GetValue(Me), IntConstants.GetValue(28884) <> 0)
+            FlagAssigner.SetValue(InstanceHolder3962.GetValue(Me), IntConstants.GetValue(28888) <> 0)
+            ValueAssigner.SetValue(ControlAccessor.GetValue(Me), ValueAccessor.GetValue(Me))
+
+            ApplyControlValues(InstanceHolder1483.GetValue(Me))
+            UpdateControlStates()
+            SelectCheckedRadioButtons()
+            ApplyProxySettings()
+            RefreshStatus()
+
+            Singleton075.SetValue(InstanceHolder339.GetValue(Me), InstanceHolder0153.GetValue())
+
+            ' The call below runs only when this control's text is not empty; an empty text skips
+            ' it.
+            If App.Instances.StringComparer.Compare(InstanceHolder2432.GetValue(TextControlAccessor.GetValue(Me)), "", IntConstants.GetValue(28892) <> 0) <> 0 Then
+                InstanceHolder3472.Invoke(InstanceHolder2432.GetValue(TextControlAccessor.GetValue(Me)))
+            End If
+
+            ' This runs last, and only if every step above succeeded.
+            InitializeApplication()
+
+        Catch ex As Exception
+            ' The error is logged before the message box so it is recorded while the box waits for
+            ' the user.
+            ExceptionLogger.Log(ex)
+            SingletonHolder374.Invoke(ex, "")
+            Dim response As DialogResult = ShowMessageBox(StringConcatOp.Concat(StringResolver.GetString(57069), SingletonHolder184.GetValue(ex)), CType(IntConstants.GetValue(28896), MessageBoxButtons), CType(IntConstants.GetValue(28900), MessageBoxIcon), IntConstants.GetValue(28904) <> 0)
+            ' Cleanup runs before the exit call so it is not skipped.
+            CleanupBeforeExit()
+            ApplicationExiter.Run()
+        End Try
+
+    End Sub
+
+End Class

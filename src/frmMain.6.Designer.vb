@@ -1,0 +1,57 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_Initialise_Options As SynoNor.CustomPanel
+    Friend WithEvents pnl_ProxySettings As SynoNor.CustomPanel
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label84 As System.Windows.Forms.Label
+    Friend WithEvents Label90 As System.Windows.Forms.Label
+    Friend WithEvents txt_Server_ProxyServer As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Server_ProxyPort As System.Windows.Forms.TextBox
+    Friend WithEvents txt_Server_ProxyUsername As System.Windows.Forms.TextBox
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents Label83 As System.Windows.Forms.Label
+    Friend WithEvents txt_Server_ProxyPassword As System.Windows.Forms.TextBox
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents Label81 As System.Windows.Forms.Label
+    Friend WithEvents txt_Server_ProxyDomain As System.Windows.Forms.TextBox
+    Friend WithEvents lbl_Initialise_SuggestedCourseOfAction As System.Windows.Forms.Label
+    Friend WithEvents btn_MoreDetails_Cancel As SynoNor.CustomButton
+    Friend WithEvents btn_MoreDetails_OK As SynoNor.CustomButton
+    Friend WithEvents btn_VideoSource1_Cancel As SynoNor.CustomButton
+    Friend WithEvents btn_VideoSource1_OK As SynoNor.CustomButton
+    Friend WithEvents btn_VideoSource2_Cancel As SynoNor.CustomButton
+    Friend WithEvents btn_VideoSource2_OK As SynoNor.CustomButton
+    Friend WithEvents btn_AudioSource_Cancel As SynoNor.CustomButton
+    Friend WithEvents btn_AudioSource_OK As SynoNor.CustomButton
+    Friend WithEvents btn_AudioSource_Quality_Cancel As SynoNor.CustomButton
+    Friend WithEvents btn_AudioSource_Quality_OK As SynoNor.CustomButton
+    Friend WithEvents btn_VideoSource1_Quality_Cancel As SynoNor.CustomButton
+    Friend WithEvents btn_VideoSource1_Quality_OK As SynoNor.CustomButton
+    Friend WithEvents btn_VideoSource2_Quality_Cancel As SynoNor.CustomButton
+    Friend WithEvents btn_VideoSource2_Quality_OK As SynoNor.CustomButton
+    Friend WithEvents tp_AudioQuality As System.Windows.Forms.TabPage
+    Friend WithEvents tp_VideoQuality1 As System.Windows.Forms.TabPage
+    Friend WithEvents tp_VideoQuality2 As System.Windows.Forms.TabPage
+    Friend WithEvents tp_AddNetworkDevice As System.Windows.Forms.TabPage
+    Friend WithEvents tp_AddNetworkDevice2 As System.Windows.Forms.TabPage
+    Friend WithEvents tp_ChromaKey2 As System.Windows.Forms.TabPage
+    Friend WithEvents lbl_AudioSource_QualityDetails As System.Windows.Forms.Label
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents lbl_VideoSource1_QualityDetails As System.Windows.Forms.Label
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents lbl_VideoSource2_QualityDetails As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents pb_VideoSource1_NoVideo As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_VideoSource1_Device As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_VideoSource1_ImageFile As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_VideoSource1_VideoFile As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_VideoSource1_Network As System.Windows.Forms.PictureBox
+    Friend WithEvents pb_VideoSource1_Screen As System.Windows.Forms.PictureBox
+    Friend WithEvents pnl_VideoSource1SelectedItem As System.Windows.Forms.Panel
+    Friend WithEvents tp_NoVideo As System.Windows.Forms.TabPage
+    Friend WithEvents pnl_TP_VideoSource1_NoVideo As System.Windows.Forms.Panel
+    Friend WithEvents Label117 As System.Windows.Forms.Label
+    Friend WithEvents pnl_TP_VideoSource1_UseDevice As System.Windows.Forms.Panel
+    Friend WithEvents pnl_TP_VideoSource1_UseScreen As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_TP_VideoSource1_UseNetwork As Panel
+    Friend WithEvents pnl_TP_VideoSource1_UseVideoFile As Panel
+    Friend WithEvents pnl_TP_VideoSource1_UseImageFile As Panel
+    Friend WithEvents Panel6 As Panel
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Panel5 As Panel
+    Friend WithEvents Panel4 As Panel
+    Friend WithEvents Panel3 As Panel
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents rb_VideoSource1_UseDevice As RadioButton
+    Friend WithEvents pnl_VideoSource1ParentContainer As Panel
+    Friend WithEvents Label99 As Label
+    Friend WithEvents Label76 As Label
+    Friend WithEvents pnl_VideoSource2SelectedItem As Panel
+    Friend WithEvents pnl_VideoSource2ParentContainer As Panel
+    Friend WithEvents Label102 As Label
+    Friend WithEvents Label109 As Label
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents rb_VideoSource2_UseNetwork As RadioButton
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents rb_VideoSource2_UseScreen As RadioButton
+    Friend WithEvents pb_VideoSource2_Network As PictureBox
+    Friend WithEvents Panel9 As Panel
+    Friend WithEvents rb_VideoSource2_UseDevice As RadioButton
+    Friend WithEvents pb_VideoSource2_Screen As PictureBox
+    Friend WithEvents pb_VideoSource2_Device As PictureBox
+    Friend WithEvents lbl_PublishInstruction As Label
+    Friend WithEvents pb_Preview1AudioQuality As PictureBox
+    Friend WithEvents pb_Preview1AudioSource As PictureBox
+    Friend WithEvents pb_Preview1VideoQuality As PictureBox
+    Friend WithEvents pb_Preview1VideoSource As PictureBox
+    Friend WithEvents lbl_Record_Status As Label
+    Friend WithEvents Label113 As Label
+    Friend WithEvents lbl_Preview1VideoSource As Label
+    Friend WithEvents pnl_VideoPreview1Options As Panel
+    Friend WithEvents Label15 As Label
+    Friend WithEvents pnl_VideoPreview2Options As Panel
+    Friend WithEvents lbl_Preview2VideoSource As Label
+    Friend WithEvents pb_Preview2VideoSource As PictureBox
+    Friend WithEvents pb_Preview2VideoQuality As PictureBox
+    Friend WithEvents col_Publish As DataGridViewCheckBoxColumn
+    Friend WithEvents col_Status As DataGridViewTextBoxColumn
+    Friend WithEvents col_Title As DataGridViewTextBoxColumn
+    Friend WithEvents col_AddedAt As DataGridViewTextBoxColumn
+    Friend WithEvents col_Progress As DataGridViewTextBoxColumn
+    Friend WithEvents col_ViewOnline As DataGridViewLinkColumn
+    Friend WithEvents col_Edit As DataGridViewLinkColumn
+    Friend WithEvents col_Delete As DataGridViewLinkColumn
+    Friend WithEvents col_ViewFiles As DataGridViewLinkColumn
+    Friend WithEvents col_DataFileFnP As DataGridViewTextBoxColumn
+    Friend WithEvents col_DBID As DataGridViewTextBoxColumn
+    Friend WithEvents col_MP4FnP1 As DataGridViewTextBoxColumn
+    Friend WithEvents col_MP4FnP2 As DataGridViewTextBoxColumn
+End Class
