@@ -231,6 +231,9 @@ Public Enum PreviewType
     Standard
     Parent
     Child
+    None = Standard
+    MajorView = Parent
+    PiP = Child
 End Enum
 
 Public Enum SubtitlesSource

@@ -64,6 +64,18 @@ Partial Public Class frmMain
         Controls_SetTheme_MainForm(Me)
     End Sub
 
+    ''' <summary>
+    ''' The dark theme of the main form: its colours on every control, and the menu renderer on its strips.
+    ''' </summary>
+    Private Sub Controls_SetTheme_MainForm(ByVal ctlParent As Control)
+        ctlParent.BackColor = Color.FromArgb(51, 53, 54)
+        ctlParent.ForeColor = Color.White
+        If TypeOf ctlParent Is ToolStrip Then CType(ctlParent, ToolStrip).Renderer = New CutomToolStripMenuRenderer()
+        For Each ctl As Control In ctlParent.Controls
+            Controls_SetTheme_MainForm(ctl)
+        Next
+    End Sub
+
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         Try

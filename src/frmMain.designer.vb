@@ -58,4 +58,21 @@ Partial Class frmMain
     Friend WithEvents pnl_Preview2 As System.Windows.Forms.Panel
     Friend WithEvents cd_ChromaKey As System.Windows.Forms.ColorDialog
     Friend WithEvents Label66 As System.Windows.Forms.Label
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.SuspendLayout()
+        '
+        'frmMain
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1000, 700)
+        Me.Name = "frmMain"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "SynoNor"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
 End Class

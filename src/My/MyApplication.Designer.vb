@@ -15,7 +15,7 @@ Namespace My
         End Sub
         
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.SynoNor.Main
+            Me.MainForm = Global.SynoNor.frmMain
         End Sub
     End Class
 End Namespace

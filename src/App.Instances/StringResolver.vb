@@ -1,0 +1,14 @@
+Namespace App.Instances
+    ''' <summary>
+    ''' The program's own strings, each under its key: a call answers "str" and its number.
+    ''' </summary>
+    Friend NotInheritable Class StringResolver
+        Public Shared Function drc(ByVal intId As Integer) As String
+            Return "str" & intId
+        End Function
+
+        Public Shared Function GetString(ByVal intId As Integer) As String
+            Return drc(intId)
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,3 @@
+Public Class CustomComboBox
+    Inherits ComboBox
+End Class

@@ -1,0 +1,3 @@
+Public Class CustomPanel
+    Inherits Panel
+End Class

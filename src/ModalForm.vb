@@ -1,0 +1,3 @@
+Public Class ModalForm
+    Inherits Form
+End Class

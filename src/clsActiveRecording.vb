@@ -1,0 +1,2 @@
+Public Class clsActiveRecording
+End Class

@@ -1,0 +1,2 @@
+Public Class clsKeyboardAndMouseHook
+End Class
