@@ -1,4 +1,4 @@
-Namespace App.Instances
+Namespace Global.App.Instances
     ''' <summary>
     ''' The program's numbers, each call site under its own number.
     ''' </summary>
