@@ -391,4 +391,121 @@ Partial Public Class frmMain
             LogIssue(ex, "")
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The message box of every part of the form. blnTopMost puts it above all windows.
+    ''' </summary>
+    Friend Function ShowMessageBox(ByVal strText As String, ByVal mbButtons As MessageBoxButtons, ByVal mbIcon As MessageBoxIcon, ByVal blnTopMost As Boolean) As DialogResult
+        globBoolMessageboxShowing = True
+        Try
+            If blnTopMost Then
+                Using frmTop As New Form With {.TopMost = True}
+                    Return MessageBox.Show(frmTop, strText, Application.ProductName, mbButtons, mbIcon)
+                End Using
+            End If
+            Return MessageBox.Show(Me, strText, Application.ProductName, mbButtons, mbIcon)
+        Finally
+            globBoolMessageboxShowing = False
+        End Try
+    End Function
+
+    Friend Sub ShowErrorMessage(ByVal ex As Exception, ByVal strInfo As String)
+        subLogErr(ex, strInfo)
+        ShowMessageBox(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
+    End Sub
+
+    Private Sub LogIssue(ByVal ex As Exception, ByVal strInfo As String)
+        subLogErr(ex, strInfo)
+    End Sub
+
+    Private Sub LogInfo(ByVal strText As String)
+        subLog(strText)
+    End Sub
+
+    Private Sub subScheduleLog(ByVal strText As String)
+        subLog("Schedule: " & strText)
+    End Sub
+
+    Private Sub eqg(ByVal strText As String)
+        subScheduleLog(strText)
+    End Sub
+
+    ''' <summary>
+    ''' Marks the slots of the schedule whose time has passed once a scheduled recording is over.
+    ''' </summary>
+    Private Sub eqf()
+        UpdatePendingRows()
+    End Sub
+
+    Private Function eqk() As Integer
+        Return globIntDualEncodeGlobalOffset
+    End Function
+
+    ''' <summary>
+    ''' A part's full path, as the concat list needs it.
+    ''' </summary>
+    Friend Function efg(ByVal strPart As String) As String
+        Return Path.GetFullPath(strPart)
+    End Function
+
+    Private Sub subStatus(ByVal strText As String)
+        subLog(strText)
+        tsslStatus.Text = strText
+    End Sub
+
+    Private Sub eij(ByVal strFnP As String)
+        subStatus(strFnP)
+    End Sub
+
+    ''' <summary>
+    ''' Runs ffmpeg (or ffprobe) on strInput with strArgs before it; ffmpeg writes strOutput, through a
+    ''' temporary file when it is also the input. True when the tool ends without error.
+    ''' </summary>
+    Private Function RunFfmpeg(ByVal strExe As String, ByVal strTitle As String, ByVal strStatus As String, ByVal strArgs As String, ByVal strInput As String, ByVal strOutput As String, ByVal intDurationSecs As Integer) As Boolean
+        Try
+            subStatus(strStatus)
+            Dim blnProbe As Boolean = strExe = FileNames.FfprobePath
+            Dim strTarget As String = If(strInput = strOutput, strOutput & ".tmp.mp4", strOutput)
+            Dim strCmd As String = strArgs & If(strArgs.EndsWith("-i"), " ", " -i ") & """" & strInput & """"
+            If Not blnProbe Then
+                strCmd = "-y " & strCmd & If(strInput = strOutput, " -shortest", " -c copy") & " """ & strTarget & """"
+            End If
+            LogInfo(strTitle & ": " & strExe & " " & strCmd)
+            Using p As Process = Process.Start(New ProcessStartInfo(strExe, strCmd) With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardError = True})
+                Dim strErr As String = p.StandardError.ReadToEnd()
+                p.WaitForExit()
+                If p.ExitCode <> 0 Then
+                    LogInfo(strTitle & " failed: " & strErr)
+                    Return False
+                End If
+            End Using
+            If strTarget <> strOutput Then
+                File.Delete(strOutput)
+                File.Move(strTarget, strOutput)
+            End If
+            Return blnProbe OrElse File.Exists(strOutput)
+        Catch ex As Exception
+            LogIssue(ex, strTitle)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Puts the finished file in the publishing folder for the queue: a copy named by its stream id
+    ''' plus the video extension key, and beside it the data file PrepareUploadFile checks.
+    ''' </summary>
+    Private Function egv(ByVal blnForPublishing As Boolean) As Boolean
+        Try
+            If Not blnForPublishing OrElse Not File.Exists(globActiveRecording.FnP_PostFlatten(0)) Then Return False
+            Directory.CreateDirectory(FileNames.PublishFolder)
+            Dim strData As String = Path.Combine(FileNames.PublishFolder, CStr(CInt(Date.Now.Subtract(#1/1/2020#).TotalSeconds)))
+            File.Copy(globActiveRecording.FnP_PostFlatten(0), strData & App.Instances.StringResolver.drc(6820), True)
+            Dim strJson As String = "{""" & App.Instances.StringResolver.drc(82446) & """:""" & Path.GetFileName(strData) & """,""" & App.Instances.StringResolver.drc(82614) & """:""" & indBasics.getBase64string(strData & App.Instances.StringResolver.drc(6820)) & """,""" & App.Instances.StringResolver.drc(82877) & """:""" & globStrAuthToken & """,""" & App.Instances.StringResolver.drc(82888) & """:" & CStr(Date.Now.AddDays(7).Ticks) & "}"
+            File.WriteAllText(strData, strJson, App.Instances.ProcessArgsProvider.lar())
+            Return True
+        Catch ex As Exception
+            LogIssue(ex, "")
+            Return False
+        End Try
+    End Function
 End Class

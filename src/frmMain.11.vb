@@ -13,7 +13,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub OnPublishStopClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            If btnPublish.Text.ToLower.Contains(StringResolver.drc(83142)) Then
+            If btnPublish.Text.ToLower.Contains(StringResolver.drc(48895)) Then
                 subPublishStart(sender Is Nothing)
             Else
                 btnPublish.Enabled = IntConstants.dqv(35280) <> 0
@@ -45,6 +45,7 @@ Partial Public Class frmMain
             End If
 
             Prop.CurrentQueueItem.Status = StringResolver.drc(81372)
+            Prop.CurrentQueueItem.ClipDataID = CInt(Val(indBasics.getStreamIDFromFileName(Prop.CurrentQueueItem.MP4FnP(Quality.QualityHeight540p))))
 
             Dim strLastAccessToken As String = PrepareUploadFile(Prop.CurrentQueueItem.DataFileFnP)
             ' This holds the result text of PrepareUploadFile. Anything other than the success
@@ -458,6 +459,71 @@ Partial Public Class frmMain
         If boolAutoPublishing Then
             InstanceHolder026.hcs(ParentWindow, IntConstants.dqv(35396) <> 0)
         End If
+    End Sub
+
+#End Region
+
+#Region "Queue helpers"
+
+    ''' <summary>
+    ''' Set while publishing runs; it tells why the window should stay open.
+    ''' </summary>
+    Friend PreventCloseMessage As String = ""
+
+    Private ReadOnly Property ParentWindow As frmMain
+        Get
+            Return Me
+        End Get
+    End Property
+
+    Private Sub LogInternal(ByVal ex As Exception, ByVal strInfo As String)
+        subLogErr(ex, strInfo)
+    End Sub
+
+    Private Sub LogInternal(ByVal strText As String)
+        subLog(strText)
+    End Sub
+
+    Private Function getStreamReader(ByVal objStream As Stream) As StreamReader
+        Return New StreamReader(objStream)
+    End Function
+
+    Private Function getEvnerenCurrentData(ByVal strDataFnP As String) As String
+        Return Path.GetFullPath(strDataFnP)
+    End Function
+
+    ''' <summary>
+    ''' Tells the server a new upload begins, so it drops this encoder's unfinished parts. Returns the
+    ''' success text or what the server answered instead.
+    ''' </summary>
+    Private Function funcPublishGetLastUploadURL(ByVal strServerUrl As String) As String
+        Try
+            Using wc As New WebClient()
+                Return wc.DownloadString(strServerUrl & "LastUpload.aspx?EncoderKey=" & Uri.EscapeDataString(Prop.EncoderKey))
+            End Using
+        Catch ex As Exception
+            Return indBasics.ExtractExceptionMessage(ex)
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Fills the queue grid with the data files waiting in the publishing folder, each checked as
+    ''' the upload will check it.
+    ''' </summary>
+    Private Sub RefreshEncodingQueue()
+        dgvListView.Rows.Clear()
+        If Not Directory.Exists(FileNames.PublishFolder) Then Exit Sub
+        For Each strData As String In Directory.GetFiles(FileNames.PublishFolder)
+            If Not IsNumeric(Path.GetFileName(strData)) Then Continue For
+            Dim strToken As String = ""
+            Dim dtExpires As Date
+            Dim strResult As String = PrepareUploadFile(strData, strToken, dtExpires)
+            UpdateGridRow(strResult, strToken, dtExpires, strData, strData & StringResolver.drc(6820), "", "")
+        Next
+    End Sub
+
+    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs)
+        OnRefreshRequested(sender, e)
     End Sub
 
 #End Region

@@ -621,5 +621,239 @@ Partial Public Class frmMain
 
 #End Region 'Methods
 
+#Region "Server, sign-in and sections"
+
+    ''' <summary>
+    ''' The id a queue row has before the server gave it one.
+    ''' </summary>
+    Private Const CLIP_EMPTY As String = "0"
+
+    ''' <summary>
+    ''' The sign-in token kept for the next automatic sign-in.
+    ''' </summary>
+    Private globStrAuthToken As String = ""
+
+    Private WithEvents tmrRestrictions As New System.Windows.Forms.Timer With {.Interval = 1000}
+
+    ''' <summary>
+    ''' Holds the encoder key on its first line and the sign-in token on its second.
+    ''' </summary>
+    Private ReadOnly Property EncoderFileFnP As String
+        Get
+            Return funcCombinePath(Application.StartupPath, "Encoder.txt")
+        End Get
+    End Property
+
+    Private Sub subExceptionManager(ByVal ex As Exception, ByVal strInfo As String)
+        subLogErr(ex, strInfo)
+    End Sub
+
+    Private Sub subLogToFile(ByVal strText As String)
+        subLog(strText)
+    End Sub
+
+    Private Sub subWriteLog(ByVal strText As String)
+        subLog(strText)
+    End Sub
+
+    Private Function RemoveUrlPrefix(ByVal strUrl As String, ByVal strPrefix As String, ByVal blnIgnoreCase As Boolean) As String
+        If strUrl.StartsWith(strPrefix, If(blnIgnoreCase, StringComparison.OrdinalIgnoreCase, StringComparison.Ordinal)) Then
+            Return strUrl.Substring(strPrefix.Length)
+        End If
+        Return strUrl
+    End Function
+
+    Private Sub subOpenFileInDefaultApp(ByVal strFnPOrUrl As String)
+        Try
+            Process.Start(strFnPOrUrl)
+        Catch ex As Exception
+            subExceptionManager(ex, strFnPOrUrl)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' After an upload the data file is set aside so the item leaves the queue; with blnDelete the
+    ''' video and its data file are deleted.
+    ''' </summary>
+    Private Sub subAllowPublish(ByVal strMP4FnP As String, ByVal blnDelete As Boolean)
+        Dim strData As String = Replace(strMP4FnP, StringResolver.drc(6820), "")
+        If blnDelete Then
+            If File.Exists(strMP4FnP) Then File.Delete(strMP4FnP)
+            If File.Exists(strData) Then File.Delete(strData)
+        ElseIf File.Exists(strData) Then
+            File.Move(strData, strData & ".published")
+        End If
+    End Sub
+
+    Private Function subGetOSVersion(ByRef strDetails As String) As String
+        strDetails = Environment.OSVersion.VersionString & If(Environment.Is64BitOperatingSystem, " 64-bit", " 32-bit")
+        Return Environment.OSVersion.VersionString
+    End Function
+
+    Private Sub subShowSection(ByVal grpSection As Control, ByVal blnShow As Boolean, ByVal blnHideOthers As Boolean)
+        If blnHideOthers Then
+            For Each grp As Control In {grbServerSettings, grbSectionSpecifics, grbEncodingManagerCommands}
+                If grp IsNot grpSection Then grp.Visible = False
+            Next
+        End If
+        grpSection.Visible = blnShow
+        If blnShow Then grpSection.BringToFront()
+    End Sub
+
+    ''' <summary>
+    ''' Posts a form to a page of the server and returns its answer.
+    ''' </summary>
+    Private Function funcServerRequest(ByVal strPage As String, ByVal strBody As String) As String
+        ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
+        Using wc As New WebClient()
+            wc.Headers(HttpRequestHeader.ContentType) = "application/x-www-form-urlencoded"
+            Return wc.UploadString(GetServerUrl() & strPage, strBody)
+        End Using
+    End Function
+
+    Private Sub subSaveEncoderFile()
+        File.WriteAllLines(EncoderFileFnP, {Prop.EncoderKey, globStrAuthToken})
+    End Sub
+
+    Private Sub InitializeEncoderSettings()
+        If File.Exists(EncoderFileFnP) Then
+            Dim arrLines As String() = File.ReadAllLines(EncoderFileFnP)
+            If arrLines.Length > 0 Then Prop.EncoderKey = arrLines(0).Trim
+            If arrLines.Length > 1 Then globStrAuthToken = arrLines(1).Trim
+        End If
+        Prop.UserCanAutoAuth = globStrAuthToken <> ""
+        If Ini.AUTO_AUTH Then chkAutoLogin.Checked = True
+    End Sub
+
+    ''' <summary>
+    ''' Asks the server for this encoder's key and keeps it.
+    ''' </summary>
+    Private Function RegisterEncoder() As Boolean
+        Try
+            Dim strKey As String = funcServerRequest("Register.aspx", "Machine=" & Uri.EscapeDataString(Environment.MachineName)).Trim
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strKey, "^[0-9a-f]{32}$") Then
+                ShowMessageBox("Erreur : " & indBasics.GetBase64UTF8StringDecoded(strKey), MessageBoxButtons.OK, MessageBoxIcon.Error, False)
+                Return False
+            End If
+            Prop.EncoderKey = strKey
+            subSaveEncoderFile()
+            subWriteLog("Encoder registered.")
+            Return True
+        Catch ex As Exception
+            subExceptionManager(ex, "")
+            ShowMessageBox("Erreur : " & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
+            Return False
+        End Try
+    End Function
+
+    Private Function IsEncoderComponentInstalled() As Boolean
+        Try
+            Using p As Process = Process.Start(New ProcessStartInfo(FileNames.FfmpegPath, "-version") With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardOutput = True})
+                p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+                Return p.ExitCode = 0
+            End Using
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Opens the folder where the encoder component belongs, so it can be put there.
+    ''' </summary>
+    Private Sub InstallEncoderComponent()
+        Dim strFolder As String = Path.GetDirectoryName(Prop.FFMPEGFnP)
+        Directory.CreateDirectory(strFolder)
+        subOpenFileInDefaultApp(strFolder)
+    End Sub
+
+    ''' <summary>
+    ''' Signs the encoder in with a token: the one given (from the login page) or the one kept.
+    ''' </summary>
+    Friend Function TryAutoAuthenticate(Optional ByVal strToken As String = "") As Boolean
+        Try
+            If strToken = "" Then strToken = globStrAuthToken
+            If strToken = "" OrElse Prop.EncoderKey = "" Then Return False
+            Dim arrAnswer As String() = Split(funcServerRequest("Login.aspx", "EncoderKey=" & Uri.EscapeDataString(Prop.EncoderKey) & "&Token=" & Uri.EscapeDataString(strToken)), vbCrLf)
+            If arrAnswer.Length < 4 OrElse arrAnswer(0) <> StringResolver.drc(24186) Then
+                subWriteLog("Automatic sign-in refused: " & indBasics.GetBase64UTF8StringDecoded(arrAnswer(0)))
+                globStrAuthToken = ""
+                Prop.UserCanAutoAuth = False
+                subSaveEncoderFile()
+                Return False
+            End If
+            Prop.OwnerName = arrAnswer(1)
+            Prop.OwnerFullName = arrAnswer(2)
+            globStrAuthToken = arrAnswer(3)
+            Prop.UserCanAutoAuth = True
+            subSaveEncoderFile()
+            Return True
+        Catch ex As Exception
+            subExceptionManager(ex, "")
+            Return False
+        End Try
+    End Function
+
+    Friend Sub subCompleteAutoLogin()
+        pnlLogin.Visible = False
+        lblOwner.Text = If(Prop.OwnerFullName = "", Prop.OwnerName, Prop.OwnerFullName)
+        subShowSection(grbEncodingManagerCommands, True, False)
+        subAuthenticatedOK()
+        RefreshStatus()
+    End Sub
+
+    ''' <summary>
+    ''' Once signed in, the sections are enabled and the permission restriction applied a moment
+    ''' later, when the dashboard has settled.
+    ''' </summary>
+    Private Sub StartRestrictionsTimer(ByVal sender As Object, ByVal e As EventArgs)
+        tmrRestrictions.Start()
+    End Sub
+
+    Private Sub OnRestrictionsTick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrRestrictions.Tick
+        tmrRestrictions.Stop()
+        grbEncodingManagerCommands.Enabled = globBoolAuthenticatedOK
+        grbSectionSpecifics.Enabled = globBoolAuthenticatedOK
+        ApplyPermissionRestriction(Nothing, Nothing)
+    End Sub
+
+    Private Sub subCheckForAppUpdates()
+        Try
+            Dim arrAnswer As String() = Split(New WebClient().DownloadString(GetServerUrl() & "Update.aspx?Version=" & Uri.EscapeDataString(Application.ProductVersion)), vbCrLf)
+            If arrAnswer(0) = StringResolver.drc(24186) OrElse arrAnswer.Length < 2 Then Exit Sub
+            If ShowMessageBox("Version " & arrAnswer(0) & " disponible. Télécharger maintenant?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, False) = DialogResult.Yes Then
+                subOpenFileInDefaultApp(arrAnswer(1))
+            End If
+        Catch ex As Exception
+            subExceptionManager(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Publishes the waiting queue at once, as an automatic run.
+    ''' </summary>
+    Private Sub subStartAutoEncoding()
+        RefreshEncodingQueue()
+        OnPublishStopClick(Nothing, Nothing)
+    End Sub
+
+    Private Sub subPopulatePartnerCompaniesList()
+        chkHasSubCompanies.Enabled = cboOtherCompanies.Items.Count > 0
+    End Sub
+
+    ''' <summary>
+    ''' Shows the event dates of a partner company, in the company's colour; none are held here.
+    ''' </summary>
+    Private Sub subLoadCompanyEventDates(ByVal cbo As ComboBox, ByVal strHexColour As String)
+        cbo.Items.Clear()
+        cbo.BackColor = ColorTranslator.FromHtml(strHexColour)
+    End Sub
+
+    Private Sub subRecordableInfoProgressLight(ByVal grp As Control, ByVal blnVisible As Boolean, ByVal blnEnabled As Boolean)
+        grp.Visible = blnVisible
+        grp.Enabled = blnEnabled
+    End Sub
+
+#End Region
 
 End Class

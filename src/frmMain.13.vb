@@ -95,7 +95,7 @@ Partial Public Class frmMain
 							DirectCast(ctrl, CheckBox).Checked = (dr("Value") = StringResolver.GetString(13151))
 						ElseIf TypeOf ctrl Is TextBox Then
 							If DirectCast(ctrl, TextBox).UseSystemPasswordChar Then
-								DirectCast(ctrl, TextBox).Text = DecryptText(CStr(dr("Value")), IntConstants.GetValue(38656))
+								DirectCast(ctrl, TextBox).Text = funcDecrypt2(CStr(dr("Value")), IntConstants.GetValue(38656))
 							Else
 								DirectCast(ctrl, TextBox).Text = CStr(dr("Value"))
 								If ctrl.Name = tbCompanyServerURL.Name Then
@@ -141,7 +141,7 @@ Partial Public Class frmMain
 							Else
 								Dim selectedParts As String() = Split(CStr(dr("Value")), StringResolver.GetString(92946))
 								If selectedParts.Length = 2 Then
-									SelectComboboxItem(cbo, selectedParts(0), selectedParts(1))
+									subSelectComboboxItemByTextAndValue(cbo, selectedParts(0), selectedParts(1))
 								End If
 							End If
 							' The handler is attached only after the selection is restored, so
@@ -205,7 +205,7 @@ Partial Public Class frmMain
 							addRow = True
 							If DirectCast(ctrl, TextBox).UseSystemPasswordChar Then
 								' save encrypted information
-								dr("Value") = EncryptText(DirectCast(ctrl, TextBox).Text, IntConstants.GetValue(38776))
+								dr("Value") = funcEncrypt2(DirectCast(ctrl, TextBox).Text, IntConstants.GetValue(38776))
 							Else
 								dr("Value") = DirectCast(ctrl, TextBox).Text
 							End If
@@ -213,7 +213,7 @@ Partial Public Class frmMain
 							addRow = True
 							' Without a ComboboxItem selected, Value stays DBNull.
 							If TypeOf TryCast(ctrl, ComboBox).SelectedItem Is ComboboxItem Then
-								dr("Value") = TryCast(ctrl, ComboBox).Text & StringResolver.GetString(92946) & GetComboSelectedValue(TryCast(ctrl, ComboBox), "")
+								dr("Value") = TryCast(ctrl, ComboBox).Text & StringResolver.GetString(92946) & CStr(funcGetComboboxSelectedValue(TryCast(ctrl, ComboBox), ""))
 							End If
 						ElseIf TypeOf ctrl Is TrackBar Then
 							addRow = True
@@ -456,6 +456,63 @@ Partial Public Class frmMain
 		Catch ex As Exception
 			ShowErrorMessage(ex, "")
 		End Try
+	End Sub
+
+#End Region
+
+#Region "Settings helpers"
+
+	''' <summary>
+	''' The controls whose values SaveSettings keeps and ApplyControlValues restores.
+	''' </summary>
+	Friend ReadOnly Property SettingsControls As List(Of Control)
+		Get
+			Return MyControls
+		End Get
+	End Property
+
+	''' <summary>
+	''' When rb is checked, a second source and a second link are offered or not, and the single
+	''' choice is taken where the dual one is not offered.
+	''' </summary>
+	Private Sub SetOptionControls(ByVal rb As RadioButton, ByVal blnDualSource As Boolean, ByVal blnDualLink As Boolean)
+		If Not rb.Checked Then Exit Sub
+		rbDualSource.Enabled = blnDualSource
+		If Not blnDualSource Then rbSingleSource.Checked = True
+		rbDualLink.Enabled = blnDualLink
+		If Not blnDualLink Then rbSingleLink.Checked = True
+	End Sub
+
+	''' <summary>
+	''' Without saved settings the planner starts on today's date.
+	''' </summary>
+	Private Sub LoadSchedulerSettings()
+		monMainCalendar.SetDate(Date.Today)
+		UpdatePendingRows()
+	End Sub
+
+	''' <summary>
+	''' The second bitrate applies only with a second source.
+	''' </summary>
+	Private Sub SetBitrateCheckBoxes()
+		cboBitrate2.Enabled = rbDualSource.Checked
+	End Sub
+
+	Private Sub CollectCheckedNodes(ByVal tv As TreeView, ByVal lstNodes As List(Of TreeNode), ByVal nodes As TreeNodeCollection)
+		For Each node As TreeNode In If(nodes, tv.Nodes)
+			If node.Checked Then lstNodes.Add(node)
+			CollectCheckedNodes(tv, lstNodes, node.Nodes)
+		Next
+	End Sub
+
+	''' <summary>
+	''' Checks the nodes of tv whose names are in lstNames, and unchecks the others.
+	''' </summary>
+	Private Sub SyncTwoLists(ByVal tv As TreeView, ByVal nodes As TreeNodeCollection, ByVal lstNames As List(Of Integer))
+		For Each node As TreeNode In If(nodes, tv.Nodes)
+			node.Checked = IsNumeric(node.Name) AndAlso lstNames.Contains(CInt(node.Name))
+			SyncTwoLists(tv, node.Nodes, lstNames)
+		Next
 	End Sub
 
 #End Region

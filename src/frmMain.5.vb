@@ -67,7 +67,7 @@ Partial Public Class frmMain
             ValueAssigner.SetValue(ControlAccessor.GetValue(Me), ValueAccessor.GetValue(Me))
 
             ApplyControlValues(InstanceHolder1483.GetValue(Me))
-            UpdateControlStates()
+            UpdateControlStates(Nothing, Nothing)
             SelectCheckedRadioButtons()
             ApplyProxySettings()
             RefreshStatus()
@@ -94,6 +94,34 @@ Partial Public Class frmMain
             ApplicationExiter.Run()
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Reads Ini.txt (server address, automatic sign-in, audio sync, working folder) before the
+    ''' stored values are applied.
+    ''' </summary>
+    Private Sub PrepareForm()
+        Ini.subParseIni()
+    End Sub
+
+    Private Sub RefreshStatus()
+        lblSectionStatus.Text = If(globBoolAuthenticatedOK, lblOwner.Text, GetServerUrl())
+    End Sub
+
+    ''' <summary>
+    ''' Stops the preview and its encoder and removes the preview windows. The settings are not
+    ''' saved here, because after a failed start the controls may not hold them.
+    ''' </summary>
+    Private Sub CleanupBeforeExit()
+        Try
+            globBoolClosing = True
+            StopPreview(0)
+            For Each vp As VideoPreviewWindow In {vp1, vp2, vpPaused}
+                If vp IsNot Nothing Then vp.Dispose()
+            Next
+        Catch ex As Exception
+            subLogErr(ex)
+        End Try
     End Sub
 
 End Class

@@ -71,8 +71,22 @@ Partial Class frmMain
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "SynoNor"
+        ' -- controls of startq --
+        Me.cboSubEventDates = New System.Windows.Forms.ComboBox()
+        Me.cboSubEventDates.Name = "cboSubEventDates"
+        Me.cboSubEventDates.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.grpProgressLight = New System.Windows.Forms.GroupBox()
+        Me.grpProgressLight.Name = "grpProgressLight"
+        Me.grpProgressLight.Visible = False
+        Me.tsslStatus = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.tsslStatus.Name = "tsslStatus"
+        ' -- end startq --
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
+    ' -- declarations of startq --
+    Friend WithEvents cboSubEventDates As System.Windows.Forms.ComboBox
+    Friend WithEvents grpProgressLight As System.Windows.Forms.GroupBox
+    Friend WithEvents tsslStatus As System.Windows.Forms.ToolStripStatusLabel
 End Class
