@@ -799,7 +799,6 @@ Partial Public Class frmMain
         lblOwner.Text = If(Prop.OwnerFullName = "", Prop.OwnerName, Prop.OwnerFullName)
         subShowSection(grbEncodingManagerCommands, True, False)
         subAuthenticatedOK()
-        RefreshStatus()
     End Sub
 
     ''' <summary>
