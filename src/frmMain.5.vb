@@ -104,6 +104,16 @@ Partial Public Class frmMain
         Ini.subParseIni()
     End Sub
 
+    ''' <summary>
+    ''' A group of option buttons where the restored values left none checked gets its first one.
+    ''' </summary>
+    Private Sub SelectCheckedRadioButtons()
+        For Each ctl As Control In SettingsControls
+            Dim lstOptions As List(Of RadioButton) = ctl.Controls.OfType(Of RadioButton)().ToList()
+            If lstOptions.Count > 0 AndAlso Not lstOptions.Any(Function(rb) rb.Checked) Then lstOptions(0).Checked = True
+        Next
+    End Sub
+
     Private Sub RefreshStatus()
         lblSectionStatus.Text = If(globBoolAuthenticatedOK, lblOwner.Text, GetServerUrl())
     End Sub
