@@ -426,17 +426,6 @@ Partial Public Class frmMain
         subLog("Schedule: " & strText)
     End Sub
 
-    Private Sub eqg(ByVal strText As String)
-        subScheduleLog(strText)
-    End Sub
-
-    ''' <summary>
-    ''' Marks the slots of the schedule whose time has passed once a scheduled recording is over.
-    ''' </summary>
-    Private Sub eqf()
-        UpdatePendingRows()
-    End Sub
-
     Private Function eqk() As Integer
         Return globIntDualEncodeGlobalOffset
     End Function
