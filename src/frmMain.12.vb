@@ -799,6 +799,7 @@ Partial Public Class frmMain
         lblOwner.Text = If(Prop.OwnerFullName = "", Prop.OwnerName, Prop.OwnerFullName)
         subShowSection(grbEncodingManagerCommands, True, False)
         subAuthenticatedOK()
+        RefreshEncodingQueue()
     End Sub
 
     ''' <summary>
