@@ -67,7 +67,7 @@ Partial Public Class frmMain
             ValueAssigner.SetValue(ControlAccessor.GetValue(Me), ValueAccessor.GetValue(Me))
 
             ApplyControlValues(InstanceHolder1483.GetValue(Me))
-            UpdateControlStates()
+            UpdateControlStates(Nothing, Nothing)
             SelectCheckedRadioButtons()
             ApplyProxySettings()
             RefreshStatus()
@@ -94,6 +94,44 @@ Partial Public Class frmMain
             ApplicationExiter.Run()
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Reads Ini.txt (server address, automatic sign-in, audio sync, working folder) before the
+    ''' stored values are applied.
+    ''' </summary>
+    Private Sub PrepareForm()
+        Ini.subParseIni()
+    End Sub
+
+    ''' <summary>
+    ''' A group of option buttons where the restored values left none checked gets its first one.
+    ''' </summary>
+    Private Sub SelectCheckedRadioButtons()
+        For Each ctl As Control In SettingsControls
+            Dim lstOptions As List(Of RadioButton) = ctl.Controls.OfType(Of RadioButton)().ToList()
+            If lstOptions.Count > 0 AndAlso Not lstOptions.Any(Function(rb) rb.Checked) Then lstOptions(0).Checked = True
+        Next
+    End Sub
+
+    Private Sub RefreshStatus()
+        lblSectionStatus.Text = If(globBoolAuthenticatedOK, lblOwner.Text, GetServerUrl())
+    End Sub
+
+    ''' <summary>
+    ''' Stops the preview and its encoder and removes the preview windows. The settings are not
+    ''' saved here, because after a failed start the controls may not hold them.
+    ''' </summary>
+    Private Sub CleanupBeforeExit()
+        Try
+            globBoolClosing = True
+            StopPreview(0)
+            For Each vp As VideoPreviewWindow In {vp1, vp2, vpPaused}
+                If vp IsNot Nothing Then vp.Dispose()
+            Next
+        Catch ex As Exception
+            subLogErr(ex)
+        End Try
     End Sub
 
 End Class
