@@ -77,7 +77,7 @@ Partial Public Class frmMain
 
     Private Sub RefreshControlEnabledState(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            InstanceHolder2402.SetEnabled(ControlAccessor12.GetControl(Me), InstanceHolder4293.GetControl(Me).SelectedIndex > IntConstants.GetValue(39020))
+            InstanceHolder2402.SetEnabled(ControlAccessor12.GetControl(Me), InstanceHolder0643.GetControl(Me).SelectedIndex > IntConstants.GetValue(39020))
         Catch ex As Exception
             SingletonHolder374.HandleError(ex, "")
         End Try
@@ -469,7 +469,7 @@ Partial Public Class frmMain
             Dim lockOption As RadioButton = ControlAccessor10.GetControl(Me)
             Dim outputNumber As Integer = IntConstants.GetValue(39516)
             If sender Is ControlAccessor12.GetControl(Me) Then
-                sourceCombo = Singleton308.GetControl(Me)
+                sourceCombo = InstanceHolder0643.GetControl(Me)
                 otherCombo = ControlAccessor06.GetControl(Me)
                 lockOption = ControlAccessor11.GetControl(Me)
                 outputNumber = IntConstants.GetValue(39520)

@@ -452,6 +452,81 @@ Partial Public Class frmMain
             SingletonHolder374.LogError(ex, "")
         End Try
     End Sub
+    Private Sub SetEditorState(ByVal ctlEditor As Control, ByVal blnVisible As Boolean, ByVal blnEnabled As Boolean)
+        ctlEditor.Visible = blnVisible
+        ctlEditor.Enabled = blnEnabled
+        If blnVisible Then ctlEditor.BringToFront()
+    End Sub
+
+    ''' <summary>
+    ''' Empty when the plan's name and duration (hours, above 0) are usable, else what is wrong.
+    ''' </summary>
+    Private Function ValidatePlanInput() As String
+        ValidatePlanInput = ""
+        If txtPlanName.Text.Trim() = "" Then ValidatePlanInput = "Nom ? "
+        If Not IsNumeric(txtPlanDiffHour.Text) OrElse Val(txtPlanDiffHour.Text) <= 0 Then ValidatePlanInput &= "Durée ?"
+    End Function
+
+    Private Sub RefreshScheduleLayout()
+        UpdateColumnWidth(monScheduleGrid, EventArgs.Empty)
+        tmr_ScheduleActive.Enabled = globBoolScheduleActive
+    End Sub
+
+    ''' <summary>
+    ''' While the schedule is active, starts the recording of a pending row whose slot has begun
+    ''' and stops it when the slot ends. A row's start is read back from its id.
+    ''' </summary>
+    Private Sub OnScheduleTimerTick(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            If Not globBoolScheduleActive Then
+                tmr_ScheduleActive.Enabled = False
+                Exit Sub
+            End If
+            Dim blnRecording As Boolean = globActiveRecording IsNot Nothing AndAlso Not globActiveRecording.IsPreview
+            For Each rowSchedule As DataGridViewRow In monScheduleGrid.Rows
+                If Not IsNumeric(rowSchedule.Cells(colScheduleId.Index).Value) Then Continue For
+                Dim dtFrom As Date = InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(rowSchedule.Cells(colScheduleId.Index).Value)))
+                Dim dtTo As Date = DateShifter.Shift(dtFrom, CDbl(rowSchedule.Cells(colScheduleDiffHour.Index).Value))
+                If blnRecording Then
+                    If rowSchedule.Index = globIntIndexOfRecordingScheduledItem AndAlso Date.Now >= dtTo Then
+                        rowSchedule.Cells(colScheduleState.Index).Value = ScheduledItemStatus.Complete.ToString()
+                        HandleRecordToggle(Nothing, Nothing)
+                        Exit For
+                    End If
+                ElseIf Date.Now >= dtFrom AndAlso Date.Now < dtTo AndAlso CStr(rowSchedule.Cells(colScheduleState.Index).Value) = StringResolver.GetString(82993) Then
+                    globIntIndexOfRecordingScheduledItem = rowSchedule.Index
+                    rowSchedule.Cells(colScheduleState.Index).Value = ScheduledItemStatus.Recording.ToString()
+                    HandleRecordToggle(Nothing, Nothing)
+                    Exit For
+                End If
+            Next
+        Catch ex As Exception
+            SingletonHolder374.LogError(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The file system the plan files are written with, and the path the error report checks for.
+    ''' </summary>
+    Private NotInheritable Class EncoderPathSource
+        Public Shared ReadOnly Property Folder As Microsoft.VisualBasic.Devices.Computer
+            Get
+                Return My.Computer
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property ofj As Microsoft.VisualBasic.Devices.Computer
+            Get
+                Return Folder
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property EncoderPath As String
+            Get
+                Return Application.ExecutablePath
+            End Get
+        End Property
+    End Class
 #End Region
 
 End Class

@@ -71,6 +71,320 @@ Partial Class frmMain
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "SynoNor"
+        ' -- controls of entries --
+        Me.pnl_TPVideoQuality1_PresetEditor = New SynoNor.CustomPanel()
+        Me.cb_VideoSource1_Quality_PresetEditor = New SynoNor.CustomComboBox()
+        Me.txt_VideoSource1_Quality_PresetName = New System.Windows.Forms.TextBox()
+        Me.cb_VideoSource1_Preset_Framerate = New SynoNor.CustomComboBox()
+        Me.cb_VideoSource1_Preset_Bitrate = New SynoNor.CustomComboBox()
+        Me.cb_VideoSource1_Preset_OutputWidth = New SynoNor.CustomComboBox()
+        Me.cb_VideoSource1_Preset_ConstantBitrate = New System.Windows.Forms.CheckBox()
+        Me.btn_VideoSource1_Quality_AddPreset_Save = New SynoNor.CustomButton()
+        Me.btn_VideoSource1_Quality_AddPreset_Close = New SynoNor.CustomButton()
+        Me.ll_VideoSource1_Quality_RemovePreset = New System.Windows.Forms.LinkLabel()
+        Me.pnl_TPVideoQuality2_PresetEditor = New SynoNor.CustomPanel()
+        Me.cb_VideoSource2_Quality_PresetEditor = New SynoNor.CustomComboBox()
+        Me.txt_VideoSource2_Quality_PresetName = New System.Windows.Forms.TextBox()
+        Me.cb_VideoSource2_Preset_Framerate = New SynoNor.CustomComboBox()
+        Me.cb_VideoSource2_Preset_Bitrate = New SynoNor.CustomComboBox()
+        Me.cb_VideoSource2_Preset_OutputWidth = New SynoNor.CustomComboBox()
+        Me.cb_VideoSource2_Preset_ConstantBitrate = New System.Windows.Forms.CheckBox()
+        Me.btn_VideoSource2_Quality_AddPreset_Save = New SynoNor.CustomButton()
+        Me.btn_VideoSource2_Quality_AddPreset_Close = New SynoNor.CustomButton()
+        Me.ll_VideoSource2_Quality_RemovePreset = New System.Windows.Forms.LinkLabel()
+        Me.cb_VideoSource1_Network_EditPresets_AddressList = New SynoNor.CustomComboBox()
+        Me.txt_VideoSource1_Network_EditPresets_DeviceName = New System.Windows.Forms.TextBox()
+        Me.txt_VideoSource1_Network_EditPresets_DeviceURL = New System.Windows.Forms.TextBox()
+        Me.txt_VideoSource1_Network_EditPresets_DeviceUsername = New System.Windows.Forms.TextBox()
+        Me.txt_VideoSource1_Network_EditPresets_DevicePassword = New System.Windows.Forms.TextBox()
+        Me.btn_VideoSource1_Network_EditPresets_Device_SaveDevice = New SynoNor.CustomButton()
+        Me.ll_VideoSource1_Network_EditPresets_RemovePreset = New System.Windows.Forms.LinkLabel()
+        Me.cb_VideoSource1_Network_AddressList = New SynoNor.CustomComboBox()
+        Me.lbl_VideoSource1_Network_Device_NoDevicesPresent = New System.Windows.Forms.Label()
+        Me.txt_VideoSource1_Network_SelectedDBIDorURL = New System.Windows.Forms.TextBox()
+        Me.rb_VideoSource1_UseNetwork = New System.Windows.Forms.RadioButton()
+        Me.cb_VideoSource2_Network_EditPresets_AddressList = New SynoNor.CustomComboBox()
+        Me.txt_VideoSource2_Network_EditPresets_DeviceName = New System.Windows.Forms.TextBox()
+        Me.txt_VideoSource2_Network_EditPresets_DeviceURL = New System.Windows.Forms.TextBox()
+        Me.txt_VideoSource2_Network_EditPresets_DeviceUsername = New System.Windows.Forms.TextBox()
+        Me.txt_VideoSource2_Network_EditPresets_DevicePassword = New System.Windows.Forms.TextBox()
+        Me.btn_VideoSource2_Network_EditPresets_Device_SaveDevice = New SynoNor.CustomButton()
+        Me.ll_VideoSource2_Network_EditPresets_RemovePreset = New System.Windows.Forms.LinkLabel()
+        Me.cb_VideoSource2_Network_AddressList = New SynoNor.CustomComboBox()
+        Me.lbl_VideoSource2_Network_Device_NoDevicesPresent = New System.Windows.Forms.Label()
+        Me.txt_VideoSource2_Network_SelectedDBIDorURL = New System.Windows.Forms.TextBox()
+        Me.rb_VideoSource2_UseNetwork = New System.Windows.Forms.RadioButton()
+        Me.btn_Scheduler_AddNewItem = New SynoNor.CustomButton()
+        Me.btn_AddScheduledItem_Add = New SynoNor.CustomButton()
+        Me.tmr_ScheduleActive = New System.Windows.Forms.Timer(Me.components)
+        '
+        'pnl_TPVideoQuality1_PresetEditor
+        '
+        Me.pnl_TPVideoQuality1_PresetEditor.Name = "pnl_TPVideoQuality1_PresetEditor"
+        '
+        'cb_VideoSource1_Quality_PresetEditor
+        '
+        Me.cb_VideoSource1_Quality_PresetEditor.Name = "cb_VideoSource1_Quality_PresetEditor"
+        Me.cb_VideoSource1_Quality_PresetEditor.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource1_Quality_PresetEditor.Tag = "str24374"
+        Me.cb_VideoSource1_Quality_PresetEditor.Items.Add(New ComboboxItem("(nouveau)", "", Nothing, Nothing))
+        '
+        'txt_VideoSource1_Quality_PresetName
+        '
+        Me.txt_VideoSource1_Quality_PresetName.Name = "txt_VideoSource1_Quality_PresetName"
+        '
+        'cb_VideoSource1_Preset_Framerate
+        '
+        Me.cb_VideoSource1_Preset_Framerate.Name = "cb_VideoSource1_Preset_Framerate"
+        Me.cb_VideoSource1_Preset_Framerate.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource1_Preset_Framerate.Items.Add(New ComboboxItem("str92985", "str92985", Nothing, Nothing))
+        Me.cb_VideoSource1_Preset_Framerate.Items.Add(New ComboboxItem("25", "25", Nothing, Nothing))
+        Me.cb_VideoSource1_Preset_Framerate.Items.Add(New ComboboxItem("30", "30", Nothing, Nothing))
+        '
+        'cb_VideoSource1_Preset_Bitrate
+        '
+        Me.cb_VideoSource1_Preset_Bitrate.Name = "cb_VideoSource1_Preset_Bitrate"
+        Me.cb_VideoSource1_Preset_Bitrate.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource1_Preset_Bitrate.Items.Add(New ComboboxItem("str92992", "str92992", Nothing, Nothing))
+        Me.cb_VideoSource1_Preset_Bitrate.Items.Add(New ComboboxItem("1000", "1000", Nothing, Nothing))
+        Me.cb_VideoSource1_Preset_Bitrate.Items.Add(New ComboboxItem("2500", "2500", Nothing, Nothing))
+        '
+        'cb_VideoSource1_Preset_OutputWidth
+        '
+        Me.cb_VideoSource1_Preset_OutputWidth.Name = "cb_VideoSource1_Preset_OutputWidth"
+        Me.cb_VideoSource1_Preset_OutputWidth.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource1_Preset_OutputWidth.Items.Add(New ComboboxItem("str92999", "str92999", Nothing, Nothing))
+        Me.cb_VideoSource1_Preset_OutputWidth.Items.Add(New ComboboxItem("1280", "1280", Nothing, Nothing))
+        Me.cb_VideoSource1_Preset_OutputWidth.Items.Add(New ComboboxItem("1920", "1920", Nothing, Nothing))
+        '
+        'cb_VideoSource1_Preset_ConstantBitrate
+        '
+        Me.cb_VideoSource1_Preset_ConstantBitrate.Name = "cb_VideoSource1_Preset_ConstantBitrate"
+        Me.cb_VideoSource1_Preset_ConstantBitrate.Text = "CBR"
+        '
+        'btn_VideoSource1_Quality_AddPreset_Save
+        '
+        Me.btn_VideoSource1_Quality_AddPreset_Save.Name = "btn_VideoSource1_Quality_AddPreset_Save"
+        Me.btn_VideoSource1_Quality_AddPreset_Save.Text = "Enregistrer"
+        '
+        'btn_VideoSource1_Quality_AddPreset_Close
+        '
+        Me.btn_VideoSource1_Quality_AddPreset_Close.Name = "btn_VideoSource1_Quality_AddPreset_Close"
+        Me.btn_VideoSource1_Quality_AddPreset_Close.Text = "Fermer"
+        '
+        'll_VideoSource1_Quality_RemovePreset
+        '
+        Me.ll_VideoSource1_Quality_RemovePreset.Name = "ll_VideoSource1_Quality_RemovePreset"
+        Me.ll_VideoSource1_Quality_RemovePreset.Text = "Supprimer"
+        '
+        'pnl_TPVideoQuality2_PresetEditor
+        '
+        Me.pnl_TPVideoQuality2_PresetEditor.Name = "pnl_TPVideoQuality2_PresetEditor"
+        '
+        'cb_VideoSource2_Quality_PresetEditor
+        '
+        Me.cb_VideoSource2_Quality_PresetEditor.Name = "str87859"
+        Me.cb_VideoSource2_Quality_PresetEditor.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource2_Quality_PresetEditor.Tag = "str24374"
+        Me.cb_VideoSource2_Quality_PresetEditor.Items.Add(New ComboboxItem("(nouveau)", "", Nothing, Nothing))
+        '
+        'txt_VideoSource2_Quality_PresetName
+        '
+        Me.txt_VideoSource2_Quality_PresetName.Name = "txt_VideoSource2_Quality_PresetName"
+        '
+        'cb_VideoSource2_Preset_Framerate
+        '
+        Me.cb_VideoSource2_Preset_Framerate.Name = "cb_VideoSource2_Preset_Framerate"
+        Me.cb_VideoSource2_Preset_Framerate.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource2_Preset_Framerate.Items.Add(New ComboboxItem("str92985", "str92985", Nothing, Nothing))
+        Me.cb_VideoSource2_Preset_Framerate.Items.Add(New ComboboxItem("25", "25", Nothing, Nothing))
+        Me.cb_VideoSource2_Preset_Framerate.Items.Add(New ComboboxItem("30", "30", Nothing, Nothing))
+        '
+        'cb_VideoSource2_Preset_Bitrate
+        '
+        Me.cb_VideoSource2_Preset_Bitrate.Name = "cb_VideoSource2_Preset_Bitrate"
+        Me.cb_VideoSource2_Preset_Bitrate.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource2_Preset_Bitrate.Items.Add(New ComboboxItem("str92992", "str92992", Nothing, Nothing))
+        Me.cb_VideoSource2_Preset_Bitrate.Items.Add(New ComboboxItem("1000", "1000", Nothing, Nothing))
+        Me.cb_VideoSource2_Preset_Bitrate.Items.Add(New ComboboxItem("2500", "2500", Nothing, Nothing))
+        '
+        'cb_VideoSource2_Preset_OutputWidth
+        '
+        Me.cb_VideoSource2_Preset_OutputWidth.Name = "cb_VideoSource2_Preset_OutputWidth"
+        Me.cb_VideoSource2_Preset_OutputWidth.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource2_Preset_OutputWidth.Items.Add(New ComboboxItem("str92999", "str92999", Nothing, Nothing))
+        Me.cb_VideoSource2_Preset_OutputWidth.Items.Add(New ComboboxItem("1280", "1280", Nothing, Nothing))
+        Me.cb_VideoSource2_Preset_OutputWidth.Items.Add(New ComboboxItem("1920", "1920", Nothing, Nothing))
+        '
+        'cb_VideoSource2_Preset_ConstantBitrate
+        '
+        Me.cb_VideoSource2_Preset_ConstantBitrate.Name = "cb_VideoSource2_Preset_ConstantBitrate"
+        Me.cb_VideoSource2_Preset_ConstantBitrate.Text = "CBR"
+        '
+        'btn_VideoSource2_Quality_AddPreset_Save
+        '
+        Me.btn_VideoSource2_Quality_AddPreset_Save.Name = "btn_VideoSource2_Quality_AddPreset_Save"
+        Me.btn_VideoSource2_Quality_AddPreset_Save.Text = "Enregistrer"
+        '
+        'btn_VideoSource2_Quality_AddPreset_Close
+        '
+        Me.btn_VideoSource2_Quality_AddPreset_Close.Name = "btn_VideoSource2_Quality_AddPreset_Close"
+        Me.btn_VideoSource2_Quality_AddPreset_Close.Text = "Fermer"
+        '
+        'll_VideoSource2_Quality_RemovePreset
+        '
+        Me.ll_VideoSource2_Quality_RemovePreset.Name = "ll_VideoSource2_Quality_RemovePreset"
+        Me.ll_VideoSource2_Quality_RemovePreset.Text = "Supprimer"
+        '
+        'cb_VideoSource1_Network_EditPresets_AddressList
+        '
+        Me.cb_VideoSource1_Network_EditPresets_AddressList.Name = "cb_VideoSource1_Network_EditPresets_AddressList"
+        Me.cb_VideoSource1_Network_EditPresets_AddressList.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource1_Network_EditPresets_AddressList.Tag = "str24374"
+        Me.cb_VideoSource1_Network_EditPresets_AddressList.Items.Add(New ComboboxItem("(nouveau)", "", Nothing, Nothing))
+        '
+        'txt_VideoSource1_Network_EditPresets_DeviceName
+        '
+        Me.txt_VideoSource1_Network_EditPresets_DeviceName.Name = "txt_VideoSource1_Network_EditPresets_DeviceName"
+        '
+        'txt_VideoSource1_Network_EditPresets_DeviceURL
+        '
+        Me.txt_VideoSource1_Network_EditPresets_DeviceURL.Name = "txt_VideoSource1_Network_EditPresets_DeviceURL"
+        '
+        'txt_VideoSource1_Network_EditPresets_DeviceUsername
+        '
+        Me.txt_VideoSource1_Network_EditPresets_DeviceUsername.Name = "txt_VideoSource1_Network_EditPresets_DeviceUsername"
+        '
+        'txt_VideoSource1_Network_EditPresets_DevicePassword
+        '
+        Me.txt_VideoSource1_Network_EditPresets_DevicePassword.Name = "txt_VideoSource1_Network_EditPresets_DevicePassword"
+        Me.txt_VideoSource1_Network_EditPresets_DevicePassword.UseSystemPasswordChar = True
+        '
+        'btn_VideoSource1_Network_EditPresets_Device_SaveDevice
+        '
+        Me.btn_VideoSource1_Network_EditPresets_Device_SaveDevice.Name = "btn_VideoSource1_Network_EditPresets_Device_SaveDevice"
+        Me.btn_VideoSource1_Network_EditPresets_Device_SaveDevice.Text = "Enregistrer"
+        '
+        'll_VideoSource1_Network_EditPresets_RemovePreset
+        '
+        Me.ll_VideoSource1_Network_EditPresets_RemovePreset.Name = "ll_VideoSource1_Network_EditPresets_RemovePreset"
+        Me.ll_VideoSource1_Network_EditPresets_RemovePreset.Text = "Supprimer"
+        '
+        'cb_VideoSource1_Network_AddressList
+        '
+        Me.cb_VideoSource1_Network_AddressList.Name = "cb_VideoSource1_Network_AddressList"
+        Me.cb_VideoSource1_Network_AddressList.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource1_Network_AddressList.Tag = "str24374"
+        '
+        'lbl_VideoSource1_Network_Device_NoDevicesPresent
+        '
+        Me.lbl_VideoSource1_Network_Device_NoDevicesPresent.Name = "lbl_VideoSource1_Network_Device_NoDevicesPresent"
+        Me.lbl_VideoSource1_Network_Device_NoDevicesPresent.AutoSize = True
+        '
+        'txt_VideoSource1_Network_SelectedDBIDorURL
+        '
+        Me.txt_VideoSource1_Network_SelectedDBIDorURL.Name = "txt_VideoSource1_Network_SelectedDBIDorURL"
+        Me.txt_VideoSource1_Network_SelectedDBIDorURL.ReadOnly = True
+        '
+        'rb_VideoSource1_UseNetwork
+        '
+        Me.rb_VideoSource1_UseNetwork.Name = "rb_VideoSource1_UseNetwork"
+        Me.rb_VideoSource1_UseNetwork.AutoSize = True
+        '
+        'cb_VideoSource2_Network_EditPresets_AddressList
+        '
+        Me.cb_VideoSource2_Network_EditPresets_AddressList.Name = "cb_VideoSource2_Network_EditPresets_AddressList"
+        Me.cb_VideoSource2_Network_EditPresets_AddressList.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource2_Network_EditPresets_AddressList.Tag = "str24374"
+        Me.cb_VideoSource2_Network_EditPresets_AddressList.Items.Add(New ComboboxItem("(nouveau)", "", Nothing, Nothing))
+        '
+        'txt_VideoSource2_Network_EditPresets_DeviceName
+        '
+        Me.txt_VideoSource2_Network_EditPresets_DeviceName.Name = "txt_VideoSource2_Network_EditPresets_DeviceName"
+        '
+        'txt_VideoSource2_Network_EditPresets_DeviceURL
+        '
+        Me.txt_VideoSource2_Network_EditPresets_DeviceURL.Name = "txt_VideoSource2_Network_EditPresets_DeviceURL"
+        '
+        'txt_VideoSource2_Network_EditPresets_DeviceUsername
+        '
+        Me.txt_VideoSource2_Network_EditPresets_DeviceUsername.Name = "txt_VideoSource2_Network_EditPresets_DeviceUsername"
+        '
+        'txt_VideoSource2_Network_EditPresets_DevicePassword
+        '
+        Me.txt_VideoSource2_Network_EditPresets_DevicePassword.Name = "txt_VideoSource2_Network_EditPresets_DevicePassword"
+        Me.txt_VideoSource2_Network_EditPresets_DevicePassword.UseSystemPasswordChar = True
+        '
+        'btn_VideoSource2_Network_EditPresets_Device_SaveDevice
+        '
+        Me.btn_VideoSource2_Network_EditPresets_Device_SaveDevice.Name = "btn_VideoSource2_Network_EditPresets_Device_SaveDevice"
+        Me.btn_VideoSource2_Network_EditPresets_Device_SaveDevice.Text = "Enregistrer"
+        '
+        'll_VideoSource2_Network_EditPresets_RemovePreset
+        '
+        Me.ll_VideoSource2_Network_EditPresets_RemovePreset.Name = "ll_VideoSource2_Network_EditPresets_RemovePreset"
+        Me.ll_VideoSource2_Network_EditPresets_RemovePreset.Text = "Supprimer"
+        '
+        'cb_VideoSource2_Network_AddressList
+        '
+        Me.cb_VideoSource2_Network_AddressList.Name = "cb_VideoSource2_Network_AddressList"
+        Me.cb_VideoSource2_Network_AddressList.DropDownStyle = ComboBoxStyle.DropDownList
+        Me.cb_VideoSource2_Network_AddressList.Tag = "str24374"
+        '
+        'lbl_VideoSource2_Network_Device_NoDevicesPresent
+        '
+        Me.lbl_VideoSource2_Network_Device_NoDevicesPresent.Name = "lbl_VideoSource2_Network_Device_NoDevicesPresent"
+        Me.lbl_VideoSource2_Network_Device_NoDevicesPresent.AutoSize = True
+        '
+        'txt_VideoSource2_Network_SelectedDBIDorURL
+        '
+        Me.txt_VideoSource2_Network_SelectedDBIDorURL.Name = "txt_VideoSource2_Network_SelectedDBIDorURL"
+        Me.txt_VideoSource2_Network_SelectedDBIDorURL.ReadOnly = True
+        '
+        'rb_VideoSource2_UseNetwork
+        '
+        Me.rb_VideoSource2_UseNetwork.Name = "rb_VideoSource2_UseNetwork"
+        Me.rb_VideoSource2_UseNetwork.AutoSize = True
+        '
+        'btn_Scheduler_AddNewItem
+        '
+        Me.btn_Scheduler_AddNewItem.Name = "btn_Scheduler_AddNewItem"
+        Me.btn_Scheduler_AddNewItem.Text = "Ajouter"
+        '
+        'btn_AddScheduledItem_Add
+        '
+        Me.btn_AddScheduledItem_Add.Name = "btn_AddScheduledItem_Add"
+        Me.btn_AddScheduledItem_Add.Text = "OK"
+        '
+        'tmr_ScheduleActive
+        '
+        Me.tmr_ScheduleActive.Interval = 1000
+        AddHandler Me.cb_VideoSource1_Quality_PresetEditor.SelectedIndexChanged, AddressOf Me.OnSourceComboChanged
+        AddHandler Me.cb_VideoSource2_Quality_PresetEditor.SelectedIndexChanged, AddressOf Me.OnSourceComboChanged
+        AddHandler Me.cb_VideoSource2_Network_EditPresets_AddressList.SelectedIndexChanged, AddressOf Me.RefreshControlEnabledState
+        AddHandler Me.btn_VideoSource1_Quality_AddPreset_Close.Click, AddressOf Me.RebuildComboSelections
+        AddHandler Me.btn_VideoSource2_Quality_AddPreset_Close.Click, AddressOf Me.RebuildComboSelections
+        AddHandler Me.btn_VideoSource1_Quality_AddPreset_Save.Click, AddressOf Me.ValidateAndAddEntry
+        AddHandler Me.btn_VideoSource2_Quality_AddPreset_Save.Click, AddressOf Me.ValidateAndAddEntry
+        AddHandler Me.ll_VideoSource1_Quality_RemovePreset.LinkClicked, AddressOf Me.RemoveSelectedEntry
+        AddHandler Me.ll_VideoSource2_Quality_RemovePreset.LinkClicked, AddressOf Me.RemoveSelectedEntry
+        AddHandler Me.btn_VideoSource1_Network_EditPresets_Device_SaveDevice.Click, AddressOf Me.SaveEntryChanges
+        AddHandler Me.btn_VideoSource2_Network_EditPresets_Device_SaveDevice.Click, AddressOf Me.SaveEntryChanges
+        AddHandler Me.ll_VideoSource1_Network_EditPresets_RemovePreset.LinkClicked, AddressOf Me.ApplyEntryToTarget
+        AddHandler Me.ll_VideoSource2_Network_EditPresets_RemovePreset.LinkClicked, AddressOf Me.ApplyEntryToTarget
+        AddHandler Me.cb_VideoSource1_Network_AddressList.SelectedIndexChanged, AddressOf Me.ApplySelectionChange
+        AddHandler Me.cb_VideoSource2_Network_AddressList.SelectedIndexChanged, AddressOf Me.ApplySelectionChange
+        AddHandler Me.btn_AddScheduledItem_Add.Click, AddressOf Me.OnStartClick
+        AddHandler Me.btn_Scheduler_AddNewItem.Click, AddressOf Me.OnApplyClick
+        AddHandler Me.btnScheduleToggle.Click, AddressOf Me.OnScheduleToggle
+        AddHandler Me.monScheduleGrid.CellMouseClick, AddressOf Me.OnGridCellClick2
+        AddHandler Me.monScheduleGrid.Resize, AddressOf Me.UpdateColumnWidth
+        AddHandler Me.monMainCalendar.DateSelected, AddressOf Me.OnDateRangeSelected
+        AddHandler Me.monMainCalendar.DateChanged, AddressOf Me.OnDateChanged
+        AddHandler Me.cboPlanHour.SelectedIndexChanged, AddressOf Me.OnCalendarScrolled
+        AddHandler Me.cboPlanMinute.SelectedIndexChanged, AddressOf Me.OnCalendarScrolled
+        AddHandler Me.tmr_ScheduleActive.Tick, AddressOf Me.OnScheduleTimerTick
+        ' -- end entries --
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

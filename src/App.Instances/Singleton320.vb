@@ -1,0 +1,7 @@
+Namespace Global.App.Instances
+    Friend NotInheritable Class Singleton320
+        Public Shared Function GetSelection(ByVal cbX As ComboBox) As String
+            Return cbX.Text
+        End Function
+    End Class
+End Namespace
