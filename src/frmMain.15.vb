@@ -463,8 +463,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function ValidatePlanInput() As String
         ValidatePlanInput = ""
-        If txtPlanName.Text.Trim() = "" Then ValidatePlanInput = "Nom ? "
-        If Not IsNumeric(txtPlanDiffHour.Text) OrElse Val(txtPlanDiffHour.Text) <= 0 Then ValidatePlanInput &= "Durée ?"
+        If txtPlanName.Text.Trim() = "" Then ValidatePlanInput = "Nom manquant. "
+        If Not IsNumeric(txtPlanDiffHour.Text) OrElse Val(txtPlanDiffHour.Text) <= 0 Then ValidatePlanInput &= "Durée invalide (heures)."
     End Function
 
     Private Sub RefreshScheduleLayout()
