@@ -80,7 +80,7 @@ Public Class VideoPreviewWindow
 
     Public Sub ShowPausedImage_NLR()
         ' Image.FromFile keeps the file locked while the image is in use.
-        pnlAddControlsToHere.BackgroundImage = Bitmap.FromFile(ReplParam(cPathPlayerAssets, cFileClipboardPaused, "", "", "", "", ""))
+        pnlAddControlsToHere.BackgroundImage = Bitmap.FromFile(funcPathCombine(cPathPlayerAssets, cFileClipboardPaused, "", "", "", "", ""))
         pnlAddControlsToHere.BackgroundImageLayout = ImageLayout.Zoom
     End Sub
 
