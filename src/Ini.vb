@@ -60,7 +60,7 @@ Public Class Ini
                 FileClose(1)
             End If
         Catch ex As Exception
-            Call WS_ErrorHandler(ex, "")
+            Call subLogErr(ex, "")
 
 
         End Try

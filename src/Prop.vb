@@ -23,8 +23,8 @@ Public Class Prop
             ' The path is resolved and logged only on first use. Later reads return the cached
             ' string.
             If strOBSExecutablePath = "" Then
-                strOBSExecutablePath = DirectoryStuff.MyPath("Encoder v4\OBS Studio\bin\64bit\obs64.exe")
-                IO.Add("OBSExecutablePath" & strOBSExecutablePath)
+                strOBSExecutablePath = funcCombinePath(Application.StartupPath, "Encoder v4\OBS Studio\bin\64bit\obs64.exe")
+                subLog("OBSExecutablePath" & strOBSExecutablePath)
             End If
 
             Return strOBSExecutablePath
@@ -33,7 +33,7 @@ Public Class Prop
     Public Shared ReadOnly Property FFMPEGFnP As String
         Get
             If strFFMPEGFnP = "" Then
-                strFFMPEGFnP = DirectoryStuff.MyPath("Encoder v4\ffmpeg\bin\64bit\ffmpeg.exe")
+                strFFMPEGFnP = funcCombinePath(Application.StartupPath, "Encoder v4\ffmpeg\bin\64bit\ffmpeg.exe")
             End If
 
             Return strFFMPEGFnP
@@ -42,7 +42,7 @@ Public Class Prop
     Public Shared ReadOnly Property MOOVFnP As String
         Get
             If strMOOVFnP = "" Then
-                strMOOVFnP = DirectoryStuff.MyPath("Encoder v4\ffmpeg\qt-faststart.exe")
+                strMOOVFnP = funcCombinePath(Application.StartupPath, "Encoder v4\ffmpeg\qt-faststart.exe")
             End If
 
             Return strMOOVFnP
@@ -92,7 +92,7 @@ Public Class Prop
                 End If
 
                 strBaseMP4Path = strBaseMP4Path
-                IO.Add("BaseMP4Path" & strBaseMP4Path)
+                subLog("BaseMP4Path" & strBaseMP4Path)
 
             End If
 
@@ -117,7 +117,7 @@ Public Class Prop
             ' 0 means not yet decided. After the first read the site name is not checked again, so
             ' the answer lasts for the life of the process.
             If TriStatebROB = 0 Then
-                Dim strMeClassName As String = Access.GetMethod(Of String)
+                Dim strMeClassName As String = SAASSiteName
 
                 ' The site name must match one of these exactly to turn on restricted-owner mode.
                 ' Any other name sets -1.
@@ -144,7 +144,7 @@ Public Class Prop
             ' The result is cached the same way as IsRestrictedOwner. Only the two names below
             ' turn this option on.
             If TriStatebTIM = 0 Then
-                Dim strMeClassName As String = Access.GetMethod(Of String)
+                Dim strMeClassName As String = SAASSiteName
                 If strMeClassName = "Oak Valley School" Then
                     TriStatebTIM = 1
                 ElseIf strMeClassName = "Pine Hill University" Then
@@ -172,7 +172,7 @@ Public Class Prop
             ' returned is the "Originals" subfolder, which may not exist if creation failed.
             If ResourcesPath_Internal = "" Then
 
-                ResourcesPath_Internal = DirectoryStuff.MyPath(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "SynoNor", "Resources")
+                ResourcesPath_Internal = funcCombinePath(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "SynoNor", "Resources")
 
                 If Not Directory.Exists(ResourcesPath_Internal) Then
                     Try
@@ -182,7 +182,7 @@ Public Class Prop
 
                 End If
 
-                ResourcesPath_Internal = DirectoryStuff.MyPath(ResourcesPath_Internal, "Originals")
+                ResourcesPath_Internal = funcCombinePath(ResourcesPath_Internal, "Originals")
 
                 If Not Directory.Exists(ResourcesPath_Internal) Then
                     Try
@@ -192,7 +192,7 @@ Public Class Prop
 
                 End If
 
-                IO.Add("ResourcesPath" & ResourcesPath_Internal)
+                subLog("ResourcesPath" & ResourcesPath_Internal)
             End If
 
 
@@ -208,9 +208,9 @@ Public Class Prop
 
                 ' This is the per-user roaming folder. It is not created here, so it may not exist
                 ' yet.
-                OBSSettingsPath_Internal = DirectoryStuff.MyPath(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obs-Studio")
+                OBSSettingsPath_Internal = funcCombinePath(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Obs-Studio")
 
-                IO.Add("OBSSettingsPath" & OBSSettingsPath_Internal)
+                subLog("OBSSettingsPath" & OBSSettingsPath_Internal)
             End If
 
             Return OBSSettingsPath_Internal
@@ -232,7 +232,7 @@ Public Class Prop
             ' If the lookup returns an empty string, the addresses are queried again on every
             ' read.
             If IPList_Internal = "" Then
-                IPList_Internal = Networking.ListIPAddresses
+                IPList_Internal = funcGetIPList()
             End If
 
             Return IPList_Internal

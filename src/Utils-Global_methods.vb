@@ -559,11 +559,11 @@ Partial Public Class Utils
             strExtension = Path.GetExtension(strFullFNP)
             strFilename = Path.GetFileNameWithoutExtension(strFullFNP)
             strFolder = Path.GetDirectoryName(strFullFNP)
-            funcGetUniqueFilename = funcCombinePaths(strFolder, strFilename & strExtension, "", "", "", "", "")
+            funcGetUniqueFilename = funcCombinePath(strFolder, strFilename & strExtension, "", "", "", "", "")
             ' Tries "name (1).ext", "name (2).ext" and so on. Only files are checked, not folders.
             While File.Exists(funcGetUniqueFilename)
                 intCount += 1
-                funcGetUniqueFilename = funcCombinePaths(strFolder, strFilename & " (" & CStr(intCount) & ")" & strExtension, "", "", "", "", "")
+                funcGetUniqueFilename = funcCombinePath(strFolder, strFilename & " (" & CStr(intCount) & ")" & strExtension, "", "", "", "", "")
             End While
         Catch ex As Exception
         End Try

@@ -120,11 +120,11 @@ Partial Public Class Utils
         Const intExitCode As Integer = 0
 
         Try
-            subAppendDebugInfo2("subTerminateAllProcessesWithName()")
+            subLog("subTerminateAllProcessesWithName()")
 
             ' GetProcessesByName matches names without the extension, so ".exe" must be stripped
             ' first.
-            strProcessName = funcRemoveDotEXEFromProgramName(strProcessName)
+            strProcessName = funcTrimEnd(strProcessName, ".exe")
 
             Dim myProcessArray() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessesByName(strProcessName)
 
@@ -224,7 +224,7 @@ Partial Public Class Utils
         If funcAlpha <> "" Then
             ' Trimming runs before the space replacement, so outer spaces are dropped instead of
             ' becoming underscores.
-            If boolTrim Then funcAlpha = funcTrim(funcAlpha)
+            If boolTrim Then funcAlpha = Trim(funcAlpha)
             If boolReplaceSpacesWithUnderscores Then
                 funcAlpha = funcReplaceString(funcAlpha, " ", "_")
             End If
@@ -245,7 +245,7 @@ Partial Public Class Utils
 
                     ' Case is ignored and surrounding blanks are trimmed on both sides. Any
                     ' exception gives False.
-                    If funcTrim(LCase(adapter.Name)) = funcTrim(LCase(strMacAddress)) Then Return True
+                    If Trim(LCase(adapter.Name)) = Trim(LCase(strMacAddress)) Then Return True
 
                 End If
             Next
@@ -278,7 +278,7 @@ Partial Public Class Utils
 
         Try
 
-            funcAppendDebugInfo(strDLL_or_AX_FnP)
+            subLog(strDLL_or_AX_FnP)
 
             ' The path is wrapped in quotes on the command line, so a path that itself contains a
             ' quote is refused rather than split.
@@ -289,7 +289,7 @@ Partial Public Class Utils
             Dim lngRtn As Integer = Shell("Regsvr32 /s """ & strDLL_or_AX_FnP & """", AppWinStyle.Hide, True)
 
             'store debug info
-            funcAppendDebugInfo("Regsvr32 /s """ & strDLL_or_AX_FnP & """")
+            subLog("Regsvr32 /s """ & strDLL_or_AX_FnP & """")
 
         Catch ex As Exception
         End Try
@@ -352,7 +352,7 @@ Partial Public Class Utils
             bmpReturn = New Bitmap(intWidth, intHeight)
 
             Using cnv As Graphics = Graphics.FromImage(bmpReturn)
-                cnv.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQuality
+                cnv.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
                 cnv.PixelOffsetMode = System.Drawing.Drawing2D.PixelOffsetMode.HighQuality
                 cnv.CompositingQuality = System.Drawing.Drawing2D.CompositingQuality.HighQuality
 
@@ -377,7 +377,7 @@ Partial Public Class Utils
             End If
 
             Using cnv As Graphics = Graphics.FromImage(bmpReturn)
-                cnv.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQuality
+                cnv.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
                 cnv.PixelOffsetMode = System.Drawing.Drawing2D.PixelOffsetMode.HighQuality
 
                 Dim myRectangle As Rectangle
@@ -475,7 +475,7 @@ Partial Public Class Utils
         'Copy the image to a new bitmap of the new size:
         Dim bmpReturn As Bitmap = New Bitmap(intWidth, intHeight)
         Using cnv As Graphics = Graphics.FromImage(bmpReturn)
-            cnv.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQuality
+            cnv.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
             cnv.PixelOffsetMode = System.Drawing.Drawing2D.PixelOffsetMode.HighQuality
 
             Dim myRectangle As New Rectangle
@@ -505,7 +505,7 @@ Partial Public Class Utils
             bmpX.UnlockBits(bmpDAT)
             Return bytes
         Catch ex As Exception
-            funcAppendDebugInfo(funcGetErrString(ex))
+            subLogErr(ex)
             Return funcBitmapToByteArray(bmpX)
         End Try
     End Function
@@ -525,7 +525,7 @@ Partial Public Class Utils
             Return ms
 
         Catch ex As Exception
-            funcAppendDebugInfo(funcGetErrString(ex))
+            subLogErr(ex)
             Return Nothing
         End Try
     End Function
@@ -535,7 +535,7 @@ Partial Public Class Utils
         Try
             ' Inserts strAppend before the file name, e.g. "C:\a\b.txt" with "x_" becomes
             ' "C:\a\x_b.txt".
-            funcAppendToFileName = funcReplaceString(strFnP, funcGetFileNameFromFileNameAndPath(strFnP), "") & strAppend & funcGetFileNameFromFileNameAndPath(strFnP)
+            funcAppendToFileName = funcReplaceString(strFnP, Path.GetFileName(strFnP), "") & strAppend & Path.GetFileName(strFnP)
 
         Catch ex As Exception
         End Try
@@ -625,7 +625,7 @@ Partial Public Class Utils
             subReleaseObject(myRegKey)
 
         Catch ex As Exception
-            strErr = funcGetErrString(ex)
+            strErr = funcFormatException(ex.ToString)
         End Try
     End Function
 
@@ -728,7 +728,7 @@ Partial Public Class Utils
     Public Shared Function funcGetChecksum(strFnP As String) As String
         'Returns the checksum + filelen of the specified file
 
-        If Not mFileExists(strFnP) Then Return ""
+        If Not funcFileExists(strFnP) Then Return ""
         Dim myBytes() As Byte
         ReDim myBytes(0)
 
@@ -767,7 +767,7 @@ Partial Public Class Utils
         'e.g. to log that PWG has been loaded
 
         Try
-            Dim ourThreadStart As New ParameterizedThreadStart(AddressOf subDoSynchronousURLRequest2)
+            Dim ourThreadStart As New ParameterizedThreadStart(Sub(objURL) funcDownloadHTMLSource(CStr(objURL)))
             Dim runThread As New Thread(ourThreadStart)
             ' A background thread does not keep the process alive, so a request still running at
             ' exit is dropped. The caller returns at once and never sees the outcome.

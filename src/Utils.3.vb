@@ -23,7 +23,7 @@ Partial Public Class Utils
 
 			' Addresses containing "monitor.txt" are never logged.
 			If Not strURL.Contains("monitor.txt") Then
-				fLogger.subAppendToLogFile(strURL)
+				subLog(strURL)
 			End If
 
 			' This assignment replaces the process-wide protocol setting, so every later request
@@ -35,10 +35,10 @@ Partial Public Class Utils
 			' address fails the cast, and the Catch turns that into an empty result.
 			WebReq = System.Net.WebRequest.Create(strURL)
 
-			fHTTPHandler.subSetHTTPWebRequestProperties(WebReq, intTimeoutMS)
-			subAddHTTPHeadersToHTTPWebRequestObject(WebReq, intTimeoutMS)
-			subConfigureHTTPWebRequestForProxy(WebReq, True)
-			subAddUserAgentHeaderToHTTPWebRequestObject(WebReq, "PlssonlineHTTPHandler")
+			WebReq.Timeout = intTimeoutMS
+			WebReq.ReadWriteTimeout = intTimeoutMS
+			WebReq.Proxy = WebRequest.DefaultWebProxy
+			WebReq.UserAgent = "PlssonlineHTTPHandler"
 
 			Dim ms As System.IO.MemoryStream = New System.IO.MemoryStream()
 			Using WebResp As System.Net.HttpWebResponse = WebReq.GetResponse()
@@ -235,7 +235,7 @@ Partial Public Class Utils
                 ' The UI is refreshed at most once every 3 seconds however many chunks are copied.
                 If elapsed.TotalSeconds > 3 Then
                     dtmUIUpdateProgress = Date.Now
-                    subForceATextBoxUpdate()
+                    Application.DoEvents()
                 End If
 
             Loop While bytesRead > 0 AndAlso Not globBoolCancelCopy
@@ -248,7 +248,7 @@ Partial Public Class Utils
 			If globBoolCancelCopy Then
 				' We first close destinationStream
 				' and only then we delete the file that was only partially copied.
-				subWaitMilliSeconds(1000)
+				subWait(1000)
                 Try
                     File.Delete(strDestinationFnP)
                 Catch ex As Exception
@@ -352,9 +352,9 @@ Partial Public Class Utils
 
 		Try
 
-			subKillProcess("SystemInfo.exe")
+			subTerminateAllProcessesWithName("SystemInfo.exe")
 
-			subWaitMilliSeconds(2000)
+			subWait(2000)
 
 		Catch ex As Exception
 		End Try
@@ -657,7 +657,7 @@ lblReturnASCII:
 
         Catch ex As Exception
             ' Errors are logged and "" is returned, the same as for an empty file.
-            subAddLogLineInCapitals(ex, "")
+            subLogErr(ex, "")
         End Try
 
         Return strResult

@@ -195,7 +195,7 @@ Partial Public Class Utils
         Try
             funcToBase64String = Convert.ToBase64String(Encoding.Unicode.GetBytes(strInput))
         Catch ex As Exception
-            If Debugger.IsAttached Then Form_LogDebug.subLogDebug(String.Concat("funcToBase64String(""", strInput, ") Error: ", ex.ToString))
+            If Debugger.IsAttached Then subLog(String.Concat("funcToBase64String(""", strInput, ") Error: ", ex.ToString))
         End Try
     End Function
 
@@ -204,7 +204,7 @@ Partial Public Class Utils
         Try
             funcFromBase64String = Encoding.Unicode.GetString(Convert.FromBase64String(strInput))
         Catch ex As Exception
-            If Debugger.IsAttached Then Form_LogDebug.subLogDebug(String.Concat("funcToBase64String(""", strInput, ") Error: ", ex.ToString))
+            If Debugger.IsAttached Then subLog(String.Concat("funcToBase64String(""", strInput, ") Error: ", ex.ToString))
         End Try
     End Function
 
@@ -221,7 +221,7 @@ Partial Public Class Utils
         Try
             funcStreamToString = Encoding.UTF8.GetString(msX.ToArray)
         Catch ex As Exception
-            If Debugger.IsAttached Then Form_LogDebug.subLogDebug("funcStreamToString(<stream>) Error: " & ex.ToString)
+            If Debugger.IsAttached Then subLog("funcStreamToString(<stream>) Error: " & ex.ToString)
         End Try
     End Function
 
@@ -279,7 +279,7 @@ Partial Public Class Utils
 
         Catch ex As Exception
             If Debugger.IsAttached Then
-                Form_LogDebug.subLogDebug(String.Concat("funcEncrypt2(""", strX, """, ", CStr(intKey), ") Error: ", ex.ToString))
+                subLog(String.Concat("funcEncrypt2(""", strX, """, ", CStr(intKey), ") Error: ", ex.ToString))
                 Stop
             End If
         End Try
@@ -347,7 +347,7 @@ Partial Public Class Utils
             End Try
         Catch ex As Exception
             If Debugger.IsAttached Then
-                Form_LogDebug.subLogDebug(String.Concat("funcDecrypt2(""", strEncrypted, """, ", CStr(intKey), ") Error: ", ex.ToString))
+                subLog(String.Concat("funcDecrypt2(""", strEncrypted, """, ", CStr(intKey), ") Error: ", ex.ToString))
                 Stop
             End If
         End Try
@@ -397,7 +397,7 @@ Partial Public Class Utils
         funcFormatException = strEx0
         Try
             strEx = funcVBReplace(strEx, "[OutOfMemoryException]:", Chr(34))
-            strEx = funcLTrimAndRTrim(funcStringReplace(strEx, vbCrLf, Chr(34)))
+            strEx = Trim(funcStringReplace(strEx, vbCrLf, Chr(34)))
             Dim lenv As Integer = funcInStr(strEx, "at System.Threading.Monitor.")
             If lenv = -1 Then
                 Return strEx0
@@ -411,7 +411,7 @@ Partial Public Class Utils
                 If intCICP = 1 Then
                     strToExamine = Environment.StackTrace
                 End If
-                Dim arrayList As ArrayList = funcCut2ArrayList(strToExamine, vbCrLf)
+                Dim arrayList As ArrayList = New ArrayList(funcSplit(strToExamine, vbCrLf))
                 Dim intStart As Integer = 0
                 If intCICP = 1 Then
                     intStart = 3
@@ -500,7 +500,7 @@ Partial Public Class Utils
 
     Public Shared Sub subLogErr(ByVal ex As Exception, Optional ByVal strLogInfo As String = "")
         Try
-            If UCase(Form_Debug.Text) = ITS_GetLangText("str_uiTitle") Then
+            If UCase(My.Application.Info.Title) = ITS_GetLangText("str_uiTitle") Then
                 If UCase(ex.Message).Contains(ITS_GetLangText("str_genOutOfMemory2")) Then Exit Sub
             End If
         Catch ex11 As Exception
@@ -508,11 +508,11 @@ Partial Public Class Utils
         Dim strEx As String = ""
         Try
             strEx = funcFormatException(ex.ToString)
-            subLogRichTextBox(strEx & If(strLogInfo <> "", ITS_GetLangText("str_logInfo_prefix") & strLogInfo, ""))
+            subLog(strEx & If(strLogInfo <> "", ITS_GetLangText("str_logInfo_prefix") & strLogInfo, ""))
             If Debugger.IsAttached Then
                 If Not funcGetVariableValueBetweenBrackets(strEx).Contains(ITS_GetLangText("str_MNË")) Then
                     If Not funcGetVariableValueBetweenBrackets(strEx).Contains(ITS_GetLangText("str_PIC_C")) Then
-                        If UCase(Form_Debug.Text) <> ITS_GetLangText("str_uiTitle") OrElse
+                        If UCase(My.Application.Info.Title) <> ITS_GetLangText("str_uiTitle") OrElse
                                 Not funcGetVariableValueBetweenBrackets(strEx).Contains(LCase("MCAEvneren")) Then
                             Stop
                         End If

@@ -27,7 +27,7 @@ Partial Public Class Utils
             strXML = strXML.Replace("<resize_ov></resize_ov>", Chr(10) & "<resize_ov/>")
             strXML = strXML.Replace("<index_ov></index_ov>", Chr(10) & "<index_ov/>")
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
         Return strXML
     End Function
@@ -49,7 +49,7 @@ Partial Public Class Utils
             strXML = strXML.Replace(Chr(10) & "<resize_ov/>", "<resize_ov></resize_ov>")
             strXML = strXML.Replace(Chr(10) & "<index_ov/>", "<index_ov></index_ov>")
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
         Return strXML
     End Function
@@ -84,7 +84,7 @@ Partial Public Class Utils
             strIP = Split(strEK, "|")(1)
         Catch ex As Exception
             intValidateEKReturn = -30
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
         Return intValidateEKReturn
     End Function
@@ -103,7 +103,7 @@ Partial Public Class Utils
                 End If
             End If
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
         Return strX
     End Function
@@ -128,7 +128,7 @@ Partial Public Class Utils
                 strX = strReturnValueIfNull
             End If
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
         Return strX
     End Function
@@ -148,7 +148,7 @@ Partial Public Class Utils
                 End If
             End If
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
         Return objX
     End Function
@@ -166,7 +166,7 @@ Partial Public Class Utils
                 End If
             End If
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
         Return objX
     End Function
@@ -189,7 +189,7 @@ Partial Public Class Utils
                 End If
             End If
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
     End Sub
     ''' <summary>
@@ -205,7 +205,7 @@ Partial Public Class Utils
                 End If
             Next
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
     End Sub
 
@@ -228,7 +228,7 @@ Partial Public Class Utils
                 End If
             Next
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
     End Sub
 
@@ -253,7 +253,7 @@ Partial Public Class Utils
                 End If
             Next
         Catch ex As Exception
-            Utils.subLog(ex, "")
+            Utils.subLogErr(ex, "")
         End Try
     End Sub
 
@@ -269,7 +269,7 @@ Partial Public Class Utils
             End If
             longFileLenght = FileLen(strFnP)
             If (longFileLenght <= 0) Then
-                strReturnValue = "00000000" & Utils.funcAddLeadingZerosToIntegerAndReturnString(longFileLenght)
+                strReturnValue = "00000000" & longFileLenght.ToString("0000000000")
                 Exit Try
             End If
 
@@ -324,17 +324,17 @@ Partial Public Class Utils
 
                         longStep = longStep + srFSByte(0)
                         If (longStep > 1000) Then
-                            strReturnValue = strReturnValue & Utils.funcGetHexFromInt(longStep)
+                            strReturnValue = strReturnValue & Hex(longStep)
                             longStep = 0
                         End If
                         ReDim srFSByte(0)
                     Next
-                    strReturnValue = strReturnValue & Utils.funcGetHexFromInt(longStep)
+                    strReturnValue = strReturnValue & Hex(longStep)
                 Next
             End Using
         Catch ex As Exception
             boolSucceded = False
-            Utils.subLog(New Exception("Error: Function funcRobCRC() - Error Occured While Running a Task - " & vbCrLf & "File Name: " & strFnP _
+            Utils.subLogErr(New Exception("Error: Function funcRobCRC() - Error Occured While Running a Task - " & vbCrLf & "File Name: " & strFnP _
                                        & vbCrLf & ex.ToString), "")
             If Debugger.IsAttached Then
                 Debugger.Break()
@@ -342,14 +342,14 @@ Partial Public Class Utils
         End Try
         If (boolSucceded = False) Then
             If Len(strReturnValue) < 8 OrElse Len(strReturnValue) > 10 Then
-                Utils.subLog(New Exception("Error: funcRobCRC(): Length of CRC is wrong! " & Len(strReturnValue) _
+                Utils.subLogErr(New Exception("Error: funcRobCRC(): Length of CRC is wrong! " & Len(strReturnValue) _
                                            & ": While calculating CRC Hex Code of [  " & strReturnValue & " ] from [ " & strFnP), "")
                 If Debugger.IsAttached Then
                     Debugger.Break()
                 End If
             End If
         End If
-        Return (strReturnValue & Utils.funcAddLeadingZerosToIntegerAndReturnString(longFileLenght))
+        Return (strReturnValue & longFileLenght.ToString("0000000000"))
     End Function
 
     Public Shared Function funcGetDataFileFnPFromMP4FnP(ByVal strMP4FNP) As String
@@ -362,7 +362,7 @@ Partial Public Class Utils
         Return Utils.funcCombinePath(strPath, strFileCutTuple3V2Name, "", "", "", "", "")
     End Function
     Public Shared Function funcGetDualFnPFromSingle(ByVal strMP4FNP1 As Object) As String
-        Return If(Utils.funcContains(Utils.funcToString(strMP4FNP1), "_HD"),
+        Return If(Utils.funcToString(strMP4FNP1).Contains("_HD"),
                Utils.funcChangeFileExtension(Utils.funcToString(strMP4FNP1), "_HD", False) & "_HR.mp4",
                Utils.funcChangeFileExtension(Utils.funcToString(strMP4FNP1), ".mp4", False) & "_HD.mp4")
     End Function
@@ -486,7 +486,7 @@ Partial Public Class Utils
 
             If (strDecriptThis.Substring(0, 1) = "=") Then
                 boolUnicodeIsSelected = True
-                strDecriptThis = Utils.funcStringAND(strDecriptThis, "=", True)
+                strDecriptThis = Utils.funcTrimStart(strDecriptThis, "=", True)
                 If (Trim(strDecriptThis) = "") Then
                     Return ""
                 End If

@@ -81,7 +81,7 @@ Partial Public Class Utils
 
             Return True
         Catch fx As Exception
-            errHandler(fx, "")
+            subLogErr(fx, "")
             Return False
         End Try
     End Function
@@ -120,7 +120,7 @@ Partial Public Class Utils
                 If CStr(CType(cbX.Items(ii), ComboboxItem).Tag2) = strValue Then Return ii
             Next
         Catch fx As Exception
-            errHandler(fx, "")
+            subLogErr(fx, "")
         End Try
     End Function
 

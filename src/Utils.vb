@@ -65,7 +65,7 @@ Partial Public Class Utils
 
 
             ' Any exception from the write lands in the outer Catch and yields False.
-            funcSaveStringToFile(Utils.funcGetProgramPath(), strFullPath, " ", False)
+            My.Computer.FileSystem.WriteAllText(strFullPath, " ", False)
 
             ' A failed delete is swallowed and does not change the True result.
             Try
@@ -136,7 +136,7 @@ Partial Public Class Utils
                 Return False
 
             Catch ex As Exception
-                Utils.subSleep(4)
+                Utils.subWait(4)
             End Try
         Loop Until Now.Subtract(dtStart).TotalSeconds >= intSecsToKeepTrying
 
@@ -405,13 +405,13 @@ Partial Public Class Utils
     ''' <returns>True or False</returns>
     ''' <remarks>Only the text "true" (any case) is interpreted as TRUE, all else = FALSE</remarks>
     Public Shared Function funcDBValueToBoolean(ByVal objX As Object, Optional ByVal boolReturnTrueIfNULL As Boolean = False) As Boolean
-        Dim strValue As String = CStr(NZ(objX, "", enumcnv.en_cnv_NULL_OR_EMPTY))
+        Dim strValue As String = CStr(nvl(objX, ""))
 
         ' The True-if-null option also applies when the value converts to an empty string.
         If boolReturnTrueIfNULL And strValue = "" Then
             Return True
         Else
-            Return CBool(IIf(LCase(CStr(NZ(objX, "", enumcnv.en_cnv_NULL_OR_EMPTY))) = "true", True, False))
+            Return CBool(IIf(LCase(CStr(nvl(objX, ""))) = "true", True, False))
         End If
     End Function
 
@@ -495,7 +495,7 @@ Partial Public Class Utils
         funcDecimals = CStr(CLng(dblValue * 10 ^ intDecimalPlaces) / 10 ^ intDecimalPlaces)
     End Function
 
-    Private Function GenerateRandomString(Optional ByVal boolLongString As Boolean = False) As String
+    Public Shared Function funcRandomString(Optional ByVal boolLongString As Boolean = False) As String
         Dim strResult As String = ""
         Dim rndX As New Random(New Random().Next(0, Integer.MaxValue))
         Dim strWords As String = "lorem ipsum dolor sit amet consectetur adipiscing elit sed do eiusmod tempor incididunt ut labore et dolore magna aliqua"
