@@ -33,4 +33,12 @@ Public Structure AppAddPermission
     ''' Indicates if the app is the default one offered to publish media of this policy
     ''' </summary>
     Public IsDefault As Boolean
+    ''' <summary>
+    ''' The values of Restriction under the names the publishing code uses.
+    ''' </summary>
+    Public Enum Active
+        No_Additions_Allowed = PublishingPolicyAddPermission.PrivateOnly
+        FacebookReRecording_Only = PublishingPolicyAddPermission.PublicOnly
+        AllAdditions_Allowed_and_ACs = PublishingPolicyAddPermission.PrivateAndPublic
+    End Enum
 End Structure

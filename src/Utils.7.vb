@@ -131,4 +131,27 @@ Partial Public Class Utils
             Return ""
         End Try
     End Function
+
+    ' Names the frmMain parts call these helpers by.
+    Public Shared Sub subLogError(ByVal ex As Exception, ByVal strLogInfo As String)
+        subLogErr(ex, strLogInfo)
+    End Sub
+    Public Shared Sub prExceptionHandler(ByVal ex As Exception, ByVal strLogInfo As String)
+        subLogErr(ex, strLogInfo)
+    End Sub
+    Public Shared Sub LogException(ByVal ex As Exception, ByVal strLogInfo As String)
+        subLogErr(ex, strLogInfo)
+    End Sub
+    Public Shared Sub subDebugLog(ByVal strX As String)
+        subLog(strX)
+    End Sub
+    Public Shared Function prCombinePath(ByVal strBase As String, ByVal strNext As String, ByVal str1 As String, ByVal str2 As String, ByVal str3 As String, ByVal str4 As String, ByVal str5 As String) As String
+        Return funcCombinePath(strBase, strNext, str1, str2, str3, str4, str5)
+    End Function
+    Public Shared Function fnCombinePath(ByVal strBase As String, ByVal strNext As String, ByVal str1 As String, ByVal str2 As String, ByVal str3 As String, ByVal str4 As String, ByVal str5 As String) As String
+        Return funcCombinePath(strBase, strNext, str1, str2, str3, str4, str5)
+    End Function
+    Public Shared Sub SelectComboItemByValue(ByVal cbX As ComboBox, ByVal strItemValue As String)
+        subSelectComboboxItemByValue(cbX, strItemValue)
+    End Sub
 End Class

@@ -153,7 +153,7 @@ Public Class VideoPreviewWindow
         End If
     End Sub 'subSetResizerDefaultPositionAndSize
 
-    Public ReadOnly Property WindowHandle() As Integer
+    Public ReadOnly Property PreviewHandle() As Integer
         Get
             ' Reading Handle creates the inner panel's window handle if it does not exist yet.
             Return pnlAddControlsToHere.Handle.ToInt32
