@@ -15,16 +15,22 @@ Public Class ComboboxItem
         Tag2 = objTag2
     End Sub
 
-    Public ReadOnly Property Description As Object
+    Public Property Description As Object
         Get
             Return Tag
         End Get
+        Set(value As Object)
+            Tag = value
+        End Set
     End Property
 
-    Public ReadOnly Property Id As Object
+    Public Property Id As Object
         Get
             Return Tag2
         End Get
+        Set(value As Object)
+            Tag2 = value
+        End Set
     End Property
 
     Public ReadOnly Property HexColor As Object
