@@ -80,7 +80,7 @@ Public Class VideoPreviewWindow
 
     Public Sub ShowPausedImage_NLR()
         ' Image.FromFile keeps the file locked while the image is in use.
-        pnlAddControlsToHere.BackgroundImage = Bitmap.FromFile(ReplParam(cPathPlayerAssets, cFileClipboardPaused, "", "", "", "", ""))
+        pnlAddControlsToHere.BackgroundImage = Bitmap.FromFile(funcPathCombine(cPathPlayerAssets, cFileClipboardPaused, "", "", "", "", ""))
         pnlAddControlsToHere.BackgroundImageLayout = ImageLayout.Zoom
     End Sub
 
@@ -153,7 +153,7 @@ Public Class VideoPreviewWindow
         End If
     End Sub 'subSetResizerDefaultPositionAndSize
 
-    Public ReadOnly Property WindowHandle() As Integer
+    Public ReadOnly Property PreviewHandle() As Integer
         Get
             ' Reading Handle creates the inner panel's window handle if it does not exist yet.
             Return pnlAddControlsToHere.Handle.ToInt32
