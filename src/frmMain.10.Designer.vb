@@ -3,12 +3,12 @@ Partial Class frmMain
 
     Friend WithEvents ll_Auth_Exit As System.Windows.Forms.LinkLabel
     Friend WithEvents AudioSyncAdjustmentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents txt_AudioSyncOffset As System.Windows.Forms.TextBox
-    Friend WithEvents chk_Auth_UseAutoAuth As System.Windows.Forms.CheckBox
+    Friend WithEvents tbAudioSyncAdjustment As System.Windows.Forms.TextBox
+    Friend WithEvents chkAutoLogin As System.Windows.Forms.CheckBox
     Friend WithEvents cb_VideoSource1_Preset_ConstantBitrate As System.Windows.Forms.CheckBox
     Friend WithEvents cb_VideoSource2_Preset_ConstantBitrate As System.Windows.Forms.CheckBox
     Friend WithEvents pb_Auth_Home As System.Windows.Forms.PictureBox
-    Friend WithEvents pb_Auth_Loading As System.Windows.Forms.PictureBox
+    Friend WithEvents picLoading As System.Windows.Forms.PictureBox
     Friend WithEvents tp_AudioSync As System.Windows.Forms.TabPage
     Friend WithEvents pnl_TPAudioSync As System.Windows.Forms.Panel
     Friend WithEvents Label23 As System.Windows.Forms.Label
@@ -45,7 +45,7 @@ Partial Class frmMain
     Friend WithEvents lbl_VideoSource1_DynamicStreaming As Label
     Friend WithEvents lbl_AudioSource_DynamicStreaming As Label
     Friend WithEvents lbl_VideoSource2_DynamicStreaming As Label
-    Friend WithEvents wv_Auth As Microsoft.Web.WebView2.WinForms.WebView2
+    Friend WithEvents WebView21 As Microsoft.Web.WebView2.WinForms.WebView2
     Private WithEvents globPExtract As System.Diagnostics.Process
     Private WithEvents frmInitialising As ModalForm
     Private WithEvents frmServerSettings As ModalForm

@@ -82,7 +82,7 @@ Partial Public Class frmMain
 
 				End If
 
-				Dim itmImage As Image = GetImageFromFile(strFileName)
+				Dim itmImage As Image = funcBitmapFromFile(strFileName)
 				CreateSlidesWithURL(strFileName, NewSlideInfo(GetNewSlideID(), StringResolver.GetString(57290), "", "", "", "", ""), IntConstants.GetInt(43320) <> 0)
 				StopPreview(IntConstants.GetInt(43324))
 
@@ -108,15 +108,15 @@ Partial Public Class frmMain
 	''' </summary>
 	Private Sub GetPublishUrls(intSender As Integer, ByRef strRTMPServerHostname As String, ByRef strRTMPLiveBroadcastURL As String)
 		'Find out the RTMP Url
-		If Not chkUseInternalServer.Checked AndAlso Not String.IsNullOrEmpty(strExternalRTMPHostname) Then
-			strRTMPServerHostname = strExternalRTMPHostname
-			strRTMPLiveBroadcastURL = (EncodeStreamKey(CStr(Prop.SiteID.GetHashCode() * IntConstants.GetLong(43344))) & StringResolver.GetString(6808) & globActiveRecording.BroadcastUID).Replace(StringResolver.GetString(1638), "") & If(intSender = IntConstants.GetInt(43352), StringResolver.GetString(108558), "")
+		If Not chkUseInternalServer.Checked AndAlso Not String.IsNullOrEmpty(Prop.RTMPServerHostname) Then
+			strRTMPServerHostname = Prop.RTMPServerHostname
+			strRTMPLiveBroadcastURL = (funcToBase64String(CStr(Prop.SiteID.GetHashCode() * IntConstants.GetLong(43344))) & StringResolver.GetString(6808) & globActiveRecording.BroadcastUID).Replace(StringResolver.GetString(1638), "") & If(intSender = IntConstants.GetInt(43352), StringResolver.GetString(108558), "")
 			Exit Sub
 		End If
 
 		strRTMPServerHostname = Prop.RTMPLiveBroadcastURL_Internal
 		If Not String.IsNullOrEmpty(Prop.SAASSiteName) Then strRTMPLiveBroadcastURL = Trim(Prop.SAASSiteName) & StringResolver.GetString(7722)
-		strRTMPLiveBroadcastURL = strRTMPLiveBroadcastURL & (SubstrReplace(Trim(txtReceiverAppName.Text), Trim(ActiveSession.BroadcastUID), IntConstants.GetInt(43356)) & If(intSender = IntConstants.GetInt(43360), StringResolver.GetString(108558), ""))
+		strRTMPLiveBroadcastURL = strRTMPLiveBroadcastURL & (SubstrReplace(Trim(txtReceiverAppName.Text), Trim(globActiveRecording.BroadcastUID), IntConstants.GetInt(43356)) & If(intSender = IntConstants.GetInt(43360), StringResolver.GetString(108558), ""))
 	End Sub
 
 #End Region
@@ -356,7 +356,7 @@ Partial Public Class frmMain
 				lblAudioQualityOverlay.SendToBack()
 				ShowSelectedItemInfo(cboAudioQuality, Nothing)
 				UpdateComboDetails(cboVideoQuality1, Nothing)
-				ShowSelectedItemInfo(cboVideoQuality2, Nothing)
+				UpdateComboDetails(cboVideoQuality2, Nothing)
 			Else
 				lblAudioQualityInfo.Text = StringResolver.GetString(23710)
 				lblVideoQuality1Info.Text = lblAudioQualityInfo.Text
@@ -408,7 +408,7 @@ Partial Public Class frmMain
 			End If
 			' CoreWebView2 is Nothing until WebView2 initialization completes. A call before then
 			' throws and is only logged.
-			webViewLogin.CoreWebView2.CookieManager.DeleteAllCookies()
+			WebView21.CoreWebView2.CookieManager.DeleteAllCookies()
 
 			Dim strHref As String = GetServerUrl() & StringResolver.GetString(109608)
 			If boolShowCancelButtonOnWebsite Then
@@ -418,11 +418,11 @@ Partial Public Class frmMain
 			' OrElse skips the Source check when boolAlwaysNavigate is True. Otherwise a Source
 			' that is still Nothing makes ToString throw, and navigation is skipped. An unchanged
 			' address is not reloaded.
-			If boolAlwaysNavigate OrElse CStr(SubstrReplace(webViewLogin.Source.ToString(), "", IntConstants.GetInt(43932))) <> strHref Then
+			If boolAlwaysNavigate OrElse CStr(SubstrReplace(WebView21.Source.ToString(), "", IntConstants.GetInt(43932))) <> strHref Then
 				' The flag is set before Source changes so that the NavigationStarting handler
 				' already sees it.
 				globBoolMonitoringWBState = IntConstants.GetInt(43940) <> 0
-				webViewLogin.Source = New Uri(strHref)
+				WebView21.Source = New Uri(strHref)
 			End If
 
 		Catch ex As Exception

@@ -198,7 +198,7 @@ Partial Public Class frmMain
             If UCase(strVersion).Contains("str111885") Then
                 strVersion = "str111914"
             End If
-            If Not FunctionIsProVersion() AndAlso Not UCase(strVersion).Contains("str111943") AndAlso Not UCase(strVersion).Contains("str111962") Then
+            If Not FunctionIsProVersion() AndAlso Not UCase(strVersion).Contains(UCase("str111943")) AndAlso Not UCase(strVersion).Contains(UCase("str111962")) Then
                 ShowMessageBox("str111981" & strVersion & "str112036", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
                 Me.Close()
                 Return

@@ -26,8 +26,8 @@ Partial Class frmMain
     Friend WithEvents tp_Screen2 As System.Windows.Forms.TabPage
     Friend WithEvents tp_NetworkSource2 As System.Windows.Forms.TabPage
     Friend WithEvents mi_File As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mi_FileExit As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mi_Options As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsToolStrip As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mi_IncludeChromaKeyOptions As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents btn_VideoSource1_File_Browse As SynoNor.CustomButton
     Friend WithEvents chk_VideoSource1_File_StretchToFit As System.Windows.Forms.CheckBox

@@ -5,7 +5,7 @@ Partial Class frmMain
   Friend WithEvents txt_Settings_Duration As System.Windows.Forms.TextBox
   Friend WithEvents mi_ServerSettings As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents tp_Categories As System.Windows.Forms.TabPage
-  Friend WithEvents tv_Categories As System.Windows.Forms.TreeView
+  Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
   Friend WithEvents tmr_FormLoad As System.Windows.Forms.Timer
   Friend WithEvents mi_AuthenticationSettings As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents txt_FirstRun As System.Windows.Forms.TextBox
@@ -21,17 +21,17 @@ Partial Class frmMain
   Friend WithEvents chk_Settings_LimitDuration As System.Windows.Forms.CheckBox
   Friend WithEvents pnl_PreviewContainer As System.Windows.Forms.Panel
   Friend WithEvents mi_PictureInPicture As System.Windows.Forms.ToolStripMenuItem
-  Friend WithEvents lbl_Record_TimeElapsed As System.Windows.Forms.Label
-  Friend WithEvents lbl_Record_TimeRemaining As System.Windows.Forms.Label
+  Friend WithEvents lblEncodingTimeElapsed As System.Windows.Forms.Label
+  Friend WithEvents lblTmp As System.Windows.Forms.Label
   Friend WithEvents tmr_Preview As System.Windows.Forms.Timer
   Friend WithEvents rb_VideoSource1_NoVideo As System.Windows.Forms.RadioButton
-  Friend WithEvents tmr_TestEncoding As System.Windows.Forms.Timer
+  Friend WithEvents tmrEncodeTest As System.Windows.Forms.Timer
   Friend WithEvents pnl_VURightContainer As System.Windows.Forms.Panel
-  Friend WithEvents pb_VURightRed As System.Windows.Forms.PictureBox
-  Friend WithEvents pb_VURight As System.Windows.Forms.PictureBox
+  Friend WithEvents picVURightPeak As System.Windows.Forms.PictureBox
+  Friend WithEvents picVURight As System.Windows.Forms.PictureBox
   Friend WithEvents NLI_chk_AudioSource_PreviewAudio As System.Windows.Forms.CheckBox
-  Friend WithEvents pnl_Main As System.Windows.Forms.Panel
-  Friend WithEvents pnl_PreviewPaused As System.Windows.Forms.Panel
+  Friend WithEvents pnlMain As System.Windows.Forms.Panel
+  Friend WithEvents panPreviewVideoPaused0 As System.Windows.Forms.Panel
   Friend WithEvents pnl_TPVideoSource1 As System.Windows.Forms.Panel
   Friend WithEvents pnl_TPVideoSource2 As System.Windows.Forms.Panel
   Friend WithEvents pnl_TPVideoQuality1 As System.Windows.Forms.Panel
@@ -49,7 +49,7 @@ Partial Class frmMain
   Friend WithEvents pnl_Left As System.Windows.Forms.Panel
   Friend WithEvents MainSplitContainer As System.Windows.Forms.SplitContainer
   Friend WithEvents tp_AuthSettings As System.Windows.Forms.TabPage
-  Friend WithEvents pnl_TPAuth As System.Windows.Forms.Panel
+  Friend WithEvents pnlLogin As System.Windows.Forms.Panel
   Friend WithEvents tp_Initialising As System.Windows.Forms.TabPage
   Friend WithEvents pnl_TPInitialising As System.Windows.Forms.Panel
   Friend WithEvents btn_Initialise_Exit As CustomButton

@@ -8,23 +8,23 @@ Partial Class frmMain
     Friend WithEvents txt_Server_FriendlyName As System.Windows.Forms.TextBox
     Friend WithEvents Label87 As System.Windows.Forms.Label
     Friend WithEvents Label88 As System.Windows.Forms.Label
-    Friend WithEvents txt_Server_URL As System.Windows.Forms.TextBox
-    Friend WithEvents chk_Server_UseProxy As System.Windows.Forms.CheckBox
+    Friend WithEvents txtServerAddress As System.Windows.Forms.TextBox
+    Friend WithEvents chkUseProxy As System.Windows.Forms.CheckBox
     Friend WithEvents btn_Server_Cancel As CustomButton
     Friend WithEvents btn_Server_OK As CustomButton
     Friend WithEvents Label91 As System.Windows.Forms.Label
     Friend WithEvents btn_Publish_Close As CustomButton
-    Friend WithEvents DGV_Publish As System.Windows.Forms.DataGridView
-    Friend WithEvents btn_Publish_StartStop As CustomButton
+    Friend WithEvents dgvListView As System.Windows.Forms.DataGridView
+    Friend WithEvents btnPublish As CustomButton
     Friend WithEvents btn_Server_Exit As CustomButton
     Friend WithEvents pnl_Root As System.Windows.Forms.Panel
     Friend WithEvents btn_Initialise_AuthSettings As CustomButton
-    Friend WithEvents mi_Help As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mi_ViewDocuments As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mi_Licence As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tp_Licence As System.Windows.Forms.TabPage
     Friend WithEvents txt_Licence As System.Windows.Forms.TextBox
-    Friend WithEvents pnl_Header As System.Windows.Forms.Panel
+    Friend WithEvents pnlHeader As System.Windows.Forms.Panel
     Friend WithEvents pb_HeaderLogo As System.Windows.Forms.PictureBox
     Friend WithEvents pb_Minimise As System.Windows.Forms.PictureBox
     Friend WithEvents pb_Close As System.Windows.Forms.PictureBox

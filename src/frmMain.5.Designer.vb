@@ -12,7 +12,7 @@ Partial Class frmMain
     Friend WithEvents Label98 As System.Windows.Forms.Label
     Friend WithEvents ll_AudioSource_Quality_EditPresets As System.Windows.Forms.LinkLabel
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents mi_Advanced As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AdvancedToolStrip As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mi_ClearSettingsAndExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ll_VideoSource1_Network_EditPresets_RemovePreset As System.Windows.Forms.LinkLabel
     Friend WithEvents pnl_TPVideoSource_Network_AddDevice1 As SynoNor.CustomPanel

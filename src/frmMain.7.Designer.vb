@@ -41,17 +41,17 @@ Partial Class frmMain
     Friend WithEvents lbl_Preview2VideoSource As Label
     Friend WithEvents pb_Preview2VideoSource As PictureBox
     Friend WithEvents pb_Preview2VideoQuality As PictureBox
-    Friend WithEvents col_Publish As DataGridViewCheckBoxColumn
-    Friend WithEvents col_Status As DataGridViewTextBoxColumn
+    Friend WithEvents colSelect As DataGridViewCheckBoxColumn
+    Friend WithEvents colStatus As DataGridViewTextBoxColumn
     Friend WithEvents col_Title As DataGridViewTextBoxColumn
     Friend WithEvents col_AddedAt As DataGridViewTextBoxColumn
-    Friend WithEvents col_Progress As DataGridViewTextBoxColumn
-    Friend WithEvents col_ViewOnline As DataGridViewLinkColumn
+    Friend WithEvents colUploadProgress As DataGridViewTextBoxColumn
+    Friend WithEvents colView As DataGridViewLinkColumn
     Friend WithEvents col_Edit As DataGridViewLinkColumn
-    Friend WithEvents col_Delete As DataGridViewLinkColumn
+    Friend WithEvents colDelete As DataGridViewLinkColumn
     Friend WithEvents col_ViewFiles As DataGridViewLinkColumn
-    Friend WithEvents col_DataFileFnP As DataGridViewTextBoxColumn
+    Friend WithEvents colDataFile As DataGridViewTextBoxColumn
     Friend WithEvents col_DBID As DataGridViewTextBoxColumn
-    Friend WithEvents col_MP4FnP1 As DataGridViewTextBoxColumn
-    Friend WithEvents col_MP4FnP2 As DataGridViewTextBoxColumn
+    Friend WithEvents colMP4File As DataGridViewTextBoxColumn
+    Friend WithEvents colAudioFile As DataGridViewTextBoxColumn
 End Class

@@ -56,6 +56,6 @@ Partial Class frmMain
     Friend WithEvents chk_VideoSource1_FlipHorizontal As CheckBox
     Friend WithEvents chk_VideoSource2_FlipHorizontal As CheckBox
     Friend WithEvents ll_Auth_ServerSettings As LinkLabel
-    Friend WithEvents chk_Server_UseSystemProxy As CheckBox
+    Friend WithEvents chkUseSystemProxy As CheckBox
     Friend WithEvents tmr_DocumentCompleted As Timer
 End Class

@@ -86,7 +86,7 @@ Partial Public Class frmMain
     Friend WithEvents cb_VideoSource1_Preset_OutputWidth As CustomComboBox
     Friend WithEvents cb_AudioSource_Preset_Bitrate As CustomComboBox
     Friend WithEvents cb_VideoSource1_Network_AddressList As CustomComboBox
-    Friend WithEvents cb_Server_Scheme As CustomComboBox
+    Friend WithEvents cboProtocol As CustomComboBox
     Friend WithEvents cb_VideoSource1_Quality_PresetEditor As CustomComboBox
     Friend WithEvents cb_AudioSource_Quality_PresetEditor As CustomComboBox
     Friend WithEvents cb_VideoSource1_Network_EditPresets_AddressList As CustomComboBox
@@ -102,13 +102,13 @@ Partial Public Class frmMain
     Friend WithEvents btn_About_OK As CustomButton
     Friend WithEvents Label94 As Label
     Friend WithEvents Label46 As Label
-    Friend WithEvents lbl_About_Version As Label
+    Friend WithEvents lblVersion As Label
     Friend WithEvents Label43 As Label
     Friend WithEvents mi_Logout As ToolStripMenuItem
     Friend WithEvents mi_LoggedInAs As ToolStripMenuItem
     Friend WithEvents tmr_Paused As Timer
     Friend WithEvents pb_Paused As PictureBox
-    Friend WithEvents mi_SkipDirectXCheck As ToolStripMenuItem
+    Friend WithEvents mnuSkipComponentCheck As ToolStripMenuItem
     Friend WithEvents tp_TPDirectXInstall As TabPage
     Friend WithEvents pnl_TPDirectXInstall As Panel
     ''' <summary>
@@ -149,30 +149,30 @@ Partial Public Class frmMain
     Friend WithEvents mi_AutoPublish As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
     Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
-    Friend WithEvents mi_ReportErrors As ToolStripMenuItem
+    Friend WithEvents mnuSendErrorReports As ToolStripMenuItem
     Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
     Friend WithEvents mi_RetainCategorySelections As ToolStripMenuItem
     Friend WithEvents mi_Scheduler As ToolStripMenuItem
     Friend WithEvents tp_Scheduler As TabPage
     Friend WithEvents pnl_TPScheduler As Panel
     Friend WithEvents btn_Scheduler_Close As CustomButton
-    Friend WithEvents btn_Scheduler_ActivateDeactivate As CustomButton
+    Friend WithEvents btnScheduleToggle As CustomButton
     Friend WithEvents btn_Scheduler_AddNewItem As CustomButton
     Friend WithEvents tp_Scheduler2 As TabPage
     Friend WithEvents pnl_TPAddScheduledItem As Panel
     Friend WithEvents btn_AddScheduledItem_Cancel As CustomButton
     Friend WithEvents Label138 As Label
-    Friend WithEvents DGV_Scheduler As DataGridView
+    Friend WithEvents monScheduleGrid As DataGridView
     Friend WithEvents Label133 As Label
     Friend WithEvents Label132 As Label
     Friend WithEvents btn_AddScheduledItem_Add As CustomButton
     Friend WithEvents lbl_AddScheduledItem_SelectStartTime As Label
-    Friend WithEvents lbl_AddScheduledItem_ETA As Label
-    Friend WithEvents cb_AddScheduledItem_Minute As CustomComboBox
-    Friend WithEvents cb_AddScheduledItem_Hour As CustomComboBox
-    Friend WithEvents mc_AddScheduledItem As MonthCalendar
+    Friend WithEvents lblViewSelectedDateHour As Label
+    Friend WithEvents cboPlanMinute As CustomComboBox
+    Friend WithEvents cboPlanHour As CustomComboBox
+    Friend WithEvents monMainCalendar As MonthCalendar
     Friend WithEvents Panel10 As Panel
-    Friend WithEvents txt_AddScheduledItem_EditIndex As TextBox
+    Friend WithEvents txtEditedRowIndex As TextBox
     Friend WithEvents col_ScheduledItemBaseFilename As DataGridViewTextBoxColumn
     Friend WithEvents pnl_Scheduler_ScheduleActive As Panel
     Friend WithEvents pnl_Scheduler_AddNewItem As Panel
@@ -180,17 +180,17 @@ Partial Public Class frmMain
     Friend WithEvents Label134 As Label
     Friend WithEvents tmr_ScheduleActive As Timer
     Friend WithEvents ll_Scheduler_ClearList As LinkLabel
-    Friend WithEvents col_ScheduledItemStartTimeEPOCH As DataGridViewTextBoxColumn
-    Friend WithEvents col_ScheduledItemStatus As DataGridViewTextBoxColumn
-    Friend WithEvents col_ScheduledItemTitle As DataGridViewTextBoxColumn
-    Friend WithEvents col_ScheduledItemStartTime As DataGridViewTextBoxColumn
-    Friend WithEvents col_ScheduledItemDuration As DataGridViewTextBoxColumn
+    Friend WithEvents colScheduleId As DataGridViewTextBoxColumn
+    Friend WithEvents colScheduleState As DataGridViewTextBoxColumn
+    Friend WithEvents colScheduleName As DataGridViewTextBoxColumn
+    Friend WithEvents colScheduleHour As DataGridViewTextBoxColumn
+    Friend WithEvents colScheduleDiffHour As DataGridViewTextBoxColumn
     ''' <summary>
     ''' Clicks on these scheduler link columns also arrive through the grid's CellContentClick,
     ''' keyed by column index.
     ''' </summary>
-    Friend WithEvents col_ScheduledItemEdit As DataGridViewLinkColumn
-    Friend WithEvents col_ScheduledItemDelete As DataGridViewLinkColumn
+    Friend WithEvents colBtnEdit As DataGridViewLinkColumn
+    Friend WithEvents colBtnDelete As DataGridViewLinkColumn
     Friend WithEvents chk_VideoSource1_Network_Device_PTZ As CheckBox
     Friend WithEvents pnl_PTZ1 As Panel
     Friend WithEvents pb_PTZ1_ZoomOut As PictureBox
