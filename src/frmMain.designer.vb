@@ -417,7 +417,6 @@ Partial Class frmMain
         Me.cboAddPermission = New ComboBox()
         Me.cboAllowedAdditions = New ComboBox()
         Me.pnlScheduleHost = New Panel()
-        Me.Panel6 = New Panel()
         Me.calPlanning = New MonthCalendar()
         Me.cboStartHour = New ComboBox()
         Me.cboEndHour = New ComboBox()
@@ -432,6 +431,7 @@ Partial Class frmMain
         Me.colScheduleState = New DataGridViewTextBoxColumn()
         Me.colBtnEdit = New DataGridViewLinkColumn()
         Me.colBtnDelete = New DataGridViewLinkColumn()
+        Me.Panel6 = New Panel()
         Me.grpPlanEditor = New GroupBox()
         Me.lblPlanEditorTitle = New Label()
         Me.monMainCalendar = New MonthCalendar()
@@ -519,11 +519,11 @@ Partial Class frmMain
         Me.pnlLink2Output.SuspendLayout()
         Me.grpRecordingParameters.SuspendLayout()
         Me.pnlScheduleHost.SuspendLayout()
-        Me.Panel6.SuspendLayout()
         Me.pnlPlanning.SuspendLayout()
         Me.pnlScheduleList.SuspendLayout()
         Me.pnlPlanEditorFrame.SuspendLayout()
         CType(Me.monScheduleGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel6.SuspendLayout()
         Me.grpPlanEditor.SuspendLayout()
         Me.pnlPlanDetails.SuspendLayout()
         CType(Me.dgvListView, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -577,7 +577,7 @@ Partial Class frmMain
         Me.pnlSetup.Visible = False
         Me.pnlSetup.Dock = DockStyle.Left
         Me.pnlSetup.Name = "pnlSetup"
-        Me.pnlSetup.Size = New Size(320, 500)
+        Me.pnlSetup.Size = New Size(300, 500)
         '
         'pnlError
         '
@@ -785,7 +785,7 @@ Partial Class frmMain
         Me.grbServerSettings.Controls.Add(Me.txtProxyDomain)
         Me.grbServerSettings.Dock = DockStyle.Top
         Me.grbServerSettings.Name = "grbServerSettings"
-        Me.grbServerSettings.Size = New Size(320, 180)
+        Me.grbServerSettings.Size = New Size(300, 180)
         Me.grbServerSettings.Text = "Serveur"
         '
         'cboProtocol
@@ -800,7 +800,7 @@ Partial Class frmMain
         '
         Me.txtServerAddress.Location = New Point(95, 22)
         Me.txtServerAddress.Name = "txtServerAddress"
-        Me.txtServerAddress.Size = New Size(210, 20)
+        Me.txtServerAddress.Size = New Size(195, 20)
         '
         'chkUseProxy
         '
@@ -820,11 +820,11 @@ Partial Class frmMain
         '
         Me.txtProxyHost.Location = New Point(10, 80)
         Me.txtProxyHost.Name = "txtProxyHost"
-        Me.txtProxyHost.Size = New Size(200, 20)
+        Me.txtProxyHost.Size = New Size(185, 20)
         '
         'txtProxyPort
         '
-        Me.txtProxyPort.Location = New Point(215, 80)
+        Me.txtProxyPort.Location = New Point(200, 80)
         Me.txtProxyPort.Name = "txtProxyPort"
         Me.txtProxyPort.Size = New Size(90, 20)
         '
@@ -832,20 +832,20 @@ Partial Class frmMain
         '
         Me.txtProxyUser.Location = New Point(10, 110)
         Me.txtProxyUser.Name = "txtProxyUser"
-        Me.txtProxyUser.Size = New Size(145, 20)
+        Me.txtProxyUser.Size = New Size(135, 20)
         '
         'txtProxyPassword
         '
         Me.txtProxyPassword.UseSystemPasswordChar = True
-        Me.txtProxyPassword.Location = New Point(160, 110)
+        Me.txtProxyPassword.Location = New Point(150, 110)
         Me.txtProxyPassword.Name = "txtProxyPassword"
-        Me.txtProxyPassword.Size = New Size(145, 20)
+        Me.txtProxyPassword.Size = New Size(140, 20)
         '
         'txtProxyDomain
         '
         Me.txtProxyDomain.Location = New Point(10, 140)
         Me.txtProxyDomain.Name = "txtProxyDomain"
-        Me.txtProxyDomain.Size = New Size(145, 20)
+        Me.txtProxyDomain.Size = New Size(135, 20)
         '
         'btnStart
         '
@@ -874,7 +874,7 @@ Partial Class frmMain
         Me.pnlLogin.Controls.Add(Me.grbSectionSpecifics)
         Me.pnlLogin.Dock = DockStyle.Right
         Me.pnlLogin.Name = "pnlLogin"
-        Me.pnlLogin.Size = New Size(380, 500)
+        Me.pnlLogin.Size = New Size(300, 500)
         '
         'grbEncodingManagerCommands
         '
@@ -994,7 +994,7 @@ Partial Class frmMain
         Me.grbSectionSpecifics.Controls.Add(Me.grpProgressLight)
         Me.grbSectionSpecifics.Dock = DockStyle.Top
         Me.grbSectionSpecifics.Name = "grbSectionSpecifics"
-        Me.grbSectionSpecifics.Size = New Size(380, 110)
+        Me.grbSectionSpecifics.Size = New Size(300, 140)
         Me.grbSectionSpecifics.Text = "Compte"
         '
         'chkAutoLogin
@@ -1014,26 +1014,27 @@ Partial Class frmMain
         'cboOtherCompanies
         '
         Me.cboOtherCompanies.DropDownStyle = ComboBoxStyle.DropDownList
-        Me.cboOtherCompanies.Location = New Point(180, 18)
+        Me.cboOtherCompanies.Location = New Point(10, 70)
         Me.cboOtherCompanies.Name = "cboOtherCompanies"
-        Me.cboOtherCompanies.Size = New Size(190, 21)
+        Me.cboOtherCompanies.Size = New Size(280, 21)
         '
         'cboSubEventDates
         '
         Me.cboSubEventDates.DropDownStyle = ComboBoxStyle.DropDownList
-        Me.cboSubEventDates.Location = New Point(180, 45)
+        Me.cboSubEventDates.Location = New Point(10, 100)
         Me.cboSubEventDates.Name = "cboSubEventDates"
-        Me.cboSubEventDates.Size = New Size(190, 21)
+        Me.cboSubEventDates.Size = New Size(180, 21)
         '
         'grpProgressLight
         '
-        Me.grpProgressLight.Location = New Point(10, 68)
+        Me.grpProgressLight.Location = New Point(200, 94)
         Me.grpProgressLight.Name = "grpProgressLight"
-        Me.grpProgressLight.Size = New Size(160, 36)
+        Me.grpProgressLight.Size = New Size(90, 36)
         '
         'tp_Details
         '
         Me.tp_Details.Controls.Add(Me.pnlMainHost)
+        Me.tp_Details.AutoScroll = True
         Me.tp_Details.UseVisualStyleBackColor = True
         Me.tp_Details.Name = "tp_Details"
         Me.tp_Details.Text = "Enregistrement"
@@ -1051,6 +1052,7 @@ Partial Class frmMain
         Me.tp_Video1.Controls.Add(Me.pnlSingleLink)
         Me.tp_Video1.Controls.Add(Me.pnlLink2Input)
         Me.tp_Video1.Controls.Add(Me.pnlLink2Output)
+        Me.tp_Video1.AutoScroll = True
         Me.tp_Video1.UseVisualStyleBackColor = True
         Me.tp_Video1.Name = "tp_Video1"
         Me.tp_Video1.Text = "Sources"
@@ -1085,6 +1087,7 @@ Partial Class frmMain
         Me.tp_Video2.Controls.Add(Me.chkWebsiteSettings)
         Me.tp_Video2.Controls.Add(Me.chkTwitterSettings)
         Me.tp_Video2.Controls.Add(Me.tbAudioSyncAdjustment)
+        Me.tp_Video2.AutoScroll = True
         Me.tp_Video2.UseVisualStyleBackColor = True
         Me.tp_Video2.Name = "tp_Video2"
         Me.tp_Video2.Text = "Qualité"
@@ -1092,6 +1095,7 @@ Partial Class frmMain
         'tp_Misc
         '
         Me.tp_Misc.Controls.Add(Me.grpRecordingParameters)
+        Me.tp_Misc.AutoScroll = True
         Me.tp_Misc.UseVisualStyleBackColor = True
         Me.tp_Misc.Name = "tp_Misc"
         Me.tp_Misc.Text = "Paramètres"
@@ -1099,7 +1103,7 @@ Partial Class frmMain
         'tp_Scheduler
         '
         Me.tp_Scheduler.Controls.Add(Me.pnlScheduleHost)
-        Me.tp_Scheduler.Controls.Add(Me.Panel6)
+        Me.tp_Scheduler.AutoScroll = True
         Me.tp_Scheduler.UseVisualStyleBackColor = True
         Me.tp_Scheduler.Name = "tp_Scheduler"
         Me.tp_Scheduler.Text = "Planning"
@@ -1108,6 +1112,7 @@ Partial Class frmMain
         '
         Me.tp_Publish.Controls.Add(Me.dgvListView)
         Me.tp_Publish.Controls.Add(Me.dgvEncodingQueue)
+        Me.tp_Publish.AutoScroll = True
         Me.tp_Publish.UseVisualStyleBackColor = True
         Me.tp_Publish.Name = "tp_Publish"
         Me.tp_Publish.Text = "Publication"
@@ -1115,6 +1120,7 @@ Partial Class frmMain
         'tp_Categories
         '
         Me.tp_Categories.Controls.Add(Me.TreeView1)
+        Me.tp_Categories.AutoScroll = True
         Me.tp_Categories.UseVisualStyleBackColor = True
         Me.tp_Categories.Name = "tp_Categories"
         Me.tp_Categories.Text = "Catégories"
@@ -1136,6 +1142,7 @@ Partial Class frmMain
         Me.pnlPreview.Controls.Add(Me.lblRecording)
         Me.pnlPreview.Controls.Add(Me.lblPaused)
         Me.pnlPreview.Anchor = AnchorStyles.Top Or AnchorStyles.Left
+        Me.pnlPreview.AutoScroll = True
         Me.pnlPreview.Dock = DockStyle.Fill
         Me.pnlPreview.Name = "pnlPreview"
         '
@@ -1150,7 +1157,7 @@ Partial Class frmMain
         Me.pnlOptions.Controls.Add(Me.pnlBottomCornerLogo)
         Me.pnlOptions.Dock = DockStyle.Right
         Me.pnlOptions.Name = "pnlOptions"
-        Me.pnlOptions.Size = New Size(260, 300)
+        Me.pnlOptions.Size = New Size(180, 300)
         '
         'pnlRecording
         '
@@ -1163,9 +1170,10 @@ Partial Class frmMain
         Me.pnlRecording.Controls.Add(Me.lblScheduleActive)
         Me.pnlRecording.Controls.Add(Me.pnlVUMeter)
         Me.pnlRecording.Controls.Add(Me.trkVUGain)
+        Me.pnlRecording.AutoScroll = True
         Me.pnlRecording.Dock = DockStyle.Bottom
         Me.pnlRecording.Name = "pnlRecording"
-        Me.pnlRecording.Size = New Size(600, 130)
+        Me.pnlRecording.Size = New Size(600, 110)
         '
         'panVideoPreviewLeft0
         '
@@ -1348,7 +1356,7 @@ Partial Class frmMain
         Me.Panel1.Controls.Add(Me.rbVideoQuality2)
         Me.Panel1.Location = New Point(10, 115)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New Size(240, 75)
+        Me.Panel1.Size = New Size(160, 75)
         '
         'Panel2
         '
@@ -1357,7 +1365,7 @@ Partial Class frmMain
         Me.Panel2.Controls.Add(Me.rbAudioQuality2)
         Me.Panel2.Location = New Point(10, 195)
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New Size(240, 75)
+        Me.Panel2.Size = New Size(160, 75)
         '
         'rbVideoQuality0
         '
@@ -1408,19 +1416,19 @@ Partial Class frmMain
         Me.pnlBottomCornerLogo.Controls.Add(Me.pnlBottomCornerLogoMargin)
         Me.pnlBottomCornerLogo.Dock = DockStyle.Bottom
         Me.pnlBottomCornerLogo.Name = "pnlBottomCornerLogo"
-        Me.pnlBottomCornerLogo.Size = New Size(260, 40)
+        Me.pnlBottomCornerLogo.Size = New Size(180, 40)
         '
         'pictureboxBottomCornerLogo
         '
-        Me.pictureboxBottomCornerLogo.Location = New Point(130, 0)
+        Me.pictureboxBottomCornerLogo.Location = New Point(90, 0)
         Me.pictureboxBottomCornerLogo.Name = "pictureboxBottomCornerLogo"
-        Me.pictureboxBottomCornerLogo.Size = New Size(120, 40)
+        Me.pictureboxBottomCornerLogo.Size = New Size(80, 40)
         '
         'lblBottomCornerLogoName
         '
         Me.lblBottomCornerLogoName.Location = New Point(0, 0)
         Me.lblBottomCornerLogoName.Name = "lblBottomCornerLogoName"
-        Me.lblBottomCornerLogoName.Size = New Size(130, 40)
+        Me.lblBottomCornerLogoName.Size = New Size(90, 40)
         Me.lblBottomCornerLogoName.Text = ""
         '
         'pnlBottomCornerLogoMargin
@@ -1943,15 +1951,6 @@ Partial Class frmMain
         Me.pnlScheduleHost.Dock = DockStyle.Fill
         Me.pnlScheduleHost.Name = "pnlScheduleHost"
         '
-        'Panel6
-        '
-        Me.Panel6.Controls.Add(Me.calPlanning)
-        Me.Panel6.Controls.Add(Me.cboStartHour)
-        Me.Panel6.Controls.Add(Me.cboEndHour)
-        Me.Panel6.Dock = DockStyle.Right
-        Me.Panel6.Name = "Panel6"
-        Me.Panel6.Size = New Size(250, 400)
-        '
         'calPlanning
         '
         Me.calPlanning.Location = New Point(10, 10)
@@ -1986,10 +1985,12 @@ Partial Class frmMain
         '
         'pnlPlanEditorFrame
         '
+        Me.pnlPlanEditorFrame.Controls.Add(Me.Panel6)
         Me.pnlPlanEditorFrame.Controls.Add(Me.grpPlanEditor)
+        Me.pnlPlanEditorFrame.AutoScroll = True
         Me.pnlPlanEditorFrame.Dock = DockStyle.Left
         Me.pnlPlanEditorFrame.Name = "pnlPlanEditorFrame"
-        Me.pnlPlanEditorFrame.Size = New Size(300, 400)
+        Me.pnlPlanEditorFrame.Size = New Size(300, 580)
         '
         'monScheduleGrid
         '
@@ -2035,6 +2036,14 @@ Partial Class frmMain
         Me.colBtnDelete.Name = "colBtnDelete"
         Me.colBtnDelete.HeaderText = ""
         '
+        'Panel6
+        '
+        Me.Panel6.Controls.Add(Me.calPlanning)
+        Me.Panel6.Controls.Add(Me.cboStartHour)
+        Me.Panel6.Controls.Add(Me.cboEndHour)
+        Me.Panel6.Dock = DockStyle.Fill
+        Me.Panel6.Name = "Panel6"
+        '
         'grpPlanEditor
         '
         Me.grpPlanEditor.Controls.Add(Me.lblPlanEditorTitle)
@@ -2047,8 +2056,9 @@ Partial Class frmMain
         Me.grpPlanEditor.Controls.Add(Me.txtEditedRowIndex)
         Me.grpPlanEditor.Controls.Add(Me.btn_AddScheduledItem_Add)
         Me.grpPlanEditor.Controls.Add(Me.btn_Scheduler_AddNewItem)
-        Me.grpPlanEditor.Dock = DockStyle.Fill
+        Me.grpPlanEditor.Dock = DockStyle.Top
         Me.grpPlanEditor.Name = "grpPlanEditor"
+        Me.grpPlanEditor.Size = New Size(300, 350)
         Me.grpPlanEditor.Text = "Créneau"
         '
         'lblPlanEditorTitle
@@ -2259,6 +2269,10 @@ Partial Class frmMain
         Me.AutoScaleDimensions = New SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = AutoScaleMode.Font
         Me.ClientSize = New Size(1000, 700)
+        Me.MainMenuStrip = Me.MenuStrip1
+        Me.Name = "frmMain"
+        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.Text = "SynoNor"
         Me.Controls.Add(Me.pnlMain)
         Me.Controls.Add(Me.pnlSetup)
         Me.Controls.Add(Me.pnlError)
@@ -2271,6 +2285,8 @@ Partial Class frmMain
         Me.pnlPlanDetails.PerformLayout()
         Me.grpPlanEditor.ResumeLayout(False)
         Me.grpPlanEditor.PerformLayout()
+        Me.Panel6.ResumeLayout(False)
+        Me.Panel6.PerformLayout()
         CType(Me.monScheduleGrid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnlPlanEditorFrame.ResumeLayout(False)
         Me.pnlPlanEditorFrame.PerformLayout()
@@ -2278,8 +2294,6 @@ Partial Class frmMain
         Me.pnlScheduleList.PerformLayout()
         Me.pnlPlanning.ResumeLayout(False)
         Me.pnlPlanning.PerformLayout()
-        Me.Panel6.ResumeLayout(False)
-        Me.Panel6.PerformLayout()
         Me.pnlScheduleHost.ResumeLayout(False)
         Me.pnlScheduleHost.PerformLayout()
         Me.grpRecordingParameters.ResumeLayout(False)
@@ -2375,10 +2389,6 @@ Partial Class frmMain
         Me.pnlSetup.PerformLayout()
         Me.pnlMain.ResumeLayout(False)
         Me.pnlMain.PerformLayout()
-        Me.MainMenuStrip = Me.MenuStrip1
-        Me.Name = "frmMain"
-        Me.StartPosition = FormStartPosition.CenterScreen
-        Me.Text = "SynoNor"
         Me.tbCompanyServerURL = Me.txtServerAddress
         Me.cblLivestreamIN = Me.cboProtocol
         AddHandler Me.Load, AddressOf OnStartup
