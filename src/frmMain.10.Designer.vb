@@ -42,9 +42,9 @@ Partial Class frmMain
     Friend WithEvents mi_UseLegacyStreamingServer As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tts_DisableDynamicStreaming As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mi_DisableDynamicStreaming As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents lbl_VideoSource1_DynamicStreaming As Label
-    Friend WithEvents lbl_AudioSource_DynamicStreaming As Label
-    Friend WithEvents lbl_VideoSource2_DynamicStreaming As Label
+    Friend WithEvents lblVideoQuality1Overlay As Label
+    Friend WithEvents lblAudioQualityOverlay As Label
+    Friend WithEvents lblVideoQuality2Overlay As Label
     Friend WithEvents WebView21 As Microsoft.Web.WebView2.WinForms.WebView2
     Private WithEvents globPExtract As System.Diagnostics.Process
     Private WithEvents frmInitialising As ModalForm

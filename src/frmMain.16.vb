@@ -399,7 +399,7 @@ Partial Public Class frmMain
 
 	Public Sub subNavigateToLoginPage(intSender As Integer, boolAlwaysNavigate As Boolean, boolShowCancelButtonOnWebsite As Boolean)
 		Try
-			LogEvent(Me, StringResolver.GetString(109548) & CStr(intSender))
+			subLog(StringResolver.GetString(109548) & CStr(intSender))
 
 			' Nothing happens, and cookies are not cleared, unless the server URL contains the
 			' marker.
@@ -433,7 +433,7 @@ Partial Public Class frmMain
 
 	Private Sub OnWebViewNavigationStarting(e As Object, h As CoreWebView2NavigationStartingEventArgs)
 		Try
-			LogEvent(Me, StringResolver.GetString(109750))
+			subLog(StringResolver.GetString(109750))
 
 			If Not globBoolMonitoringWBState Then
 				Exit Sub
@@ -459,6 +459,9 @@ Partial Public Class frmMain
 			' A substring match still finds the marker.
 			If h.WebMessageAsJson.Contains(StringResolver.GetString(109803)) Then
 				tmrSignout.Enabled = IntConstants.GetInt(43952) <> 0
+			ElseIf h.WebMessageAsJson.Trim(""""c).StartsWith("Token=") Then
+				' The login page hands over its sign-in token; the program signs in with it.
+				If TryAutoAuthenticate(h.WebMessageAsJson.Trim(""""c).Substring(6)) Then subCompleteAutoLogin()
 			End If
 
 		Catch ex As Exception

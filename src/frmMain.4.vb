@@ -11,26 +11,6 @@ Partial Public Class frmMain
     Private ReadOnly TextResourcesRM As Resources.ResourceManager = My.Resources.Lang.ResourceManager
     Private ReadOnly globLstSlides As New List(Of String())
 
-    Private Sub LogException(ex As Exception, strInfo As String)
-        subLogErr(ex, strInfo)
-    End Sub
-
-    Private Sub LogEvent(objSender As Object, strText As String)
-        subLog(strText)
-    End Sub
-
-    Private Sub subDebugLog(strText As String)
-        subLog(strText)
-    End Sub
-
-    Private Sub subStatus(strText As String)
-        subLog(strText)
-    End Sub
-
-    Private Sub SelectComboItemByValue(cboX As ComboBox, strValue As String)
-        subSelectComboboxItemByValue(cboX, strValue)
-    End Sub
-
     ''' <summary>
     ''' Replaces the text from intStart to the end; a start past the end appends, a negative one counts from the end.
     ''' </summary>
@@ -103,6 +83,17 @@ Partial Public Class frmMain
         arrInfo(2) = strUrl
         globLstSlides.Insert(If(boolFirst, 0, globLstSlides.Count), arrInfo)
         subLog(String.Join(vbTab, arrInfo))
+    End Sub
+
+    ''' <summary>
+    ''' Leaves the setup panel for the main one with the server address entered there.
+    ''' </summary>
+    Private Sub btnStart_Click(sender As Object, e As EventArgs)
+        My.Settings.FirstRun = False
+        My.Settings.ServerUrl = GetServerUrl()
+        My.Settings.Save()
+        pnlSetup.Visible = False
+        pnlMain.Visible = True
     End Sub
 
     Private Sub btnReload_Click(sender As Object, e As EventArgs)

@@ -36,11 +36,11 @@ Partial Class frmMain
     Friend WithEvents tp_AddNetworkDevice As System.Windows.Forms.TabPage
     Friend WithEvents tp_AddNetworkDevice2 As System.Windows.Forms.TabPage
     Friend WithEvents tp_ChromaKey2 As System.Windows.Forms.TabPage
-    Friend WithEvents lbl_AudioSource_QualityDetails As System.Windows.Forms.Label
+    Friend WithEvents lblAudioQualityInfo As System.Windows.Forms.Label
     Friend WithEvents Label78 As System.Windows.Forms.Label
-    Friend WithEvents lbl_VideoSource1_QualityDetails As System.Windows.Forms.Label
+    Friend WithEvents lblVideoQuality1Info As System.Windows.Forms.Label
     Friend WithEvents Label77 As System.Windows.Forms.Label
-    Friend WithEvents lbl_VideoSource2_QualityDetails As System.Windows.Forms.Label
+    Friend WithEvents lblVideoQuality2Info As System.Windows.Forms.Label
     Friend WithEvents Label31 As System.Windows.Forms.Label
     Friend WithEvents pb_VideoSource1_NoVideo As System.Windows.Forms.PictureBox
     Friend WithEvents pb_VideoSource1_Device As System.Windows.Forms.PictureBox

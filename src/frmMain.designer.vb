@@ -99,11 +99,8 @@ Partial Class frmMain
     Friend WithEvents btnLogs As CustomButton
     Friend WithEvents btnFolder As CustomButton
     Friend WithEvents btnUpdate As CustomButton
-    Friend WithEvents grbSectionSpecifics As GroupBox
     Friend WithEvents chkHasSubCompanies As CheckBox
     Friend WithEvents cboOtherCompanies As ComboBox
-    Friend WithEvents cboSubEventDates As ComboBox
-    Friend WithEvents grpProgressLight As GroupBox
     Friend WithEvents pnlMainHost As Panel
     Friend WithEvents pnlPreview As Panel
     Friend WithEvents pnlOptions As Panel
@@ -162,15 +159,6 @@ Partial Class frmMain
     Friend WithEvents pnlLink2Input As Panel
     Friend WithEvents cboLivestream2 As CustomComboBox
     Friend WithEvents pnlLink2Output As Panel
-    Friend WithEvents lblVideoQuality1Overlay As Label
-    Friend WithEvents cboVideoQuality1 As ComboBox
-    Friend WithEvents lblVideoQuality1Info As Label
-    Friend WithEvents lblVideoQuality2Overlay As Label
-    Friend WithEvents cboVideoQuality2 As ComboBox
-    Friend WithEvents lblVideoQuality2Info As Label
-    Friend WithEvents lblAudioQualityOverlay As Label
-    Friend WithEvents cboAudioQuality As ComboBox
-    Friend WithEvents lblAudioQualityInfo As Label
     Friend WithEvents cboBitrate As ComboBox
     Friend WithEvents cboBitrate2 As ComboBox
     Friend WithEvents cboVideoLayout1 As ComboBox
@@ -190,6 +178,7 @@ Partial Class frmMain
     Friend WithEvents chkWebsiteSettings As CheckBox
     Friend WithEvents chkTwitterSettings As CheckBox
     Friend WithEvents grpRecordingParameters As GroupBox
+    Friend WithEvents grbSectionSpecifics As GroupBox
     Friend WithEvents lblChannel As Label
     Friend WithEvents txtChannel As TextBox
     Friend WithEvents lblAccount1StreamKey As Label
@@ -215,16 +204,16 @@ Partial Class frmMain
     Friend WithEvents colMoveProgress As DataGridViewTextBoxColumn
     Friend WithEvents colInfo As DataGridViewTextBoxColumn
     Friend WithEvents colLink As DataGridViewLinkColumn
-    Friend WithEvents dgvEncodingQueue As DataGridView
-    Friend WithEvents colToEncodeItem As DataGridViewCheckBoxColumn
     Friend WithEvents colID As DataGridViewTextBoxColumn
-    Friend WithEvents colFilePath As DataGridViewTextBoxColumn
     Friend WithEvents colMP4 As DataGridViewLinkColumn
     Friend WithEvents colPVR As DataGridViewLinkColumn
     Friend WithEvents colMP4FH As DataGridViewLinkColumn
     Friend WithEvents colMove As DataGridViewLinkColumn
     Friend tbCompanyServerURL As TextBox
     Friend cblLivestreamIN As ComboBox
+    Friend dgvEncodingQueue As DataGridView
+    Friend colToEncodeItem As DataGridViewCheckBoxColumn
+    Friend colFilePath As DataGridViewTextBoxColumn
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -294,12 +283,9 @@ Partial Class frmMain
         Me.btnUpdate = New CustomButton()
         Me.btnPublish = New CustomButton()
         Me.WebView21 = New Microsoft.Web.WebView2.WinForms.WebView2()
-        Me.grbSectionSpecifics = New GroupBox()
         Me.chkAutoLogin = New CheckBox()
         Me.chkHasSubCompanies = New CheckBox()
         Me.cboOtherCompanies = New ComboBox()
-        Me.cboSubEventDates = New ComboBox()
-        Me.grpProgressLight = New GroupBox()
         Me.tp_Details = New TabPage()
         Me.tp_Video1 = New TabPage()
         Me.tp_Video2 = New TabPage()
@@ -380,13 +366,13 @@ Partial Class frmMain
         Me.cboLivestream2 = New CustomComboBox()
         Me.pnlLink2Output = New Panel()
         Me.lblVideoQuality1Overlay = New Label()
-        Me.cboVideoQuality1 = New ComboBox()
+        Me.cboVideoQuality1 = New CustomComboBox()
         Me.lblVideoQuality1Info = New Label()
         Me.lblVideoQuality2Overlay = New Label()
-        Me.cboVideoQuality2 = New ComboBox()
+        Me.cboVideoQuality2 = New CustomComboBox()
         Me.lblVideoQuality2Info = New Label()
         Me.lblAudioQualityOverlay = New Label()
-        Me.cboAudioQuality = New ComboBox()
+        Me.cboAudioQuality = New CustomComboBox()
         Me.lblAudioQualityInfo = New Label()
         Me.cboBitrate = New ComboBox()
         Me.cboBitrate2 = New ComboBox()
@@ -408,6 +394,7 @@ Partial Class frmMain
         Me.chkTwitterSettings = New CheckBox()
         Me.tbAudioSyncAdjustment = New TextBox()
         Me.grpRecordingParameters = New GroupBox()
+        Me.grbSectionSpecifics = New GroupBox()
         Me.lblChannel = New Label()
         Me.txtChannel = New TextBox()
         Me.lblAccount1StreamKey = New Label()
@@ -442,8 +429,6 @@ Partial Class frmMain
         Me.pnlPlanDetails = New Panel()
         Me.lblViewSelectedDateHour = New Label()
         Me.txtEditedRowIndex = New TextBox()
-        Me.btn_AddScheduledItem_Add = New CustomButton()
-        Me.btn_Scheduler_AddNewItem = New CustomButton()
         Me.dgvListView = New DataGridView()
         Me.colSelect = New DataGridViewCheckBoxColumn()
         Me.colStatus = New DataGridViewTextBoxColumn()
@@ -458,10 +443,7 @@ Partial Class frmMain
         Me.colDelete = New DataGridViewLinkColumn()
         Me.colInfo = New DataGridViewTextBoxColumn()
         Me.colLink = New DataGridViewLinkColumn()
-        Me.dgvEncodingQueue = New DataGridView()
-        Me.colToEncodeItem = New DataGridViewCheckBoxColumn()
         Me.colID = New DataGridViewTextBoxColumn()
-        Me.colFilePath = New DataGridViewTextBoxColumn()
         Me.colMP4 = New DataGridViewLinkColumn()
         Me.colPVR = New DataGridViewLinkColumn()
         Me.colMP4FH = New DataGridViewLinkColumn()
@@ -480,8 +462,6 @@ Partial Class frmMain
         Me.pnlLogin.SuspendLayout()
         Me.grbEncodingManagerCommands.SuspendLayout()
         Me.flpButtons.SuspendLayout()
-        Me.grbSectionSpecifics.SuspendLayout()
-        Me.grpProgressLight.SuspendLayout()
         Me.tp_Details.SuspendLayout()
         Me.tp_Video1.SuspendLayout()
         Me.tp_Video2.SuspendLayout()
@@ -518,6 +498,7 @@ Partial Class frmMain
         Me.pnlLink2Input.SuspendLayout()
         Me.pnlLink2Output.SuspendLayout()
         Me.grpRecordingParameters.SuspendLayout()
+        Me.grbSectionSpecifics.SuspendLayout()
         Me.pnlScheduleHost.SuspendLayout()
         Me.pnlPlanning.SuspendLayout()
         Me.pnlScheduleList.SuspendLayout()
@@ -527,7 +508,6 @@ Partial Class frmMain
         Me.grpPlanEditor.SuspendLayout()
         Me.pnlPlanDetails.SuspendLayout()
         CType(Me.dgvListView, System.ComponentModel.ISupportInitialize).BeginInit()
-        CType(Me.dgvEncodingQueue, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'ToolTip1
@@ -871,7 +851,6 @@ Partial Class frmMain
         'pnlLogin
         '
         Me.pnlLogin.Controls.Add(Me.WebView21)
-        Me.pnlLogin.Controls.Add(Me.grbSectionSpecifics)
         Me.pnlLogin.Dock = DockStyle.Right
         Me.pnlLogin.Name = "pnlLogin"
         Me.pnlLogin.Size = New Size(300, 500)
@@ -978,24 +957,12 @@ Partial Class frmMain
         '
         Me.btnPublish.Name = "btnPublish"
         Me.btnPublish.Size = New Size(90, 26)
-        Me.btnPublish.Text = "Publier"
+        Me.btnPublish.Text = "str48895"
         '
         'WebView21
         '
         Me.WebView21.Dock = DockStyle.Fill
         Me.WebView21.Name = "WebView21"
-        '
-        'grbSectionSpecifics
-        '
-        Me.grbSectionSpecifics.Controls.Add(Me.chkAutoLogin)
-        Me.grbSectionSpecifics.Controls.Add(Me.chkHasSubCompanies)
-        Me.grbSectionSpecifics.Controls.Add(Me.cboOtherCompanies)
-        Me.grbSectionSpecifics.Controls.Add(Me.cboSubEventDates)
-        Me.grbSectionSpecifics.Controls.Add(Me.grpProgressLight)
-        Me.grbSectionSpecifics.Dock = DockStyle.Top
-        Me.grbSectionSpecifics.Name = "grbSectionSpecifics"
-        Me.grbSectionSpecifics.Size = New Size(300, 140)
-        Me.grbSectionSpecifics.Text = "Compte"
         '
         'chkAutoLogin
         '
@@ -1014,22 +981,9 @@ Partial Class frmMain
         'cboOtherCompanies
         '
         Me.cboOtherCompanies.DropDownStyle = ComboBoxStyle.DropDownList
-        Me.cboOtherCompanies.Location = New Point(10, 70)
+        Me.cboOtherCompanies.Location = New Point(200, 43)
         Me.cboOtherCompanies.Name = "cboOtherCompanies"
-        Me.cboOtherCompanies.Size = New Size(280, 21)
-        '
-        'cboSubEventDates
-        '
-        Me.cboSubEventDates.DropDownStyle = ComboBoxStyle.DropDownList
-        Me.cboSubEventDates.Location = New Point(10, 100)
-        Me.cboSubEventDates.Name = "cboSubEventDates"
-        Me.cboSubEventDates.Size = New Size(180, 21)
-        '
-        'grpProgressLight
-        '
-        Me.grpProgressLight.Location = New Point(200, 94)
-        Me.grpProgressLight.Name = "grpProgressLight"
-        Me.grpProgressLight.Size = New Size(90, 36)
+        Me.cboOtherCompanies.Size = New Size(250, 21)
         '
         'tp_Details
         '
@@ -1095,6 +1049,7 @@ Partial Class frmMain
         'tp_Misc
         '
         Me.tp_Misc.Controls.Add(Me.grpRecordingParameters)
+        Me.tp_Misc.Controls.Add(Me.grbSectionSpecifics)
         Me.tp_Misc.AutoScroll = True
         Me.tp_Misc.UseVisualStyleBackColor = True
         Me.tp_Misc.Name = "tp_Misc"
@@ -1111,7 +1066,6 @@ Partial Class frmMain
         'tp_Publish
         '
         Me.tp_Publish.Controls.Add(Me.dgvListView)
-        Me.tp_Publish.Controls.Add(Me.dgvEncodingQueue)
         Me.tp_Publish.AutoScroll = True
         Me.tp_Publish.UseVisualStyleBackColor = True
         Me.tp_Publish.Name = "tp_Publish"
@@ -1890,6 +1844,16 @@ Partial Class frmMain
         Me.grpRecordingParameters.Name = "grpRecordingParameters"
         Me.grpRecordingParameters.Text = "Paramètres d'enregistrement"
         '
+        'grbSectionSpecifics
+        '
+        Me.grbSectionSpecifics.Controls.Add(Me.chkAutoLogin)
+        Me.grbSectionSpecifics.Controls.Add(Me.chkHasSubCompanies)
+        Me.grbSectionSpecifics.Controls.Add(Me.cboOtherCompanies)
+        Me.grbSectionSpecifics.Dock = DockStyle.Top
+        Me.grbSectionSpecifics.Name = "grbSectionSpecifics"
+        Me.grbSectionSpecifics.Size = New Size(600, 110)
+        Me.grbSectionSpecifics.Text = "Compte"
+        '
         'lblChannel
         '
         Me.lblChannel.AutoSize = True
@@ -2054,8 +2018,6 @@ Partial Class frmMain
         Me.grpPlanEditor.Controls.Add(Me.txtPlanName)
         Me.grpPlanEditor.Controls.Add(Me.pnlPlanDetails)
         Me.grpPlanEditor.Controls.Add(Me.txtEditedRowIndex)
-        Me.grpPlanEditor.Controls.Add(Me.btn_AddScheduledItem_Add)
-        Me.grpPlanEditor.Controls.Add(Me.btn_Scheduler_AddNewItem)
         Me.grpPlanEditor.Dock = DockStyle.Top
         Me.grpPlanEditor.Name = "grpPlanEditor"
         Me.grpPlanEditor.Size = New Size(300, 350)
@@ -2124,25 +2086,11 @@ Partial Class frmMain
         Me.txtEditedRowIndex.Name = "txtEditedRowIndex"
         Me.txtEditedRowIndex.Size = New Size(50, 20)
         '
-        'btn_AddScheduledItem_Add
-        '
-        Me.btn_AddScheduledItem_Add.Location = New Point(10, 312)
-        Me.btn_AddScheduledItem_Add.Name = "btn_AddScheduledItem_Add"
-        Me.btn_AddScheduledItem_Add.Size = New Size(100, 26)
-        Me.btn_AddScheduledItem_Add.Text = "Ajouter"
-        '
-        'btn_Scheduler_AddNewItem
-        '
-        Me.btn_Scheduler_AddNewItem.Location = New Point(120, 312)
-        Me.btn_Scheduler_AddNewItem.Name = "btn_Scheduler_AddNewItem"
-        Me.btn_Scheduler_AddNewItem.Size = New Size(100, 26)
-        Me.btn_Scheduler_AddNewItem.Text = "Nouveau"
-        '
         'dgvListView
         '
         Me.dgvListView.AllowUserToAddRows = False
         Me.dgvListView.AllowUserToDeleteRows = False
-        Me.dgvListView.Columns.AddRange(New DataGridViewColumn() {Me.colSelect, Me.colStatus, Me.colToken, Me.colTokenExpires, Me.colMoveProgress, Me.colUploadProgress, Me.colDataFile, Me.colMP4File, Me.colAudioFile, Me.colView, Me.colDelete, Me.colInfo, Me.colLink})
+        Me.dgvListView.Columns.AddRange(New DataGridViewColumn() {Me.colSelect, Me.colStatus, Me.colToken, Me.colTokenExpires, Me.colMoveProgress, Me.colUploadProgress, Me.colDataFile, Me.colMP4File, Me.colAudioFile, Me.colView, Me.colDelete, Me.colInfo, Me.colLink, Me.colID, Me.colMP4, Me.colPVR, Me.colMP4FH, Me.colMove})
         Me.dgvListView.RowHeadersVisible = False
         Me.dgvListView.Dock = DockStyle.Fill
         Me.dgvListView.Name = "dgvListView"
@@ -2212,30 +2160,10 @@ Partial Class frmMain
         Me.colLink.Name = "colLink"
         Me.colLink.HeaderText = ""
         '
-        'dgvEncodingQueue
-        '
-        Me.dgvEncodingQueue.AllowUserToAddRows = False
-        Me.dgvEncodingQueue.AllowUserToDeleteRows = False
-        Me.dgvEncodingQueue.Columns.AddRange(New DataGridViewColumn() {Me.colToEncodeItem, Me.colID, Me.colFilePath, Me.colMP4, Me.colPVR, Me.colMP4FH, Me.colMove})
-        Me.dgvEncodingQueue.RowHeadersVisible = False
-        Me.dgvEncodingQueue.Dock = DockStyle.Bottom
-        Me.dgvEncodingQueue.Name = "dgvEncodingQueue"
-        Me.dgvEncodingQueue.Size = New Size(600, 220)
-        '
-        'colToEncodeItem
-        '
-        Me.colToEncodeItem.Name = "colToEncodeItem"
-        Me.colToEncodeItem.HeaderText = ""
-        '
         'colID
         '
         Me.colID.Name = "colID"
         Me.colID.HeaderText = "ID"
-        '
-        'colFilePath
-        '
-        Me.colFilePath.Name = "colFilePath"
-        Me.colFilePath.HeaderText = "Fichier"
         '
         'colMP4
         '
@@ -2279,7 +2207,6 @@ Partial Class frmMain
         Me.Controls.Add(Me.pnlHeader)
         Me.Controls.Add(Me.MenuStrip1)
         Me.Controls.Add(Me.StatusStrip1)
-        CType(Me.dgvEncodingQueue, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.dgvListView, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnlPlanDetails.ResumeLayout(False)
         Me.pnlPlanDetails.PerformLayout()
@@ -2296,6 +2223,8 @@ Partial Class frmMain
         Me.pnlPlanning.PerformLayout()
         Me.pnlScheduleHost.ResumeLayout(False)
         Me.pnlScheduleHost.PerformLayout()
+        Me.grbSectionSpecifics.ResumeLayout(False)
+        Me.grbSectionSpecifics.PerformLayout()
         Me.grpRecordingParameters.ResumeLayout(False)
         Me.grpRecordingParameters.PerformLayout()
         Me.pnlLink2Output.ResumeLayout(False)
@@ -2362,10 +2291,6 @@ Partial Class frmMain
         Me.tp_Video1.PerformLayout()
         Me.tp_Details.ResumeLayout(False)
         Me.tp_Details.PerformLayout()
-        Me.grpProgressLight.ResumeLayout(False)
-        Me.grpProgressLight.PerformLayout()
-        Me.grbSectionSpecifics.ResumeLayout(False)
-        Me.grbSectionSpecifics.PerformLayout()
         Me.flpButtons.ResumeLayout(False)
         Me.flpButtons.PerformLayout()
         Me.grbEncodingManagerCommands.ResumeLayout(False)
@@ -2391,6 +2316,9 @@ Partial Class frmMain
         Me.pnlMain.PerformLayout()
         Me.tbCompanyServerURL = Me.txtServerAddress
         Me.cblLivestreamIN = Me.cboProtocol
+        Me.dgvEncodingQueue = Me.dgvListView
+        Me.colToEncodeItem = Me.colSelect
+        Me.colFilePath = Me.colMP4File
         AddHandler Me.Load, AddressOf OnStartup
         AddHandler Me.Load, AddressOf OnFormLoad
         AddHandler Me.Load, AddressOf OnFormLoad2
@@ -2410,6 +2338,7 @@ Partial Class frmMain
         AddHandler Me.chkUseInternalServer.CheckedChanged, AddressOf OnStreamingOptionChanged
         AddHandler Me.chkDisableDynamicStreaming.CheckedChanged, AddressOf OnStreamingOptionToggled
         AddHandler Me.btnReload.Click, AddressOf HandleReloadRequest
+        AddHandler Me.btnStart.Click, AddressOf btnStart_Click
         AddHandler Me.WebView21.NavigationStarting, AddressOf OnWebViewNavigationStarting
         AddHandler Me.WebView21.WebMessageReceived, AddressOf OnWebMessageReceived
         AddHandler Me.WebView21.NavigationCompleted, AddressOf WebView21_NavigationCompleted
@@ -2435,15 +2364,6 @@ Partial Class frmMain
         AddHandler Me.rbSingleSource.CheckedChanged, AddressOf OnSingleSourceChanged
         AddHandler Me.rbDualLink.CheckedChanged, AddressOf OnDualLinkChanged
         AddHandler Me.rbSingleLink.CheckedChanged, AddressOf OnSingleLinkChanged
-        AddHandler Me.btn_AddScheduledItem_Add.Click, AddressOf OnStartClick
-        AddHandler Me.btn_Scheduler_AddNewItem.Click, AddressOf OnApplyClick
-        AddHandler Me.btnScheduleToggle.Click, AddressOf OnScheduleToggle
-        AddHandler Me.monScheduleGrid.CellMouseClick, AddressOf OnGridCellClick2
-        AddHandler Me.monScheduleGrid.Resize, AddressOf UpdateColumnWidth
-        AddHandler Me.monMainCalendar.DateSelected, AddressOf OnDateRangeSelected
-        AddHandler Me.monMainCalendar.DateChanged, AddressOf OnDateChanged
-        AddHandler Me.cboPlanHour.SelectedIndexChanged, AddressOf OnCalendarScrolled
-        AddHandler Me.cboPlanMinute.SelectedIndexChanged, AddressOf OnCalendarScrolled
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

@@ -78,9 +78,9 @@ Partial Public Class frmMain
     Friend WithEvents cb_VideoSource1_Image_FnPList As CustomComboBox
     Friend WithEvents cb_Settings_PrivateOrPublic As CustomComboBox
     Friend WithEvents cb_Settings_PPol As CustomComboBox
-    Friend WithEvents cb_VideoSource2_Quality As CustomComboBox
-    Friend WithEvents cb_AudioSource_Quality As CustomComboBox
-    Friend WithEvents cb_VideoSource1_Quality As CustomComboBox
+    Friend WithEvents cboVideoQuality2 As CustomComboBox
+    Friend WithEvents cboAudioQuality As CustomComboBox
+    Friend WithEvents cboVideoQuality1 As CustomComboBox
     Friend WithEvents cb_VideoSource1_Preset_Framerate As CustomComboBox
     Friend WithEvents cb_VideoSource1_Preset_Bitrate As CustomComboBox
     Friend WithEvents cb_VideoSource1_Preset_OutputWidth As CustomComboBox
