@@ -94,6 +94,7 @@ Partial Public Class frmMain
         My.Settings.Save()
         pnlSetup.Visible = False
         pnlMain.Visible = True
+        If Not globBoolAuthenticatedOK Then subNavigateToLoginPage(3, True, False)
     End Sub
 
     Private Sub btnReload_Click(sender As Object, e As EventArgs)

@@ -99,6 +99,7 @@ Partial Class frmMain
     Friend WithEvents btnLogs As CustomButton
     Friend WithEvents btnFolder As CustomButton
     Friend WithEvents btnUpdate As CustomButton
+    Friend WithEvents grbSectionSpecifics As GroupBox
     Friend WithEvents chkHasSubCompanies As CheckBox
     Friend WithEvents cboOtherCompanies As ComboBox
     Friend WithEvents pnlMainHost As Panel
@@ -178,7 +179,6 @@ Partial Class frmMain
     Friend WithEvents chkWebsiteSettings As CheckBox
     Friend WithEvents chkTwitterSettings As CheckBox
     Friend WithEvents grpRecordingParameters As GroupBox
-    Friend WithEvents grbSectionSpecifics As GroupBox
     Friend WithEvents lblChannel As Label
     Friend WithEvents txtChannel As TextBox
     Friend WithEvents lblAccount1StreamKey As Label
@@ -267,6 +267,7 @@ Partial Class frmMain
         Me.btnStart = New CustomButton()
         Me.tabMain = New TabControl()
         Me.pnlLogin = New Panel()
+        Me.Panel7 = New Panel()
         Me.grbEncodingManagerCommands = New GroupBox()
         Me.flpButtons = New FlowLayoutPanel()
         Me.btnStartRecording = New CustomButton()
@@ -283,6 +284,7 @@ Partial Class frmMain
         Me.btnUpdate = New CustomButton()
         Me.btnPublish = New CustomButton()
         Me.WebView21 = New Microsoft.Web.WebView2.WinForms.WebView2()
+        Me.grbSectionSpecifics = New GroupBox()
         Me.chkAutoLogin = New CheckBox()
         Me.chkHasSubCompanies = New CheckBox()
         Me.cboOtherCompanies = New ComboBox()
@@ -394,7 +396,6 @@ Partial Class frmMain
         Me.chkTwitterSettings = New CheckBox()
         Me.tbAudioSyncAdjustment = New TextBox()
         Me.grpRecordingParameters = New GroupBox()
-        Me.grbSectionSpecifics = New GroupBox()
         Me.lblChannel = New Label()
         Me.txtChannel = New TextBox()
         Me.lblAccount1StreamKey = New Label()
@@ -460,8 +461,10 @@ Partial Class frmMain
         Me.grbServerSettings.SuspendLayout()
         Me.tabMain.SuspendLayout()
         Me.pnlLogin.SuspendLayout()
+        Me.Panel7.SuspendLayout()
         Me.grbEncodingManagerCommands.SuspendLayout()
         Me.flpButtons.SuspendLayout()
+        Me.grbSectionSpecifics.SuspendLayout()
         Me.tp_Details.SuspendLayout()
         Me.tp_Video1.SuspendLayout()
         Me.tp_Video2.SuspendLayout()
@@ -498,7 +501,6 @@ Partial Class frmMain
         Me.pnlLink2Input.SuspendLayout()
         Me.pnlLink2Output.SuspendLayout()
         Me.grpRecordingParameters.SuspendLayout()
-        Me.grbSectionSpecifics.SuspendLayout()
         Me.pnlScheduleHost.SuspendLayout()
         Me.pnlPlanning.SuspendLayout()
         Me.pnlScheduleList.SuspendLayout()
@@ -545,7 +547,7 @@ Partial Class frmMain
         '
         Me.pnlMain.Controls.Add(Me.tabMain)
         Me.pnlMain.Controls.Add(Me.pnlLogin)
-        Me.pnlMain.Controls.Add(Me.grbEncodingManagerCommands)
+        Me.pnlMain.Controls.Add(Me.Panel7)
         Me.pnlMain.Visible = False
         Me.pnlMain.Dock = DockStyle.Fill
         Me.pnlMain.Name = "pnlMain"
@@ -851,16 +853,23 @@ Partial Class frmMain
         'pnlLogin
         '
         Me.pnlLogin.Controls.Add(Me.WebView21)
+        Me.pnlLogin.Controls.Add(Me.grbSectionSpecifics)
         Me.pnlLogin.Dock = DockStyle.Right
         Me.pnlLogin.Name = "pnlLogin"
         Me.pnlLogin.Size = New Size(300, 500)
         '
+        'Panel7
+        '
+        Me.Panel7.Controls.Add(Me.grbEncodingManagerCommands)
+        Me.Panel7.Dock = DockStyle.Top
+        Me.Panel7.Name = "Panel7"
+        Me.Panel7.Size = New Size(1000, 84)
+        '
         'grbEncodingManagerCommands
         '
         Me.grbEncodingManagerCommands.Controls.Add(Me.flpButtons)
-        Me.grbEncodingManagerCommands.Dock = DockStyle.Top
+        Me.grbEncodingManagerCommands.Dock = DockStyle.Fill
         Me.grbEncodingManagerCommands.Name = "grbEncodingManagerCommands"
-        Me.grbEncodingManagerCommands.Size = New Size(1000, 72)
         Me.grbEncodingManagerCommands.Text = "Commandes"
         '
         'flpButtons
@@ -961,8 +970,21 @@ Partial Class frmMain
         '
         'WebView21
         '
-        Me.WebView21.Dock = DockStyle.Fill
+        Me.WebView21.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
+        Me.WebView21.Location = New Point(0, 112)
         Me.WebView21.Name = "WebView21"
+        Me.WebView21.Size = New Size(300, 388)
+        '
+        'grbSectionSpecifics
+        '
+        Me.grbSectionSpecifics.Controls.Add(Me.chkAutoLogin)
+        Me.grbSectionSpecifics.Controls.Add(Me.chkHasSubCompanies)
+        Me.grbSectionSpecifics.Controls.Add(Me.cboOtherCompanies)
+        Me.grbSectionSpecifics.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
+        Me.grbSectionSpecifics.Location = New Point(0, 0)
+        Me.grbSectionSpecifics.Name = "grbSectionSpecifics"
+        Me.grbSectionSpecifics.Size = New Size(300, 110)
+        Me.grbSectionSpecifics.Text = "Compte"
         '
         'chkAutoLogin
         '
@@ -981,9 +1003,9 @@ Partial Class frmMain
         'cboOtherCompanies
         '
         Me.cboOtherCompanies.DropDownStyle = ComboBoxStyle.DropDownList
-        Me.cboOtherCompanies.Location = New Point(200, 43)
+        Me.cboOtherCompanies.Location = New Point(10, 70)
         Me.cboOtherCompanies.Name = "cboOtherCompanies"
-        Me.cboOtherCompanies.Size = New Size(250, 21)
+        Me.cboOtherCompanies.Size = New Size(280, 21)
         '
         'tp_Details
         '
@@ -1049,7 +1071,6 @@ Partial Class frmMain
         'tp_Misc
         '
         Me.tp_Misc.Controls.Add(Me.grpRecordingParameters)
-        Me.tp_Misc.Controls.Add(Me.grbSectionSpecifics)
         Me.tp_Misc.AutoScroll = True
         Me.tp_Misc.UseVisualStyleBackColor = True
         Me.tp_Misc.Name = "tp_Misc"
@@ -1844,16 +1865,6 @@ Partial Class frmMain
         Me.grpRecordingParameters.Name = "grpRecordingParameters"
         Me.grpRecordingParameters.Text = "Paramètres d'enregistrement"
         '
-        'grbSectionSpecifics
-        '
-        Me.grbSectionSpecifics.Controls.Add(Me.chkAutoLogin)
-        Me.grbSectionSpecifics.Controls.Add(Me.chkHasSubCompanies)
-        Me.grbSectionSpecifics.Controls.Add(Me.cboOtherCompanies)
-        Me.grbSectionSpecifics.Dock = DockStyle.Top
-        Me.grbSectionSpecifics.Name = "grbSectionSpecifics"
-        Me.grbSectionSpecifics.Size = New Size(600, 110)
-        Me.grbSectionSpecifics.Text = "Compte"
-        '
         'lblChannel
         '
         Me.lblChannel.AutoSize = True
@@ -2223,8 +2234,6 @@ Partial Class frmMain
         Me.pnlPlanning.PerformLayout()
         Me.pnlScheduleHost.ResumeLayout(False)
         Me.pnlScheduleHost.PerformLayout()
-        Me.grbSectionSpecifics.ResumeLayout(False)
-        Me.grbSectionSpecifics.PerformLayout()
         Me.grpRecordingParameters.ResumeLayout(False)
         Me.grpRecordingParameters.PerformLayout()
         Me.pnlLink2Output.ResumeLayout(False)
@@ -2291,10 +2300,14 @@ Partial Class frmMain
         Me.tp_Video1.PerformLayout()
         Me.tp_Details.ResumeLayout(False)
         Me.tp_Details.PerformLayout()
+        Me.grbSectionSpecifics.ResumeLayout(False)
+        Me.grbSectionSpecifics.PerformLayout()
         Me.flpButtons.ResumeLayout(False)
         Me.flpButtons.PerformLayout()
         Me.grbEncodingManagerCommands.ResumeLayout(False)
         Me.grbEncodingManagerCommands.PerformLayout()
+        Me.Panel7.ResumeLayout(False)
+        Me.Panel7.PerformLayout()
         Me.pnlLogin.ResumeLayout(False)
         Me.pnlLogin.PerformLayout()
         Me.tabMain.ResumeLayout(False)
