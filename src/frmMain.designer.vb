@@ -1978,36 +1978,43 @@ Partial Class frmMain
         '
         'colScheduleId
         '
+        Me.colScheduleId.Width = 60
         Me.colScheduleId.Name = "colScheduleId"
         Me.colScheduleId.HeaderText = "ID"
         '
         'colScheduleName
         '
+        Me.colScheduleName.Width = 100
         Me.colScheduleName.Name = "colScheduleName"
         Me.colScheduleName.HeaderText = "Nom"
         '
         'colScheduleHour
         '
+        Me.colScheduleHour.Width = 100
         Me.colScheduleHour.Name = "colScheduleHour"
         Me.colScheduleHour.HeaderText = "Début"
         '
         'colScheduleDiffHour
         '
+        Me.colScheduleDiffHour.Width = 45
         Me.colScheduleDiffHour.Name = "colScheduleDiffHour"
         Me.colScheduleDiffHour.HeaderText = "Durée (h)"
         '
         'colScheduleState
         '
+        Me.colScheduleState.Width = 60
         Me.colScheduleState.Name = "colScheduleState"
         Me.colScheduleState.HeaderText = "État"
         '
         'colBtnEdit
         '
+        Me.colBtnEdit.Width = 45
         Me.colBtnEdit.Name = "colBtnEdit"
         Me.colBtnEdit.HeaderText = ""
         '
         'colBtnDelete
         '
+        Me.colBtnDelete.Width = 55
         Me.colBtnDelete.Name = "colBtnDelete"
         Me.colBtnDelete.HeaderText = ""
         '
