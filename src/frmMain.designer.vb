@@ -971,9 +971,9 @@ Partial Class frmMain
         'WebView21
         '
         Me.WebView21.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
-        Me.WebView21.Location = New Point(0, 112)
+        Me.WebView21.Location = New Point(0, 142)
         Me.WebView21.Name = "WebView21"
-        Me.WebView21.Size = New Size(300, 388)
+        Me.WebView21.Size = New Size(300, 358)
         '
         'grbSectionSpecifics
         '
@@ -983,7 +983,7 @@ Partial Class frmMain
         Me.grbSectionSpecifics.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         Me.grbSectionSpecifics.Location = New Point(0, 0)
         Me.grbSectionSpecifics.Name = "grbSectionSpecifics"
-        Me.grbSectionSpecifics.Size = New Size(300, 110)
+        Me.grbSectionSpecifics.Size = New Size(300, 140)
         Me.grbSectionSpecifics.Text = "Compte"
         '
         'chkAutoLogin
