@@ -10,10 +10,10 @@ Partial Public Class frmMain
 
     Private Sub InitializeApplication()
         Try
-            prMessageAdd("+Starting")
+            subLog("+Starting")
 
             If txtStreamName.Text = "" Then
-                txtStreamName.Text = Replace(Replace(LCase(Trim(getComputerName())), "", ""), "", "")
+                txtStreamName.Text = Replace(Replace(LCase(Trim(Environment.MachineName)), "", ""), "", "")
             End If
 
             ' The stream name is capped at 5 characters. For example, a 12-character name keeps
@@ -22,7 +22,7 @@ Partial Public Class frmMain
                 txtStreamName.Text = Mid(txtStreamName.Text, 1, 5)
             End If
 
-            prPrintToLog("Loading settings")
+            subLog("Loading settings")
 
             panAudioOnly.Visible = chkAudioOnly.Checked
 
@@ -118,7 +118,7 @@ Partial Public Class frmMain
                 prUpgradeSettings()
             End If
 
-            lblVersion.Text = getVersionString()
+            lblVersion.Text = funcGetVersion()
 
             ' If no video quality option is checked, the first one is chosen.
             If Not rbVideoQuality0.Checked Then
@@ -155,14 +155,14 @@ Partial Public Class frmMain
             UpdateDisplayState()
         Catch ex As Exception
             prExceptionHandler(ex, "")
-            Dim result As DialogResult = ShowMessageBox("Exiting the application. An error has occurred:" & formatError(ex), MessageBoxButtons.OK, MessageBoxIcon.Error, True)
+            Dim result As DialogResult = ShowMessageBox("Exiting the application. An error has occurred:" & funcFormatException(ex.ToString()), MessageBoxButtons.OK, MessageBoxIcon.Error, True)
             prRuntimeLoggerClearSettingsAndExit()
         End Try
     End Sub
 
     Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
         Try
-            prMessageAdd("Starting")
+            subLog("Starting")
 
             ' While restarting after a config error, both closing handlers return at once.
             If globBoolRestartingDueToAConfigurationFileError = True Then
@@ -184,7 +184,7 @@ Partial Public Class frmMain
 
     <DebuggerStepThrough()> Private Sub OnSelectRegionChanged(sender As Object, e As System.EventArgs)
         Try
-            prMessageAdd("Starting")
+            subLog("Starting")
 
             ' This only brings the region form to the front when it exists and is still open. It
             ' never creates one.
@@ -276,7 +276,7 @@ Partial Public Class frmMain
                     Dim sWatch As DateTime = Date.Now
 
                     Do
-                        prWait()
+                        subWait(100)
                     Loop Until Date.Now.Subtract(sWatch).TotalSeconds >= 10 OrElse Not Prop.ReportingErrors
                 End If
             End If
@@ -288,12 +288,12 @@ Partial Public Class frmMain
             Dim tempBoolFixError As Boolean = RunEncodeAttempt(50)
 
             If Not globBoolDECheck2 Then
-                If prDE6_IsAppRunning() Then prDE6_VideoCloseHelper()
+                If Global.App.Instances.ProcessFlagChecker.mma() Then Global.App.Instances.ProcessKiller.mms()
                 Console.WriteLine("frmMain.vb - formClosed" & vbCrLf & vbCrLf & "[IN PROGRESS 25]")
                 Dim sWatchEncoder As DateTime = Date.Now
 
                 Do
-                    prWait(1000)
+                    subWait(1000)
                     If Date.Now.Subtract(sWatchEncoder).TotalSeconds > 30 Then
                         Console.WriteLine("frmMain.vb - formClosed" & vbCrLf & vbCrLf & "[TIMED OUT]")
                         Exit Do
@@ -317,7 +317,7 @@ Partial Public Class frmMain
             ' not in it.
             If globLstControl Is Nothing Then
                 globLstControl = New List(Of Control)
-                GetAllControls(Me, globLstControl)
+                subGetControls(Me, globLstControl)
             End If
             Return globLstControl
         End Get
@@ -408,9 +408,9 @@ Partial Public Class frmMain
                         End If
                     End If
 
-                    ' The item value is the moniker passed through getSafeString. Reselection
+                    ' The item value is the moniker passed through funcDBValueToString. Reselection
                     ' compares against this value.
-                    myNewItem = getComboboxItemA(myString, getSafeString(Trim(myX.MonikerString), "", False), myArrayListD, Nothing)
+                    myNewItem = New ComboboxItem(myString, funcDBValueToString(Trim(myX.MonikerString), "", False), myArrayListD, Nothing)
 
                     Dim rtnValue As Integer = ddVideoSources0.Items.Add(myNewItem)
 
@@ -427,7 +427,7 @@ Partial Public Class frmMain
             ' When there are no devices, a placeholder with an empty value keeps the list from
             ' being empty.
             If ddVideoSources0.Items.Count = 0 Then
-                ddVideoSources0.Items.Insert(0, getComboboxItemA("No Video Sources Currently Available", "", Nothing, Nothing))
+                ddVideoSources0.Items.Insert(0, New ComboboxItem("No Video Sources Currently Available", "", Nothing, Nothing))
             End If
 
             ddVideoSources1.Items.Clear()
@@ -436,7 +436,7 @@ Partial Public Class frmMain
             ' placeholder.
             For myI As Integer = 0 To ddVideoSources0.Items.Count - 1
                 Dim myChangedItem As ComboboxItem = TryCast(ddVideoSources0.Items(myI), ComboboxItem)
-                Dim rtnValue As Integer = ddVideoSources1.Items.Add(getComboboxItemA(myChangedItem.Text, CStr(myChangedItem.Value), CType(myChangedItem.Tag, ArrayList), Nothing))
+                Dim rtnValue As Integer = ddVideoSources1.Items.Add(New ComboboxItem(myChangedItem.Text, CStr(myChangedItem.Value), CType(myChangedItem.Tag, ArrayList), Nothing))
 
                 If myStringSelectedItem1 <> "" Then
                     If myChangedItem.Value = myStringSelectedItem1 Then
@@ -459,5 +459,158 @@ Partial Public Class frmMain
         End Try
 
         globBoolRefreshingDevices = False
+    End Sub
+
+    ''' <summary>
+    ''' The program's data folder, created when missing.
+    ''' </summary>
+    Private ReadOnly Property appDataDir As String
+        Get
+            Dim strDir As String = funcCombinePath(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SynoNor")
+            IO.Directory.CreateDirectory(strDir)
+            Return strDir
+        End Get
+    End Property
+
+    Private ReadOnly Property appResourcesDir As String
+        Get
+            Return funcCombinePath(appDataDir, "Resources")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Stand-in for the licence: no key is held, so the registration is never active.
+    ''' </summary>
+    Private ReadOnly myRegistration As New Registration
+
+    Private Class Registration
+        Public ReadOnly Property IsActive As Boolean
+    End Class
+
+    Private Function isRegistered() As Boolean
+        Return myRegistration.IsActive
+    End Function
+
+    Private Function isFormOpen(ByVal frm As Form) As Boolean
+        Return Application.OpenForms.Cast(Of Form)().Contains(frm)
+    End Function
+
+    Private Function BringWindowToFront(ByVal frm As Form) As Boolean
+        If frm.WindowState = FormWindowState.Minimized Then frm.WindowState = FormWindowState.Normal
+        frm.BringToFront()
+        frm.Activate()
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Takes a control (a preview, a modal form) off the form and frees it.
+    ''' </summary>
+    Private Sub prRemoveControl(ByVal ctl As Control)
+        If ctl.Parent IsNot Nothing Then ctl.Parent.Controls.Remove(ctl)
+        ctl.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' The preview height for a size, scaled to the screen's resolution.
+    ''' </summary>
+    Private Function prScalePreviewSize(ByVal szPreview As Size) As Integer
+        Using g As Graphics = Me.CreateGraphics()
+            Return CInt(szPreview.Height * g.DpiY / 96)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The key a button finds its text box by: the control's Tag, given a new GUID when empty.
+    ''' </summary>
+    Private Function prGetGuid(ByVal ctl As Control) As String
+        If CStr(ctl.Tag) = "" Then ctl.Tag = Guid.NewGuid().ToString()
+        Return CStr(ctl.Tag)
+    End Function
+
+    ''' <summary>
+    ''' A click on the button lets the user pick a folder for the text box whose Tag is strGuid.
+    ''' </summary>
+    Private Sub prAddButtonClickEvent(ByVal btn As Control, ByVal strGuid As String)
+        AddHandler btn.Click, Sub(sender As Object, e As EventArgs)
+                                  Dim txtTarget As Control = MyControls.Find(Function(c) CStr(c.Tag) = strGuid)
+                                  Using fbd As New FolderBrowserDialog With {.SelectedPath = txtTarget.Text}
+                                      If fbd.ShowDialog(Me) = DialogResult.OK Then txtTarget.Text = fbd.SelectedPath
+                                  End Using
+                              End Sub
+    End Sub
+
+    ''' <summary>
+    ''' Adds the encoders ffmpeg offers to the log, so a missing one can be seen there.
+    ''' </summary>
+    Private Sub prFFMpegAddAllEncoders()
+        Try
+            Dim psi As New ProcessStartInfo(Prop.FFMPEGFnP, "-hide_banner -encoders") With {.UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True}
+            Using p As Process = Process.Start(psi)
+                subLog(p.StandardOutput.ReadToEnd())
+            End Using
+        Catch ex As Exception
+            subLogErr(ex, Prop.FFMPEGFnP)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The way out of the program: keeps the window's place, cleans up, then closes the form for good.
+    ''' </summary>
+    Private Sub prRuntimeLoggerClearSettingsAndExit()
+        Try
+            globBoolSubApplicationClosingHit = True
+            If Me.WindowState = FormWindowState.Normal Then My.Settings.WindowPosition = Me.Bounds
+            CleanupBeforeExit()
+        Catch ex As Exception
+            subLogErr(ex, "")
+        End Try
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+    End Sub
+
+    Private Sub prSetSettingsDefaults(ByVal objSettings As My.MySettings, ByVal boolSave As Boolean)
+        objSettings.SettingsVersion = funcGetVersion()
+        If boolSave Then objSettings.Save()
+    End Sub
+
+    ''' <summary>
+    ''' Carries the settings of an earlier version over and marks them as this version's.
+    ''' </summary>
+    Private Sub prUpgradeSettings()
+        My.Settings.Upgrade()
+        prSetSettingsDefaults(My.Settings, True)
+    End Sub
+
+    ''' <summary>
+    ''' The window's place kept at the last exit (empty when none, or when off every screen and boolOnScreenOnly is set).
+    ''' </summary>
+    Private Function prGetSavedWindowPosition(ByVal boolOnScreenOnly As Boolean, ByVal boolWithSize As Boolean) As Rectangle
+        Dim rectSaved As Rectangle = My.Settings.WindowPosition
+        If rectSaved.IsEmpty Then Return rectSaved
+        If Not boolWithSize Then rectSaved.Size = Me.Size
+        If boolOnScreenOnly AndAlso Not Screen.AllScreens.Any(Function(scr) scr.WorkingArea.IntersectsWith(rectSaved)) Then Return Rectangle.Empty
+        Return rectSaved
+    End Function
+
+    Private Sub prRestoreWindowPosition(ByVal rectWindow As Rectangle)
+        If Not rectWindow.IsEmpty Then Me.Bounds = rectWindow
+    End Sub
+
+    Private Sub chkAudioOnly_CheckedChanged(sender As Object, e As EventArgs)
+        panAudioOnly.Visible = chkAudioOnly.Checked
+    End Sub
+
+    ''' <summary>
+    ''' The audio device's settings page can be opened only for a device, not for the "none" entry at index 0.
+    ''' </summary>
+    Private Sub ddAudioDevices1_SelectedIndexChanged(sender As Object, e As EventArgs)
+        btn_AudioSource_Config.Enabled = cboAudioDevice.SelectedIndex > 0
+    End Sub
+
+    Private Sub ddAudioDevices2_SelectedIndexChanged(sender As Object, e As EventArgs)
+        ddAudioDevices1_SelectedIndexChanged(sender, e)
+    End Sub
+
+    Private Sub ddOutputDestinations_SelectedIndexChanged(sender As Object, e As EventArgs)
+        UpdateControlStates(sender, e)
     End Sub
 End Class

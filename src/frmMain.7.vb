@@ -176,7 +176,7 @@ Partial Public Class frmMain
             'GET SELECTED DEVICE NAME
             Dim deviceName As String = SingletonHolder246.ihy(ComboTextReader.fmh(fa.fgf(Me), ""))
             If sender Is InstanceHolder3713.mnm(Me) Then
-                deviceName = SingletonHolder246.ihy(ComboTextReader.fmh(fa.fgf(Me), ""))
+                deviceName = SingletonHolder246.ihy(ComboTextReader.fmh(InstanceHolder3753.mny(Me), ""))
             ElseIf sender Is InstanceHolder3133.mgs(Me) Then
                 deviceName = SingletonHolder246.ihy(ComboTextReader.fmh(InstanceHolder4362.kzv(Me), ""))
             End If
@@ -534,9 +534,9 @@ Partial Public Class frmMain
     Private Sub ReloadIfConnected(Optional ByVal forceReload As Boolean = False)
         Try
             If InstanceHolder254.idq(SingletonHolder423.jxn(Me)) Then
-                ele(Nothing, Nothing)
+                btnReload_Click(Nothing, Nothing)
             ElseIf forceReload Then
-                ele(Nothing, Nothing)
+                btnReload_Click(Nothing, Nothing)
             End If
         Catch ex As Exception
             SingletonHolder374.jmd(ex, "")
@@ -609,6 +609,60 @@ Partial Public Class frmMain
             SingletonHolder374.jmd(ex, "")
         End Try
         InstanceHolder2402.kcp(InstanceHolder329.imm(Me), IntConstants.dqv(29972) <> 0)
+    End Sub
+
+    ''' <summary>
+    ''' Shows a message over the form; the text is logged first when boolLog is set.
+    ''' </summary>
+    Private Function ShowMessageBox(ByVal strMessage As String, ByVal mbButtons As MessageBoxButtons, ByVal mbIcon As MessageBoxIcon, ByVal boolLog As Boolean) As DialogResult
+        If boolLog Then subLog(strMessage)
+        globBoolMessageboxShowing = True
+        Try
+            Return MessageBox.Show(Me, strMessage, Me.Text, mbButtons, mbIcon)
+        Finally
+            globBoolMessageboxShowing = False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Selects the source option given as sender; its own CheckedChanged handler updates the controls that depend on it.
+    ''' </summary>
+    Private Sub OnOptionSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            CType(sender, RadioButton).Checked = True
+        Catch ex As Exception
+            subLogErr(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Removes the file of a session that was not to be recorded, and its data file when boolWithDataFile is set.
+    ''' </summary>
+    Private Sub eqw(ByVal strFnP As String, ByVal boolWithDataFile As Boolean)
+        If Not IO.File.Exists(strFnP) Then Exit Sub
+        subDeleteFile(strFnP)
+        If boolWithDataFile Then subDeleteFile(funcGetDataFileFnPFromMP4FnP(strFnP))
+    End Sub
+
+    ''' <summary>
+    ''' Writes a status into the state cell of the scheduled item being recorded.
+    ''' </summary>
+    Private Sub eqg(ByVal strStatus As String)
+        Try
+            subLog(strStatus)
+            If globIntIndexOfRecordingScheduledItem < monScheduleGrid.Rows.Count Then
+                monScheduleGrid.Rows(globIntIndexOfRecordingScheduledItem).Cells(colScheduleState.Index).Value = strStatus
+            End If
+        Catch ex As Exception
+            subLogErr(ex, "")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Ends the scheduled item: every row's state is set again from its start time.
+    ''' </summary>
+    Private Sub eqf()
+        UpdatePendingRows()
     End Sub
 
 End Class

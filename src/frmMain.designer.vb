@@ -71,6 +71,123 @@ Partial Class frmMain
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "SynoNor"
+        ' -- controls of devices --
+        Me.btn_VideoSource1_Device_Config = New SynoNor.CustomButton()
+        Me.btn_VideoSource2_Device_Config = New SynoNor.CustomButton()
+        Me.btn_AudioSource_Config = New SynoNor.CustomButton()
+        Me.rb_VideoSource1_NoVideo = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource1_UseDevice = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource1_UseScreen = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource1_UseNetwork = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource1_UseVideoFile = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource1_UseImageFile = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource2_UseDevice = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource2_UseScreen = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource2_UseNetwork = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource1_Screen_CaptureMonitor = New System.Windows.Forms.RadioButton()
+        Me.rb_VideoSource2_Screen_CaptureMonitor = New System.Windows.Forms.RadioButton()
+        Me.btn_Record_PauseResume = New SynoNor.CustomButton()
+        Me.txt_Details_Title = New System.Windows.Forms.TextBox()
+        Me.mi_DualEncodeMode = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mi_PictureInPicture = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mi_EnableDiskSpaceChecking = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tmr_Preview = New System.Windows.Forms.Timer(Me.components)
+        '
+        'btn_VideoSource1_Device_Config
+        '
+        Me.btn_VideoSource1_Device_Config.Name = "btn_VideoSource1_Device_Config"
+        '
+        'btn_VideoSource2_Device_Config
+        '
+        Me.btn_VideoSource2_Device_Config.Name = "btn_VideoSource2_Device_Config"
+        '
+        'btn_AudioSource_Config
+        '
+        Me.btn_AudioSource_Config.Name = "btn_AudioSource_Config"
+        '
+        'rb_VideoSource1_NoVideo
+        '
+        Me.rb_VideoSource1_NoVideo.Name = "rb_VideoSource1_NoVideo"
+        '
+        'rb_VideoSource1_UseDevice
+        '
+        Me.rb_VideoSource1_UseDevice.Name = "rb_VideoSource1_UseDevice"
+        '
+        'rb_VideoSource1_UseScreen
+        '
+        Me.rb_VideoSource1_UseScreen.Name = "rb_VideoSource1_UseScreen"
+        '
+        'rb_VideoSource1_UseNetwork
+        '
+        Me.rb_VideoSource1_UseNetwork.Name = "rb_VideoSource1_UseNetwork"
+        '
+        'rb_VideoSource1_UseVideoFile
+        '
+        Me.rb_VideoSource1_UseVideoFile.Name = "rb_VideoSource1_UseVideoFile"
+        '
+        'rb_VideoSource1_UseImageFile
+        '
+        Me.rb_VideoSource1_UseImageFile.Name = "rb_VideoSource1_UseImageFile"
+        '
+        'rb_VideoSource2_UseDevice
+        '
+        Me.rb_VideoSource2_UseDevice.Name = "rb_VideoSource2_UseDevice"
+        '
+        'rb_VideoSource2_UseScreen
+        '
+        Me.rb_VideoSource2_UseScreen.Name = "rb_VideoSource2_UseScreen"
+        '
+        'rb_VideoSource2_UseNetwork
+        '
+        Me.rb_VideoSource2_UseNetwork.Name = "rb_VideoSource2_UseNetwork"
+        '
+        'rb_VideoSource1_Screen_CaptureMonitor
+        '
+        Me.rb_VideoSource1_Screen_CaptureMonitor.Name = "rb_VideoSource1_Screen_CaptureMonitor"
+        '
+        'rb_VideoSource2_Screen_CaptureMonitor
+        '
+        Me.rb_VideoSource2_Screen_CaptureMonitor.Name = "rb_VideoSource2_Screen_CaptureMonitor"
+        '
+        'btn_Record_PauseResume
+        '
+        Me.btn_Record_PauseResume.Text = "str26456"
+        Me.btn_Record_PauseResume.Name = "btn_Record_PauseResume"
+        '
+        'txt_Details_Title
+        '
+        Me.txt_Details_Title.Name = "txt_Details_Title"
+        '
+        'mi_DualEncodeMode
+        '
+        Me.mi_DualEncodeMode.CheckOnClick = True
+        Me.mi_DualEncodeMode.Name = "mi_DualEncodeMode"
+        '
+        'mi_PictureInPicture
+        '
+        Me.mi_PictureInPicture.CheckOnClick = True
+        Me.mi_PictureInPicture.Name = "mi_PictureInPicture"
+        '
+        'mi_EnableDiskSpaceChecking
+        '
+        Me.mi_EnableDiskSpaceChecking.CheckOnClick = True
+        Me.mi_EnableDiskSpaceChecking.Name = "mi_EnableDiskSpaceChecking"
+        '
+        'btnStartRecording: HandleRecordToggle starts a recording while the button shows this text
+        '
+        Me.btnStartRecording.Text = "str26400"
+        '
+        'ddPreviewSettings0, ddPreviewSettings1, ddPreviewSizes0, ddPreviewSizes1: the preview presets InitializeApplication reads
+        '
+        Me.ddPreviewSettings0.Items.Add(New SynoNor.ComboboxItem("320", "320", New System.Collections.ArrayList(), Nothing))
+        Me.ddPreviewSettings0.SelectedIndex = 0
+        Me.ddPreviewSettings1.Items.Add(New SynoNor.ComboboxItem("320", "320", New System.Collections.ArrayList(), Nothing))
+        Me.ddPreviewSettings1.SelectedIndex = 0
+        Me.ddPreviewSizes0.Items.Add(New SynoNor.ComboboxItem("1.0", "1.0", New System.Collections.ArrayList(), Nothing))
+        Me.ddPreviewSizes0.SelectedIndex = 0
+        Me.ddPreviewSizes1.Items.Add(New SynoNor.ComboboxItem("1.0", "1.0", New System.Collections.ArrayList(), Nothing))
+        Me.ddPreviewSizes1.SelectedIndex = 0
+        ' -- end devices --
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

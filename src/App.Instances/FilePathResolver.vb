@@ -1,0 +1,7 @@
+Namespace Global.App.Instances
+    Friend NotInheritable Class FilePathResolver
+        Public Shared Function kzz(ByVal cbX As ComboBox) As ComboBox.ObjectCollection
+            Return cbX.Items
+        End Function
+    End Class
+End Namespace
