@@ -554,12 +554,13 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' The way out of the program: keeps the window's place, cleans up, then closes the form for good.
+    ''' The way out of the program: keeps the window's place and the settings, cleans up, then closes the form for good.
     ''' </summary>
     Private Sub prRuntimeLoggerClearSettingsAndExit()
         Try
             globBoolSubApplicationClosingHit = True
             If Me.WindowState = FormWindowState.Normal Then My.Settings.WindowPosition = Me.Bounds
+            SaveSettings()
             CleanupBeforeExit()
         Catch ex As Exception
             subLogErr(ex, "")

@@ -612,19 +612,6 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Shows a message over the form; the text is logged first when boolLog is set.
-    ''' </summary>
-    Private Function ShowMessageBox(ByVal strMessage As String, ByVal mbButtons As MessageBoxButtons, ByVal mbIcon As MessageBoxIcon, ByVal boolLog As Boolean) As DialogResult
-        If boolLog Then subLog(strMessage)
-        globBoolMessageboxShowing = True
-        Try
-            Return MessageBox.Show(Me, strMessage, Me.Text, mbButtons, mbIcon)
-        Finally
-            globBoolMessageboxShowing = False
-        End Try
-    End Function
-
-    ''' <summary>
     ''' Selects the source option given as sender; its own CheckedChanged handler updates the controls that depend on it.
     ''' </summary>
     Private Sub OnOptionSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)

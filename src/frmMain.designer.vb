@@ -187,6 +187,13 @@ Partial Class frmMain
         Me.ddPreviewSizes0.SelectedIndex = 0
         Me.ddPreviewSizes1.Items.Add(New SynoNor.ComboboxItem("1.0", "1.0", New System.Collections.ArrayList(), Nothing))
         Me.ddPreviewSizes1.SelectedIndex = 0
+        AddHandler Me.btn_VideoSource1_Device_Config.Click, AddressOf SelectCaptureDevice
+        AddHandler Me.btn_VideoSource2_Device_Config.Click, AddressOf SelectCaptureDevice
+        AddHandler Me.btn_AudioSource_Config.Click, AddressOf SelectCaptureDevice
+        AddHandler Me.ddVideoSources0.SelectedIndexChanged, AddressOf UpdateControlStates
+        AddHandler Me.ddVideoSources1.SelectedIndexChanged, AddressOf UpdateControlStates
+        AddHandler Me.chkAudioOnly.CheckedChanged, AddressOf chkAudioOnly_CheckedChanged
+        AddHandler Me.cboAudioDevice.SelectedIndexChanged, AddressOf ddAudioDevices1_SelectedIndexChanged
         ' -- end devices --
         Me.ResumeLayout(False)
         Me.PerformLayout()
