@@ -519,20 +519,23 @@ Partial Public Class frmMain
         End Using
     End Function
 
+    Private dicGuidControls As New Dictionary(Of String, Control)
+
     ''' <summary>
-    ''' The key a button finds its text box by: the control's Tag, given a new GUID when empty.
+    ''' A new key for a control, by which a button finds it again.
     ''' </summary>
     Private Function prGetGuid(ByVal ctl As Control) As String
-        If CStr(ctl.Tag) = "" Then ctl.Tag = Guid.NewGuid().ToString()
-        Return CStr(ctl.Tag)
+        Dim strGuid As String = Guid.NewGuid().ToString()
+        dicGuidControls(strGuid) = ctl
+        Return strGuid
     End Function
 
     ''' <summary>
-    ''' A click on the button lets the user pick a folder for the text box whose Tag is strGuid.
+    ''' A click on the button lets the user pick a folder for the text box of the key strGuid.
     ''' </summary>
     Private Sub prAddButtonClickEvent(ByVal btn As Control, ByVal strGuid As String)
         AddHandler btn.Click, Sub(sender As Object, e As EventArgs)
-                                  Dim txtTarget As Control = MyControls.Find(Function(c) CStr(c.Tag) = strGuid)
+                                  Dim txtTarget As Control = dicGuidControls(strGuid)
                                   Using fbd As New FolderBrowserDialog With {.SelectedPath = txtTarget.Text}
                                       If fbd.ShowDialog(Me) = DialogResult.OK Then txtTarget.Text = fbd.SelectedPath
                                   End Using

@@ -612,7 +612,7 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Selects the source option given as sender; its own CheckedChanged handler updates the controls that depend on it.
+    ''' Selects the video source option given as sender (one of the source RadioButtons).
     ''' </summary>
     Private Sub OnOptionSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
