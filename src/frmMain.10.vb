@@ -118,14 +118,14 @@ Partial Public Class frmMain
                     ' In the two restricted cases the list holds one fixed item and is disabled,
                     ' so the user cannot change it.
                     cboAllowedAdditions.Items.Clear()
-                    cboAllowedAdditions.Items.Add(New clsComboItem("No additions allowed", CStr(0), Nothing, Nothing))
+                    cboAllowedAdditions.Items.Add(New ComboboxItem("No additions allowed", CStr(0), Nothing, Nothing))
                     cboAllowedAdditions.SelectedIndex = 0
                     cboAllowedAdditions.Enabled = False
                     ToolTip1.SetToolTip(cboAllowedAdditions, "No additions allowed")
 
                 Case AppAddPermission.Active.FacebookReRecording_Only
                     cboAllowedAdditions.Items.Clear()
-                    cboAllowedAdditions.Items.Add(New clsComboItem("Re-recording only", CStr(1), Nothing, Nothing))
+                    cboAllowedAdditions.Items.Add(New ComboboxItem("Re-recording only", CStr(1), Nothing, Nothing))
                     cboAllowedAdditions.SelectedIndex = 0
                     cboAllowedAdditions.Enabled = False
                     ToolTip1.SetToolTip(cboAllowedAdditions, "Re-recording only")
@@ -138,8 +138,8 @@ Partial Public Class frmMain
                         intSelected = CInt(Utilities.GetComboValue(cboAllowedAdditions, ""))
                     End If
                     cboAllowedAdditions.Items.Clear()
-                    cboAllowedAdditions.Items.Add(New clsComboItem("Re-recording only", CStr(1), Nothing, Nothing))
-                    cboAllowedAdditions.Items.Add(New clsComboItem("No additions allowed", CStr(0), Nothing, Nothing))
+                    cboAllowedAdditions.Items.Add(New ComboboxItem("Re-recording only", CStr(1), Nothing, Nothing))
+                    cboAllowedAdditions.Items.Add(New ComboboxItem("No additions allowed", CStr(0), Nothing, Nothing))
                     cboAllowedAdditions.SelectedIndex = 0
                     If intSelected = CInt("1") Then
                         cboAllowedAdditions.SelectedIndex = 1
