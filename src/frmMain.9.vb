@@ -74,13 +74,13 @@ Partial Public Class frmMain
                     If blnRegister Then
                         state = New PendingState(state)
                         state.Form = Me
-                        Dim strDataFileFnP As String = fnGetDataFileFnP(globActiveRecording.FnP(0))
+                        Dim strDataFileFnP As String = funcGetDataFileFnPFromMP4FnP(globActiveRecording.FnP(0))
                         If Not CheckVRConnection(False) Then
                             StopRecording(1, False, "" & strDataFileFnP & "")
                             Exit Sub
                         End If
-                        Prop.CurrentQueueItem = New clsQueueItem()
-                        Prop.CurrentQueueItem.DataFileFnP = fnGetDataFileFnP(globActiveRecording.FnP(0))
+                        Prop.CurrentQueueItem = New QueueItem()
+                        Prop.CurrentQueueItem.DataFileFnP = funcGetDataFileFnPFromMP4FnP(globActiveRecording.FnP(0))
                         Dim worker As BackgroundWorker = New BackgroundWorker()
                         state.Tag = GetServerUrl()
                         AddHandler worker.DoWork, AddressOf state.DoWork
@@ -137,7 +137,7 @@ Partial Public Class frmMain
                     decText = 0
                 End If
 
-                lblEncodingTimeElapsed.Text = fnSecondsToTimeString(Math.Round(decText))
+                lblEncodingTimeElapsed.Text = funcSecondsToFormattedTime(Math.Round(decText))
                 SetOutputFile(strText & lblEncodingTimeElapsed.Text)
 
                 ' -1 means no fault was found. Each code names the first failed check: 0/1 stream
@@ -216,9 +216,9 @@ Partial Public Class frmMain
                     ' For example, a 90 minute limit with 5000 s elapsed leaves 5400 - 5000 = 400
                     ' s.
                     Dim intSecsRemaining As Integer = CInt(CInt(cboMaxRecordingLength.Text) * 60 - Math.Round(decText))
-                    lblTmp.Text = fnSecondsToTimeString(Math.Round(CDec(intSecsRemaining)))
+                    lblTmp.Text = funcSecondsToFormattedTime(Math.Round(CDec(intSecsRemaining)))
                     If CInt(cboMaxRecordingLength.Text) * 60 - decText <= 0 Then
-                        lblEncodingTimeElapsed.Text = fnSecondsToTimeString(CInt(cboMaxRecordingLength.Text.Split(" "c)(0)))
+                        lblEncodingTimeElapsed.Text = funcSecondsToFormattedTime(CInt(cboMaxRecordingLength.Text.Split(" "c)(0)) * 60)
                         lblTmp.Text = ""
                         If globBoolInSubRecordStop Then
                             subLog("")
@@ -354,7 +354,7 @@ Partial Public Class frmMain
                 If DateTime.Now.Subtract(globDTLastLocallyCalledWNDProc).TotalSeconds > 10 Then
                     If fnGetDefaultAudioDeviceId() <> fnGetSelectedAudioDeviceId() Then
                         subLog("" & fnGetSelectedAudioDeviceId() & "" & fnGetDefaultAudioDeviceId() & "")
-                        subSetStatus("")
+                        subStatus("")
                         RefreshDevices(Nothing, Nothing)
                     End If
                 End If
@@ -523,10 +523,10 @@ Partial Public Class frmMain
             strSettings = Replace(strSettings, "", intMenuValue.ToString())
             ' The result is the temp file write's return value. A non-empty result is prefixed and
             ' logged below.
-            strResult = fnWriteTextFile(fnCombinePath(fnGetTempFolder(), "", "", "", "", "", ""), strSettings, System.Text.Encoding.UTF8, False)
+            strResult = funcSaveTextFile(fnCombinePath(fnGetTempFolder(), "", "", "", "", "", ""), strSettings, System.Text.Encoding.UTF8, False)
             ' The copy to the log file is best effort, and its failures are ignored.
             Try
-                Dim strLogResult As String = fnWriteTextFile(strLogFnP, strSettings, System.Text.Encoding.UTF8, False)
+                Dim strLogResult As String = funcSaveTextFile(strLogFnP, strSettings, System.Text.Encoding.UTF8, False)
             Catch ex As Exception
             End Try
         Catch ex As Exception

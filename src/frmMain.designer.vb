@@ -71,6 +71,9 @@ Partial Class frmMain
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "SynoNor"
+        ' -- controls of recording --
+        AddHandler Me.btn_Record_PauseResume.Click, AddressOf TogglePause
+        ' -- end recording --
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

@@ -1,4 +1,4 @@
-Namespace App.Instances
+Namespace Global.App.Instances
     ''' <summary>
     ''' The program's own strings, each under its key: a call answers "str" and its number.
     ''' </summary>
