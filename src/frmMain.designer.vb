@@ -2832,6 +2832,9 @@ Partial Class frmMain
         AddHandler Me.chkAudioOnly.CheckedChanged, AddressOf chkAudioOnly_CheckedChanged
         AddHandler Me.cboAudioDevice.SelectedIndexChanged, AddressOf ddAudioDevices1_SelectedIndexChanged
         ' -- end devices --
+        ' -- controls of recording --
+        AddHandler Me.btn_Record_PauseResume.Click, AddressOf TogglePause
+        ' -- end recording --
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
