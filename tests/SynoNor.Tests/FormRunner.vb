@@ -1,0 +1,30 @@
+Imports SynoNor
+
+''' <summary>
+''' Starts the main form as My.MyApplication does and pumps its messages; dialogs the program opens
+''' (message boxes, a second window) are answered with their default button so a run goes on unattended.
+''' </summary>
+Friend Module FormRunner
+
+    Friend Sub Pump(ByVal intMilliseconds As Integer)
+        Dim dtEnd As Date = Date.Now.AddMilliseconds(intMilliseconds)
+        Do While Date.Now < dtEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Friend Function StartMainForm() As frmMain
+        Dim tmrDialogs As New Timer With {.Interval = 300}
+        AddHandler tmrDialogs.Tick, Sub()
+                                        For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                            If frm.Modal Then frm.Close()
+                                        Next
+                                    End Sub
+        tmrDialogs.Start()
+        Dim frmX As New frmMain()
+        frmX.Show()
+        Pump(8000)
+        Return frmX
+    End Function
+End Module
