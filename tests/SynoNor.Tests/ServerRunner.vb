@@ -1,0 +1,40 @@
+''' <summary>
+''' Runs the web server replacement (stubs/server) on a free loopback port, with its own data folder and
+''' one account, and points the program at it as Ini.txt's SERVER_URL does.
+''' </summary>
+Friend Class ServerRunner
+    Implements IDisposable
+
+    Friend Const User As String = "demo"
+    Friend Const Password As String = "secret"
+    Friend ReadOnly Port As Integer
+    Friend ReadOnly DataFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "synonor-server-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly objProcess As Process
+
+    Friend Sub New()
+        Dim objProbe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        objProbe.Start()
+        Port = CType(objProbe.LocalEndpoint, Net.IPEndPoint).Port
+        objProbe.Stop()
+        Dim strDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.File.Exists(IO.Path.Combine(strDir, "stubs", "server", "Server.vbproj"))
+            strDir = IO.Path.GetDirectoryName(strDir.TrimEnd("/"c))
+        Loop
+        Dim strExe As String = IO.Path.Combine(strDir, "stubs", "server", "bin", "Debug", "net48", "SynoNorServer.exe")
+        objProcess = Process.Start(New ProcessStartInfo("mono", """" & strExe & """ " & Port & " """ & DataFolder & """ " & User & ":" & Password & ":Demo") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        objProcess.StandardOutput.ReadLine()
+        ' The program reads the address as Ini.txt gives it: the protocol key, then host, port and path.
+        SynoNor.Ini.SERVER_URL = "str92862127.0.0.1:" & Port & "/str109601/"
+    End Sub
+
+    Friend ReadOnly Property Url As String
+        Get
+            Return "http://127.0.0.1:" & Port & "/str109601/"
+        End Get
+    End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not objProcess.HasExited Then objProcess.Kill()
+        objProcess.WaitForExit()
+    End Sub
+End Class
