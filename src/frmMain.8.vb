@@ -812,7 +812,7 @@ Partial Public Class frmMain
     ''' Pauses or resumes the recording. A pause ends the parts being written and shows the paused
     ''' picture; a resume starts each stream on its next part.
     ''' </summary>
-    Private Sub TogglePause(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TogglePause(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Record_PauseResume.Click
         Try
             If globActiveRecording Is Nothing OrElse globActiveRecording.IsPreview OrElse globBoolInSubRecordStop Then Exit Sub
             EndEncoderProcesses()

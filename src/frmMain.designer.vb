@@ -72,7 +72,55 @@ Partial Class frmMain
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "SynoNor"
         ' -- controls of recording --
-        AddHandler Me.btn_Record_PauseResume.Click, AddressOf TogglePause
+        Me.lbl_Record_Status = New System.Windows.Forms.Label()
+        Me.pnl_PTZ1 = New System.Windows.Forms.Panel()
+        Me.pnl_PTZ2 = New System.Windows.Forms.Panel()
+        Me.rb_AudioSource_EncodeOnVideoStream1 = New System.Windows.Forms.RadioButton()
+        Me.chk_VideoSource1_Network_Device_CaptureAudioIfAvailable = New System.Windows.Forms.CheckBox()
+        Me.chk_VideoSource2_Network_Device_CaptureAudioIfAvailable = New System.Windows.Forms.CheckBox()
+        Me.chk_VideoSource1_Network_Device_PTZ = New System.Windows.Forms.CheckBox()
+        Me.chk_VideoSource2_Network_Device_PTZ = New System.Windows.Forms.CheckBox()
+        '
+        'lbl_Record_Status
+        '
+        Me.lbl_Record_Status.AutoSize = True
+        Me.lbl_Record_Status.Name = "lbl_Record_Status"
+        '
+        'pnl_PTZ1
+        '
+        Me.pnl_PTZ1.Name = "pnl_PTZ1"
+        Me.pnl_PTZ1.Visible = False
+        '
+        'pnl_PTZ2
+        '
+        Me.pnl_PTZ2.Name = "pnl_PTZ2"
+        Me.pnl_PTZ2.Visible = False
+        '
+        'rb_AudioSource_EncodeOnVideoStream1
+        '
+        Me.rb_AudioSource_EncodeOnVideoStream1.AutoSize = True
+        Me.rb_AudioSource_EncodeOnVideoStream1.Checked = True
+        Me.rb_AudioSource_EncodeOnVideoStream1.Name = "rb_AudioSource_EncodeOnVideoStream1"
+        '
+        'chk_VideoSource1_Network_Device_CaptureAudioIfAvailable
+        '
+        Me.chk_VideoSource1_Network_Device_CaptureAudioIfAvailable.AutoSize = True
+        Me.chk_VideoSource1_Network_Device_CaptureAudioIfAvailable.Name = "chk_VideoSource1_Network_Device_CaptureAudioIfAvailable"
+        '
+        'chk_VideoSource2_Network_Device_CaptureAudioIfAvailable
+        '
+        Me.chk_VideoSource2_Network_Device_CaptureAudioIfAvailable.AutoSize = True
+        Me.chk_VideoSource2_Network_Device_CaptureAudioIfAvailable.Name = "chk_VideoSource2_Network_Device_CaptureAudioIfAvailable"
+        '
+        'chk_VideoSource1_Network_Device_PTZ
+        '
+        Me.chk_VideoSource1_Network_Device_PTZ.AutoSize = True
+        Me.chk_VideoSource1_Network_Device_PTZ.Name = "chk_VideoSource1_Network_Device_PTZ"
+        '
+        'chk_VideoSource2_Network_Device_PTZ
+        '
+        Me.chk_VideoSource2_Network_Device_PTZ.AutoSize = True
+        Me.chk_VideoSource2_Network_Device_PTZ.Name = "chk_VideoSource2_Network_Device_PTZ"
         ' -- end recording --
         Me.ResumeLayout(False)
         Me.PerformLayout()
