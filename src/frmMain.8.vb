@@ -761,7 +761,8 @@ Partial Public Class frmMain
             If globActiveRecording.EncodeProcess(intStream) IsNot Nothing Then EndEncoderProcess(globActiveRecording.EncodeProcess(intStream))
             Dim arrSettings As String() = Split(fnDefaultEncoderSettings(), vbCrLf)
             Dim blnAudio As Boolean = globActiveRecording.HasAudio(intStream) AndAlso Not globActiveRecording.IsPaused
-            Dim strArgs As String = "-hide_banner -nostats -loglevel error " & If(globActiveRecording.HasVideo OrElse Not blnAudio, arrSettings(0) & " ", "") & If(blnAudio, arrSettings(1) & " ", "") & arrSettings(2) & " -b:v " & globActiveRecording.VideoBitrate(intStream) & "k "
+            Dim strArgs As String = "-hide_banner -nostats -loglevel " & If(blnAudio, "info ", "error ") & If(globActiveRecording.HasVideo OrElse Not blnAudio, arrSettings(0) & " ", "") & If(blnAudio, arrSettings(1) & " ", "") & arrSettings(2) & " -b:v " & globActiveRecording.VideoBitrate(intStream) & "k "
+            If blnAudio Then strArgs &= "-af asetnsamples=n=4800,astats=metadata=1:reset=1,ametadata=mode=print:key=lavfi.astats.Overall.RMS_level "
             If blnPreview Then
                 strArgs &= "-f null -"
             Else
@@ -769,7 +770,11 @@ Partial Public Class frmMain
                 strArgs &= "-y """ & strFnP & """"
             End If
             subLog("Encoder " & intStream & ": " & FileNames.FfmpegPath & " " & strArgs)
-            Dim objProcess As Process = Process.Start(New ProcessStartInfo(FileNames.FfmpegPath, strArgs) With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardInput = True})
+            Dim objProcess As Process = Process.Start(New ProcessStartInfo(FileNames.FfmpegPath, strArgs) With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardInput = True, .RedirectStandardError = blnAudio})
+            If blnAudio Then
+                AddHandler objProcess.ErrorDataReceived, AddressOf OnEncoderLevel
+                objProcess.BeginErrorReadLine()
+            End If
             globLstEncodeProcess.Add(objProcess)
             globActiveRecording.EncodeProcess(intStream) = objProcess
             If Not globActiveRecording.HasBeenPaused Then globActiveRecording.EncoderHasConfirmedStreamStartTime = True
@@ -780,6 +785,24 @@ Partial Public Class frmMain
             Return ex.Message
         End Try
     End Function
+
+    ''' <summary>
+    ''' The audio level the encoder logs (RMS in dB), handed to WndProc as the encoder's VU meter
+    ''' messages (&H8002, left and right), which cannot reach the form from another process here.
+    ''' </summary>
+    Private Sub OnEncoderLevel(ByVal sender As Object, ByVal e As DataReceivedEventArgs)
+        Dim dblDb As Double
+        If e.Data Is Nothing OrElse Not e.Data.Contains("RMS_level=") OrElse Not Double.TryParse(e.Data.Substring(e.Data.LastIndexOf("="c) + 1), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dblDb) Then Exit Sub
+        Dim intLevel As Integer = CInt(32767 * Math.Pow(10, dblDb / 20))
+        Try
+            BeginInvoke(New Action(Sub()
+                                       For intChannel As Integer = 0 To 1
+                                           WndProc(Message.Create(Handle, &H8002, New IntPtr(intChannel), New IntPtr(intLevel)))
+                                       Next
+                                   End Sub))
+        Catch ex As Exception
+        End Try
+    End Sub
 
     ''' <summary>Ends every encoder the form started, each finishing its file first.</summary>
     Friend Sub EndEncoderProcesses()
@@ -876,7 +899,7 @@ Partial Public Class frmMain
     ''' ffmpeg's test picture and tone stand in for the capture devices.
     ''' </summary>
     Private Function fnDefaultEncoderSettings() As String
-        Return "-re -f lavfi -i testsrc=size=1280x720:rate=25" & vbCrLf & "-re -f lavfi -i sine=frequency=440:sample_rate=48000" & vbCrLf & "-c:v libx264 -preset ultrafast -pix_fmt yuv420p -c:a aac"
+        Return "-re -f lavfi -i testsrc=size=1280x720:rate=25" & vbCrLf & "-re -f lavfi -i sine=frequency=440:beep_factor=4:sample_rate=48000" & vbCrLf & "-c:v libx264 -preset ultrafast -pix_fmt yuv420p -c:a aac"
     End Function
 
     Private Function fnGetLogFolder() As String
