@@ -4,7 +4,6 @@ Namespace Global.App.Instances
     ''' </summary>
     Friend NotInheritable Class IntConstants
         Private Shared ReadOnly dicValues As New Dictionary(Of Integer, Double) From {
-            {0, 0},
             {72, 0},
             {76, 0},
             {80, 0},
