@@ -2260,7 +2260,6 @@ Partial Class frmMain
         Me.cb_VideoSource1_Network_AddressList = New SynoNor.CustomComboBox()
         Me.lbl_VideoSource1_Network_Device_NoDevicesPresent = New System.Windows.Forms.Label()
         Me.txt_VideoSource1_Network_SelectedDBIDorURL = New System.Windows.Forms.TextBox()
-        Me.rb_VideoSource1_UseNetwork = New System.Windows.Forms.RadioButton()
         Me.cb_VideoSource2_Network_EditPresets_AddressList = New SynoNor.CustomComboBox()
         Me.txt_VideoSource2_Network_EditPresets_DeviceName = New System.Windows.Forms.TextBox()
         Me.txt_VideoSource2_Network_EditPresets_DeviceURL = New System.Windows.Forms.TextBox()
@@ -2271,7 +2270,6 @@ Partial Class frmMain
         Me.cb_VideoSource2_Network_AddressList = New SynoNor.CustomComboBox()
         Me.lbl_VideoSource2_Network_Device_NoDevicesPresent = New System.Windows.Forms.Label()
         Me.txt_VideoSource2_Network_SelectedDBIDorURL = New System.Windows.Forms.TextBox()
-        Me.rb_VideoSource2_UseNetwork = New System.Windows.Forms.RadioButton()
         Me.btn_Scheduler_AddNewItem = New SynoNor.CustomButton()
         Me.btn_AddScheduledItem_Add = New SynoNor.CustomButton()
         Me.tmr_ScheduleActive = New System.Windows.Forms.Timer(Me.components)
@@ -2444,11 +2442,6 @@ Partial Class frmMain
         Me.txt_VideoSource1_Network_SelectedDBIDorURL.Name = "txt_VideoSource1_Network_SelectedDBIDorURL"
         Me.txt_VideoSource1_Network_SelectedDBIDorURL.ReadOnly = True
         '
-        'rb_VideoSource1_UseNetwork
-        '
-        Me.rb_VideoSource1_UseNetwork.Name = "rb_VideoSource1_UseNetwork"
-        Me.rb_VideoSource1_UseNetwork.AutoSize = True
-        '
         'cb_VideoSource2_Network_EditPresets_AddressList
         '
         Me.cb_VideoSource2_Network_EditPresets_AddressList.Name = "cb_VideoSource2_Network_EditPresets_AddressList"
@@ -2498,11 +2491,6 @@ Partial Class frmMain
         '
         Me.txt_VideoSource2_Network_SelectedDBIDorURL.Name = "txt_VideoSource2_Network_SelectedDBIDorURL"
         Me.txt_VideoSource2_Network_SelectedDBIDorURL.ReadOnly = True
-        '
-        'rb_VideoSource2_UseNetwork
-        '
-        Me.rb_VideoSource2_UseNetwork.Name = "rb_VideoSource2_UseNetwork"
-        Me.rb_VideoSource2_UseNetwork.AutoSize = True
         '
         'btn_Scheduler_AddNewItem
         '
@@ -2883,6 +2871,260 @@ Partial Class frmMain
         Me.chk_VideoSource2_Network_Device_PTZ.AutoSize = True
         Me.chk_VideoSource2_Network_Device_PTZ.Name = "chk_VideoSource2_Network_Device_PTZ"
         ' -- end recording --
+        ' -- placement of the blocks' controls (ui) --
+        Me.pnl_VideoSource1ParentContainer = New System.Windows.Forms.Panel()
+        Me.pnl_VideoSource2ParentContainer = New System.Windows.Forms.Panel()
+        Me.pnl_TP_VideoSource1_UseScreen = New System.Windows.Forms.Panel()
+        Me.pnl_TPVideoSource_Network_AddDevice1 = New SynoNor.CustomPanel()
+        Me.pnl_TPVideoSource_Network_AddDevice2 = New SynoNor.CustomPanel()
+        '
+        'pnl_VideoSource1ParentContainer
+        '
+        Me.pnl_VideoSource1ParentContainer.Controls.Add(Me.rb_VideoSource1_NoVideo)
+        Me.pnl_VideoSource1ParentContainer.Controls.Add(Me.rb_VideoSource1_UseDevice)
+        Me.pnl_VideoSource1ParentContainer.Controls.Add(Me.rb_VideoSource1_UseScreen)
+        Me.pnl_VideoSource1ParentContainer.Controls.Add(Me.rb_VideoSource1_UseNetwork)
+        Me.pnl_VideoSource1ParentContainer.Controls.Add(Me.rb_VideoSource1_UseVideoFile)
+        Me.pnl_VideoSource1ParentContainer.Controls.Add(Me.rb_VideoSource1_UseImageFile)
+        Me.pnl_VideoSource1ParentContainer.Location = New Point(480, 185)
+        Me.pnl_VideoSource1ParentContainer.Name = "pnl_VideoSource1ParentContainer"
+        Me.pnl_VideoSource1ParentContainer.Size = New Size(105, 135)
+        Me.rb_VideoSource1_NoVideo.Location = New Point(0, 0)
+        Me.rb_VideoSource1_NoVideo.Text = "Sans vidéo"
+        Me.rb_VideoSource1_UseDevice.Location = New Point(0, 22)
+        Me.rb_VideoSource1_UseDevice.Text = "Appareil 1"
+        Me.rb_VideoSource1_UseScreen.Location = New Point(0, 44)
+        Me.rb_VideoSource1_UseScreen.Text = "Écran 1"
+        Me.rb_VideoSource1_UseNetwork.Location = New Point(0, 66)
+        Me.rb_VideoSource1_UseNetwork.Text = "Réseau 1"
+        Me.rb_VideoSource1_UseVideoFile.Location = New Point(0, 88)
+        Me.rb_VideoSource1_UseVideoFile.Text = "Fichier vidéo"
+        Me.rb_VideoSource1_UseImageFile.Location = New Point(0, 110)
+        Me.rb_VideoSource1_UseImageFile.Text = "Image"
+        '
+        'pnl_VideoSource2ParentContainer
+        '
+        Me.pnl_VideoSource2ParentContainer.Controls.Add(Me.rb_VideoSource2_UseDevice)
+        Me.pnl_VideoSource2ParentContainer.Controls.Add(Me.rb_VideoSource2_UseScreen)
+        Me.pnl_VideoSource2ParentContainer.Controls.Add(Me.rb_VideoSource2_UseNetwork)
+        Me.pnl_VideoSource2ParentContainer.Location = New Point(590, 185)
+        Me.pnl_VideoSource2ParentContainer.Name = "pnl_VideoSource2ParentContainer"
+        Me.pnl_VideoSource2ParentContainer.Size = New Size(100, 70)
+        Me.rb_VideoSource2_UseDevice.Location = New Point(0, 0)
+        Me.rb_VideoSource2_UseDevice.Text = "Appareil 2"
+        Me.rb_VideoSource2_UseScreen.Location = New Point(0, 22)
+        Me.rb_VideoSource2_UseScreen.Text = "Écran 2"
+        Me.rb_VideoSource2_UseNetwork.Location = New Point(0, 44)
+        Me.rb_VideoSource2_UseNetwork.Text = "Réseau 2"
+        '
+        'pnl_TP_VideoSource1_UseScreen
+        '
+        Me.pnl_TP_VideoSource1_UseScreen.Controls.Add(Me.rb_VideoSource1_Screen_CaptureMonitor)
+        Me.pnl_TP_VideoSource1_UseScreen.Location = New Point(590, 260)
+        Me.pnl_TP_VideoSource1_UseScreen.Name = "pnl_TP_VideoSource1_UseScreen"
+        Me.pnl_TP_VideoSource1_UseScreen.Size = New Size(100, 22)
+        Me.rb_VideoSource1_Screen_CaptureMonitor.Text = "Écran entier 1"
+        '
+        'tp_Video1: device settings buttons, audio on stream 1, network sources
+        '
+        Me.tp_Video1.Controls.Add(Me.pnl_VideoSource1ParentContainer)
+        Me.tp_Video1.Controls.Add(Me.pnl_VideoSource2ParentContainer)
+        Me.tp_Video1.Controls.Add(Me.pnl_TP_VideoSource1_UseScreen)
+        Me.tp_Video1.Controls.Add(Me.btn_VideoSource1_Device_Config)
+        Me.tp_Video1.Controls.Add(Me.btn_VideoSource2_Device_Config)
+        Me.tp_Video1.Controls.Add(Me.btn_AudioSource_Config)
+        Me.tp_Video1.Controls.Add(Me.rb_AudioSource_EncodeOnVideoStream1)
+        Me.tp_Video1.Controls.Add(Me.cb_VideoSource1_Network_AddressList)
+        Me.tp_Video1.Controls.Add(Me.txt_VideoSource1_Network_SelectedDBIDorURL)
+        Me.tp_Video1.Controls.Add(Me.lbl_VideoSource1_Network_Device_NoDevicesPresent)
+        Me.tp_Video1.Controls.Add(Me.chk_VideoSource1_Network_Device_CaptureAudioIfAvailable)
+        Me.tp_Video1.Controls.Add(Me.chk_VideoSource1_Network_Device_PTZ)
+        Me.tp_Video1.Controls.Add(Me.cb_VideoSource2_Network_AddressList)
+        Me.tp_Video1.Controls.Add(Me.txt_VideoSource2_Network_SelectedDBIDorURL)
+        Me.tp_Video1.Controls.Add(Me.lbl_VideoSource2_Network_Device_NoDevicesPresent)
+        Me.tp_Video1.Controls.Add(Me.chk_VideoSource2_Network_Device_CaptureAudioIfAvailable)
+        Me.tp_Video1.Controls.Add(Me.chk_VideoSource2_Network_Device_PTZ)
+        Me.btn_VideoSource1_Device_Config.Location = New Point(10, 360)
+        Me.btn_VideoSource1_Device_Config.Size = New Size(150, 24)
+        Me.btn_VideoSource1_Device_Config.Text = "Réglages vidéo 1"
+        Me.btn_VideoSource2_Device_Config.Location = New Point(170, 360)
+        Me.btn_VideoSource2_Device_Config.Size = New Size(150, 24)
+        Me.btn_VideoSource2_Device_Config.Text = "Réglages vidéo 2"
+        Me.btn_AudioSource_Config.Location = New Point(470, 148)
+        Me.btn_AudioSource_Config.Size = New Size(100, 24)
+        Me.btn_AudioSource_Config.Text = "Réglages audio"
+        Me.rb_AudioSource_EncodeOnVideoStream1.Location = New Point(330, 362)
+        Me.rb_AudioSource_EncodeOnVideoStream1.Text = "Audio sur le flux 1"
+        Me.cb_VideoSource1_Network_AddressList.Location = New Point(10, 395)
+        Me.cb_VideoSource1_Network_AddressList.Size = New Size(200, 21)
+        Me.txt_VideoSource1_Network_SelectedDBIDorURL.Location = New Point(220, 395)
+        Me.txt_VideoSource1_Network_SelectedDBIDorURL.Size = New Size(200, 20)
+        Me.lbl_VideoSource1_Network_Device_NoDevicesPresent.Location = New Point(430, 398)
+        Me.lbl_VideoSource1_Network_Device_NoDevicesPresent.Text = "Aucun appareil réseau"
+        Me.chk_VideoSource1_Network_Device_CaptureAudioIfAvailable.Location = New Point(10, 420)
+        Me.chk_VideoSource1_Network_Device_CaptureAudioIfAvailable.Text = "Audio du réseau 1"
+        Me.chk_VideoSource1_Network_Device_PTZ.Location = New Point(220, 420)
+        Me.chk_VideoSource1_Network_Device_PTZ.Text = "PTZ 1"
+        Me.cb_VideoSource2_Network_AddressList.Location = New Point(10, 450)
+        Me.cb_VideoSource2_Network_AddressList.Size = New Size(200, 21)
+        Me.txt_VideoSource2_Network_SelectedDBIDorURL.Location = New Point(220, 450)
+        Me.txt_VideoSource2_Network_SelectedDBIDorURL.Size = New Size(200, 20)
+        Me.lbl_VideoSource2_Network_Device_NoDevicesPresent.Location = New Point(430, 453)
+        Me.lbl_VideoSource2_Network_Device_NoDevicesPresent.Text = "Aucun appareil réseau"
+        Me.chk_VideoSource2_Network_Device_CaptureAudioIfAvailable.Location = New Point(10, 475)
+        Me.chk_VideoSource2_Network_Device_CaptureAudioIfAvailable.Text = "Audio du réseau 2"
+        Me.chk_VideoSource2_Network_Device_PTZ.Location = New Point(220, 475)
+        Me.chk_VideoSource2_Network_Device_PTZ.Text = "PTZ 2"
+        '
+        'pnl_TPVideoQuality1_PresetEditor, pnl_TPVideoQuality2_PresetEditor (tp_Video2)
+        '
+        Me.pnl_TPVideoQuality1_PresetEditor.Controls.Add(Me.cb_VideoSource1_Quality_PresetEditor)
+        Me.pnl_TPVideoQuality1_PresetEditor.Controls.Add(Me.txt_VideoSource1_Quality_PresetName)
+        Me.pnl_TPVideoQuality1_PresetEditor.Controls.Add(Me.cb_VideoSource1_Preset_Framerate)
+        Me.pnl_TPVideoQuality1_PresetEditor.Controls.Add(Me.cb_VideoSource1_Preset_Bitrate)
+        Me.pnl_TPVideoQuality1_PresetEditor.Controls.Add(Me.cb_VideoSource1_Preset_OutputWidth)
+        Me.pnl_TPVideoQuality1_PresetEditor.Controls.Add(Me.cb_VideoSource1_Preset_ConstantBitrate)
+        Me.pnl_TPVideoQuality1_PresetEditor.Controls.Add(Me.btn_VideoSource1_Quality_AddPreset_Save)
+        Me.pnl_TPVideoQuality1_PresetEditor.Controls.Add(Me.btn_VideoSource1_Quality_AddPreset_Close)
+        Me.pnl_TPVideoQuality1_PresetEditor.Controls.Add(Me.ll_VideoSource1_Quality_RemovePreset)
+        Me.pnl_TPVideoQuality1_PresetEditor.Location = New Point(10, 345)
+        Me.pnl_TPVideoQuality1_PresetEditor.Size = New Size(330, 115)
+        Me.cb_VideoSource1_Quality_PresetEditor.Location = New Point(5, 5)
+        Me.cb_VideoSource1_Quality_PresetEditor.Size = New Size(150, 21)
+        Me.txt_VideoSource1_Quality_PresetName.Location = New Point(165, 5)
+        Me.txt_VideoSource1_Quality_PresetName.Size = New Size(155, 20)
+        Me.cb_VideoSource1_Preset_Framerate.Location = New Point(5, 32)
+        Me.cb_VideoSource1_Preset_Framerate.Size = New Size(95, 21)
+        Me.cb_VideoSource1_Preset_Bitrate.Location = New Point(110, 32)
+        Me.cb_VideoSource1_Preset_Bitrate.Size = New Size(95, 21)
+        Me.cb_VideoSource1_Preset_OutputWidth.Location = New Point(215, 32)
+        Me.cb_VideoSource1_Preset_OutputWidth.Size = New Size(95, 21)
+        Me.cb_VideoSource1_Preset_ConstantBitrate.Location = New Point(5, 60)
+        Me.btn_VideoSource1_Quality_AddPreset_Save.Location = New Point(5, 86)
+        Me.btn_VideoSource1_Quality_AddPreset_Save.Size = New Size(100, 24)
+        Me.btn_VideoSource1_Quality_AddPreset_Close.Location = New Point(115, 86)
+        Me.btn_VideoSource1_Quality_AddPreset_Close.Size = New Size(100, 24)
+        Me.ll_VideoSource1_Quality_RemovePreset.Location = New Point(225, 90)
+        Me.pnl_TPVideoQuality2_PresetEditor.Controls.Add(Me.cb_VideoSource2_Quality_PresetEditor)
+        Me.pnl_TPVideoQuality2_PresetEditor.Controls.Add(Me.txt_VideoSource2_Quality_PresetName)
+        Me.pnl_TPVideoQuality2_PresetEditor.Controls.Add(Me.cb_VideoSource2_Preset_Framerate)
+        Me.pnl_TPVideoQuality2_PresetEditor.Controls.Add(Me.cb_VideoSource2_Preset_Bitrate)
+        Me.pnl_TPVideoQuality2_PresetEditor.Controls.Add(Me.cb_VideoSource2_Preset_OutputWidth)
+        Me.pnl_TPVideoQuality2_PresetEditor.Controls.Add(Me.cb_VideoSource2_Preset_ConstantBitrate)
+        Me.pnl_TPVideoQuality2_PresetEditor.Controls.Add(Me.btn_VideoSource2_Quality_AddPreset_Save)
+        Me.pnl_TPVideoQuality2_PresetEditor.Controls.Add(Me.btn_VideoSource2_Quality_AddPreset_Close)
+        Me.pnl_TPVideoQuality2_PresetEditor.Controls.Add(Me.ll_VideoSource2_Quality_RemovePreset)
+        Me.pnl_TPVideoQuality2_PresetEditor.Location = New Point(350, 345)
+        Me.pnl_TPVideoQuality2_PresetEditor.Size = New Size(330, 115)
+        Me.cb_VideoSource2_Quality_PresetEditor.Location = New Point(5, 5)
+        Me.cb_VideoSource2_Quality_PresetEditor.Size = New Size(150, 21)
+        Me.txt_VideoSource2_Quality_PresetName.Location = New Point(165, 5)
+        Me.txt_VideoSource2_Quality_PresetName.Size = New Size(155, 20)
+        Me.cb_VideoSource2_Preset_Framerate.Location = New Point(5, 32)
+        Me.cb_VideoSource2_Preset_Framerate.Size = New Size(95, 21)
+        Me.cb_VideoSource2_Preset_Bitrate.Location = New Point(110, 32)
+        Me.cb_VideoSource2_Preset_Bitrate.Size = New Size(95, 21)
+        Me.cb_VideoSource2_Preset_OutputWidth.Location = New Point(215, 32)
+        Me.cb_VideoSource2_Preset_OutputWidth.Size = New Size(95, 21)
+        Me.cb_VideoSource2_Preset_ConstantBitrate.Location = New Point(5, 60)
+        Me.btn_VideoSource2_Quality_AddPreset_Save.Location = New Point(5, 86)
+        Me.btn_VideoSource2_Quality_AddPreset_Save.Size = New Size(100, 24)
+        Me.btn_VideoSource2_Quality_AddPreset_Close.Location = New Point(115, 86)
+        Me.btn_VideoSource2_Quality_AddPreset_Close.Size = New Size(100, 24)
+        Me.ll_VideoSource2_Quality_RemovePreset.Location = New Point(225, 90)
+        Me.tp_Video2.Controls.Add(Me.pnl_TPVideoQuality1_PresetEditor)
+        Me.tp_Video2.Controls.Add(Me.pnl_TPVideoQuality2_PresetEditor)
+        Me.tp_Video2.Controls.Add(Me.rb_VideoSource2_Screen_CaptureMonitor)
+        Me.rb_VideoSource2_Screen_CaptureMonitor.Location = New Point(430, 252)
+        Me.rb_VideoSource2_Screen_CaptureMonitor.Text = "Écran entier 2"
+        '
+        'pnl_TPVideoSource_Network_AddDevice1, pnl_TPVideoSource_Network_AddDevice2 (tp_Misc)
+        '
+        Me.pnl_TPVideoSource_Network_AddDevice1.Controls.Add(Me.cb_VideoSource1_Network_EditPresets_AddressList)
+        Me.pnl_TPVideoSource_Network_AddDevice1.Controls.Add(Me.txt_VideoSource1_Network_EditPresets_DeviceName)
+        Me.pnl_TPVideoSource_Network_AddDevice1.Controls.Add(Me.txt_VideoSource1_Network_EditPresets_DeviceURL)
+        Me.pnl_TPVideoSource_Network_AddDevice1.Controls.Add(Me.txt_VideoSource1_Network_EditPresets_DeviceUsername)
+        Me.pnl_TPVideoSource_Network_AddDevice1.Controls.Add(Me.txt_VideoSource1_Network_EditPresets_DevicePassword)
+        Me.pnl_TPVideoSource_Network_AddDevice1.Controls.Add(Me.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
+        Me.pnl_TPVideoSource_Network_AddDevice1.Controls.Add(Me.ll_VideoSource1_Network_EditPresets_RemovePreset)
+        Me.pnl_TPVideoSource_Network_AddDevice1.Location = New Point(10, 180)
+        Me.pnl_TPVideoSource_Network_AddDevice1.Name = "pnl_TPVideoSource_Network_AddDevice1"
+        Me.pnl_TPVideoSource_Network_AddDevice1.Size = New Size(330, 115)
+        Me.cb_VideoSource1_Network_EditPresets_AddressList.Location = New Point(5, 5)
+        Me.cb_VideoSource1_Network_EditPresets_AddressList.Size = New Size(150, 21)
+        Me.txt_VideoSource1_Network_EditPresets_DeviceName.Location = New Point(165, 5)
+        Me.txt_VideoSource1_Network_EditPresets_DeviceName.Size = New Size(155, 20)
+        Me.txt_VideoSource1_Network_EditPresets_DeviceURL.Location = New Point(5, 32)
+        Me.txt_VideoSource1_Network_EditPresets_DeviceURL.Size = New Size(315, 20)
+        Me.txt_VideoSource1_Network_EditPresets_DeviceUsername.Location = New Point(5, 59)
+        Me.txt_VideoSource1_Network_EditPresets_DeviceUsername.Size = New Size(155, 20)
+        Me.txt_VideoSource1_Network_EditPresets_DevicePassword.Location = New Point(165, 59)
+        Me.txt_VideoSource1_Network_EditPresets_DevicePassword.Size = New Size(155, 20)
+        Me.btn_VideoSource1_Network_EditPresets_Device_SaveDevice.Location = New Point(5, 86)
+        Me.btn_VideoSource1_Network_EditPresets_Device_SaveDevice.Size = New Size(100, 24)
+        Me.ll_VideoSource1_Network_EditPresets_RemovePreset.Location = New Point(115, 90)
+        Me.pnl_TPVideoSource_Network_AddDevice2.Controls.Add(Me.cb_VideoSource2_Network_EditPresets_AddressList)
+        Me.pnl_TPVideoSource_Network_AddDevice2.Controls.Add(Me.txt_VideoSource2_Network_EditPresets_DeviceName)
+        Me.pnl_TPVideoSource_Network_AddDevice2.Controls.Add(Me.txt_VideoSource2_Network_EditPresets_DeviceURL)
+        Me.pnl_TPVideoSource_Network_AddDevice2.Controls.Add(Me.txt_VideoSource2_Network_EditPresets_DeviceUsername)
+        Me.pnl_TPVideoSource_Network_AddDevice2.Controls.Add(Me.txt_VideoSource2_Network_EditPresets_DevicePassword)
+        Me.pnl_TPVideoSource_Network_AddDevice2.Controls.Add(Me.btn_VideoSource2_Network_EditPresets_Device_SaveDevice)
+        Me.pnl_TPVideoSource_Network_AddDevice2.Controls.Add(Me.ll_VideoSource2_Network_EditPresets_RemovePreset)
+        Me.pnl_TPVideoSource_Network_AddDevice2.Location = New Point(350, 180)
+        Me.pnl_TPVideoSource_Network_AddDevice2.Name = "pnl_TPVideoSource_Network_AddDevice2"
+        Me.pnl_TPVideoSource_Network_AddDevice2.Size = New Size(330, 115)
+        Me.cb_VideoSource2_Network_EditPresets_AddressList.Location = New Point(5, 5)
+        Me.cb_VideoSource2_Network_EditPresets_AddressList.Size = New Size(150, 21)
+        Me.txt_VideoSource2_Network_EditPresets_DeviceName.Location = New Point(165, 5)
+        Me.txt_VideoSource2_Network_EditPresets_DeviceName.Size = New Size(155, 20)
+        Me.txt_VideoSource2_Network_EditPresets_DeviceURL.Location = New Point(5, 32)
+        Me.txt_VideoSource2_Network_EditPresets_DeviceURL.Size = New Size(315, 20)
+        Me.txt_VideoSource2_Network_EditPresets_DeviceUsername.Location = New Point(5, 59)
+        Me.txt_VideoSource2_Network_EditPresets_DeviceUsername.Size = New Size(155, 20)
+        Me.txt_VideoSource2_Network_EditPresets_DevicePassword.Location = New Point(165, 59)
+        Me.txt_VideoSource2_Network_EditPresets_DevicePassword.Size = New Size(155, 20)
+        Me.btn_VideoSource2_Network_EditPresets_Device_SaveDevice.Location = New Point(5, 86)
+        Me.btn_VideoSource2_Network_EditPresets_Device_SaveDevice.Size = New Size(100, 24)
+        Me.ll_VideoSource2_Network_EditPresets_RemovePreset.Location = New Point(115, 90)
+        Me.grpRecordingParameters.Controls.Add(Me.pnl_TPVideoSource_Network_AddDevice1)
+        Me.grpRecordingParameters.Controls.Add(Me.pnl_TPVideoSource_Network_AddDevice2)
+        '
+        'tp_Details, toolbar, menus, account, scheduler, status bar
+        '
+        Me.pnlRecording.Size = New Size(600, 145)
+        Me.pnlRecording.Controls.Add(Me.lbl_Record_Status)
+        Me.pnlRecording.Controls.Add(Me.txt_Details_Title)
+        Me.lbl_Record_Status.Location = New Point(10, 125)
+        Me.txt_Details_Title.Location = New Point(330, 108)
+        Me.txt_Details_Title.Size = New Size(300, 20)
+        Me.pnlPreview.Controls.Add(Me.pnl_PTZ1)
+        Me.pnlPreview.Controls.Add(Me.pnl_PTZ2)
+        Me.pnl_PTZ1.Location = New Point(10, 295)
+        Me.pnl_PTZ1.Size = New Size(320, 30)
+        Me.pnl_PTZ2.Location = New Point(340, 295)
+        Me.pnl_PTZ2.Size = New Size(320, 30)
+        Me.flpButtons.Controls.Add(Me.btn_Record_PauseResume)
+        Me.flpButtons.Controls.SetChildIndex(Me.btn_Record_PauseResume, 1)
+        Me.btn_Record_PauseResume.Size = New Size(90, 26)
+        Me.SettingsToolStrip.DropDownItems.AddRange(New ToolStripItem() {Me.mi_DualEncodeMode, Me.mi_PictureInPicture})
+        Me.AdvancedToolStrip.DropDownItems.Add(Me.mi_EnableDiskSpaceChecking)
+        Me.mi_DualEncodeMode.Text = "Double encodage"
+        Me.mi_PictureInPicture.Text = "Image dans l'image"
+        Me.mi_EnableDiskSpaceChecking.Text = "Vérifier l'espace disque"
+        Me.grbSectionSpecifics.Controls.Add(Me.cboSubEventDates)
+        Me.grbSectionSpecifics.Controls.Add(Me.grpProgressLight)
+        Me.cboSubEventDates.Location = New Point(10, 97)
+        Me.cboSubEventDates.Size = New Size(200, 21)
+        Me.grpProgressLight.Location = New Point(215, 90)
+        Me.grpProgressLight.Size = New Size(75, 40)
+        Me.grpPlanEditor.Controls.Add(Me.btn_AddScheduledItem_Add)
+        Me.btn_AddScheduledItem_Add.Location = New Point(10, 315)
+        Me.btn_AddScheduledItem_Add.Size = New Size(80, 24)
+        Me.Panel6.Controls.Add(Me.btn_Scheduler_AddNewItem)
+        Me.btn_Scheduler_AddNewItem.Location = New Point(190, 10)
+        Me.btn_Scheduler_AddNewItem.Size = New Size(90, 24)
+        Me.StatusStrip1.Items.Add(Me.tsslStatus)
+        ' -- end placement --
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
