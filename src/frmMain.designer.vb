@@ -2662,6 +2662,8 @@ Partial Class frmMain
         AddHandler Me.DragDrop, AddressOf HandleFileDrop
         AddHandler Me.ExitToolStripMenuItem.Click, Sub(sender As Object, e As EventArgs) Me.Close()
         AddHandler Me.AdvancedToolStrip.DropDownOpening, AddressOf UpdateMenuChecks
+        AddHandler Me.mnuMonitoringDisplay.Click, Sub(sender As Object, e As EventArgs) Me.frmMonitoringDisplay.Visible = Not Me.mnuMonitoringDisplay.Checked
+        AddHandler Me.mnuSecondaryDisplay.Click, Sub(sender As Object, e As EventArgs) Me.frmSecondaryDisplay.Visible = Not Me.mnuSecondaryDisplay.Checked
         AddHandler Me.frmSecondaryDisplay.TextChanged, AddressOf UpdateToolbarState
         AddHandler Me.frmMonitoringDisplay.TextChanged, AddressOf SetMenuCaption
         AddHandler Me.cboVideoQuality1.SelectedIndexChanged, AddressOf UpdateComboDetails
