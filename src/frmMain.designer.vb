@@ -551,6 +551,7 @@ Partial Class frmMain
         Me.pnlMain.Visible = False
         Me.pnlMain.Dock = DockStyle.Fill
         Me.pnlMain.Name = "pnlMain"
+        Me.pnlMain.Size = New Size(1000, 594)
         '
         'pnlSetup
         '
@@ -774,6 +775,7 @@ Partial Class frmMain
         '
         Me.cboProtocol.DropDownStyle = ComboBoxStyle.DropDownList
         Me.cboProtocol.Items.AddRange(New Object() {"http://", "https://"})
+        Me.cboProtocol.SelectedIndex = 0
         Me.cboProtocol.Location = New Point(10, 22)
         Me.cboProtocol.Name = "cboProtocol"
         Me.cboProtocol.Size = New Size(80, 21)
@@ -849,6 +851,7 @@ Partial Class frmMain
         Me.tabMain.SelectedIndex = 0
         Me.tabMain.Dock = DockStyle.Fill
         Me.tabMain.Name = "tabMain"
+        Me.tabMain.Size = New Size(700, 510)
         '
         'pnlLogin
         '
@@ -1082,6 +1085,7 @@ Partial Class frmMain
         Me.tp_Scheduler.AutoScroll = True
         Me.tp_Scheduler.UseVisualStyleBackColor = True
         Me.tp_Scheduler.Name = "tp_Scheduler"
+        Me.tp_Scheduler.Size = New Size(692, 484)
         Me.tp_Scheduler.Text = "Planning"
         '
         'tp_Publish
@@ -1925,6 +1929,7 @@ Partial Class frmMain
         Me.pnlScheduleHost.Controls.Add(Me.pnlPlanning)
         Me.pnlScheduleHost.Dock = DockStyle.Fill
         Me.pnlScheduleHost.Name = "pnlScheduleHost"
+        Me.pnlScheduleHost.Size = New Size(692, 484)
         '
         'calPlanning
         '
@@ -1951,12 +1956,14 @@ Partial Class frmMain
         Me.pnlPlanning.Controls.Add(Me.pnlPlanEditorFrame)
         Me.pnlPlanning.Dock = DockStyle.Fill
         Me.pnlPlanning.Name = "pnlPlanning"
+        Me.pnlPlanning.Size = New Size(692, 484)
         '
         'pnlScheduleList
         '
         Me.pnlScheduleList.Controls.Add(Me.monScheduleGrid)
         Me.pnlScheduleList.Dock = DockStyle.Fill
         Me.pnlScheduleList.Name = "pnlScheduleList"
+        Me.pnlScheduleList.Size = New Size(392, 484)
         '
         'pnlPlanEditorFrame
         '
@@ -1975,10 +1982,11 @@ Partial Class frmMain
         Me.monScheduleGrid.RowHeadersVisible = False
         Me.monScheduleGrid.Dock = DockStyle.Fill
         Me.monScheduleGrid.Name = "monScheduleGrid"
+        Me.monScheduleGrid.Size = New Size(392, 484)
         '
         'colScheduleId
         '
-        Me.colScheduleId.Width = 60
+        Me.colScheduleId.Width = 50
         Me.colScheduleId.Name = "colScheduleId"
         Me.colScheduleId.HeaderText = "ID"
         '
@@ -1990,7 +1998,7 @@ Partial Class frmMain
         '
         'colScheduleHour
         '
-        Me.colScheduleHour.Width = 100
+        Me.colScheduleHour.Width = 80
         Me.colScheduleHour.Name = "colScheduleHour"
         Me.colScheduleHour.HeaderText = "Début"
         '
