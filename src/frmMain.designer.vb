@@ -851,12 +851,11 @@ Partial Class frmMain
         Me.tabMain.SelectedIndex = 0
         Me.tabMain.Dock = DockStyle.Fill
         Me.tabMain.Name = "tabMain"
-        Me.tabMain.Size = New Size(700, 510)
+        Me.tabMain.Size = New Size(700, 454)
         '
         'pnlLogin
         '
         Me.pnlLogin.Controls.Add(Me.WebView21)
-        Me.pnlLogin.Controls.Add(Me.grbSectionSpecifics)
         Me.pnlLogin.Dock = DockStyle.Right
         Me.pnlLogin.Name = "pnlLogin"
         Me.pnlLogin.Size = New Size(300, 500)
@@ -864,9 +863,10 @@ Partial Class frmMain
         'Panel7
         '
         Me.Panel7.Controls.Add(Me.grbEncodingManagerCommands)
+        Me.Panel7.Controls.Add(Me.grbSectionSpecifics)
         Me.Panel7.Dock = DockStyle.Top
         Me.Panel7.Name = "Panel7"
-        Me.Panel7.Size = New Size(1000, 84)
+        Me.Panel7.Size = New Size(1000, 140)
         '
         'grbEncodingManagerCommands
         '
@@ -974,9 +974,9 @@ Partial Class frmMain
         'WebView21
         '
         Me.WebView21.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
-        Me.WebView21.Location = New Point(0, 142)
+        Me.WebView21.Location = New Point(0, 0)
         Me.WebView21.Name = "WebView21"
-        Me.WebView21.Size = New Size(300, 358)
+        Me.WebView21.Size = New Size(300, 500)
         '
         'grbSectionSpecifics
         '
@@ -984,7 +984,7 @@ Partial Class frmMain
         Me.grbSectionSpecifics.Controls.Add(Me.chkHasSubCompanies)
         Me.grbSectionSpecifics.Controls.Add(Me.cboOtherCompanies)
         Me.grbSectionSpecifics.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
-        Me.grbSectionSpecifics.Location = New Point(0, 0)
+        Me.grbSectionSpecifics.Dock = DockStyle.Right
         Me.grbSectionSpecifics.Name = "grbSectionSpecifics"
         Me.grbSectionSpecifics.Size = New Size(300, 140)
         Me.grbSectionSpecifics.Text = "Compte"
@@ -1085,7 +1085,7 @@ Partial Class frmMain
         Me.tp_Scheduler.AutoScroll = True
         Me.tp_Scheduler.UseVisualStyleBackColor = True
         Me.tp_Scheduler.Name = "tp_Scheduler"
-        Me.tp_Scheduler.Size = New Size(692, 484)
+        Me.tp_Scheduler.Size = New Size(692, 428)
         Me.tp_Scheduler.Text = "Planning"
         '
         'tp_Publish
@@ -1929,7 +1929,7 @@ Partial Class frmMain
         Me.pnlScheduleHost.Controls.Add(Me.pnlPlanning)
         Me.pnlScheduleHost.Dock = DockStyle.Fill
         Me.pnlScheduleHost.Name = "pnlScheduleHost"
-        Me.pnlScheduleHost.Size = New Size(692, 484)
+        Me.pnlScheduleHost.Size = New Size(692, 428)
         '
         'calPlanning
         '
@@ -1956,14 +1956,14 @@ Partial Class frmMain
         Me.pnlPlanning.Controls.Add(Me.pnlPlanEditorFrame)
         Me.pnlPlanning.Dock = DockStyle.Fill
         Me.pnlPlanning.Name = "pnlPlanning"
-        Me.pnlPlanning.Size = New Size(692, 484)
+        Me.pnlPlanning.Size = New Size(692, 428)
         '
         'pnlScheduleList
         '
         Me.pnlScheduleList.Controls.Add(Me.monScheduleGrid)
         Me.pnlScheduleList.Dock = DockStyle.Fill
         Me.pnlScheduleList.Name = "pnlScheduleList"
-        Me.pnlScheduleList.Size = New Size(392, 484)
+        Me.pnlScheduleList.Size = New Size(392, 428)
         '
         'pnlPlanEditorFrame
         '
@@ -1982,7 +1982,7 @@ Partial Class frmMain
         Me.monScheduleGrid.RowHeadersVisible = False
         Me.monScheduleGrid.Dock = DockStyle.Fill
         Me.monScheduleGrid.Name = "monScheduleGrid"
-        Me.monScheduleGrid.Size = New Size(392, 484)
+        Me.monScheduleGrid.Size = New Size(392, 428)
         '
         'colScheduleId
         '
