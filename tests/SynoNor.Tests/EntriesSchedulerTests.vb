@@ -1,0 +1,255 @@
+Imports System.Reflection
+Imports SynoNor
+
+''' <summary>
+''' Job 4 (output entries editor, frmMain.14) and job 11 (scheduler, frmMain.15), through the form's
+''' controls and handlers. Dialogs are answered (and counted) before FormRunner's closer reaches them.
+''' </summary>
+Public Class EntriesSchedulerTests
+
+    Private Shared Function AnswerDialogs(ByVal frm As frmMain, ByVal dlgAnswer As DialogResult, ByVal lstSeen As List(Of Form)) As Timer
+        Dim tmrX As New Timer With {.Interval = 1}
+        AddHandler tmrX.Tick, Sub()
+                                  For Each frmX As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                      If frmX.Modal AndAlso Not lstSeen.Contains(frmX) Then
+                                          lstSeen.Add(frmX)
+                                          frmX.DialogResult = dlgAnswer
+                                      End If
+                                  Next
+                              End Sub
+        tmrX.Start()
+        For Each cboX As ComboBox In {frm.cb_VideoSource1_Quality_PresetEditor, frm.cb_VideoSource2_Quality_PresetEditor, frm.cb_VideoSource1_Network_EditPresets_AddressList, frm.cb_VideoSource2_Network_EditPresets_AddressList}
+            Do While cboX.Items.Count > 1
+                cboX.Items.RemoveAt(1)
+            Loop
+        Next
+        frm.cb_VideoSource1_Network_AddressList.Items.Clear()
+        frm.cb_VideoSource2_Network_AddressList.Items.Clear()
+        frm.monScheduleGrid.Rows.Clear()
+        Return tmrX
+    End Function
+
+    Private Shared Sub ClickLink(ByVal llX As LinkLabel)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(llX, {New LinkLabelLinkClickedEventArgs(llX.Links(0))})
+    End Sub
+
+    Private Shared Sub ClickControl(ByVal ctlX As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctlX, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function CallPrivate(ByVal frm As frmMain, ByVal strName As String, ByVal ParamArray arrArgs As Object()) As Object
+        Return GetType(frmMain).GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, arrArgs)
+    End Function
+
+    <Fact>
+    Public Sub PresetEntryIsAddedChangedAppliedAndRemoved()
+        Dim frm As frmMain = StartMainForm()
+        Dim lstSeen As New List(Of Form)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes, lstSeen)
+        Try
+            Dim cboList As ComboBox = frm.cb_VideoSource1_Quality_PresetEditor
+            cboList.SelectedIndex = 0
+            frm.txt_VideoSource1_Quality_PresetName.Text = "HD"
+            frm.cb_VideoSource1_Preset_Framerate.SelectedIndex = 1
+            frm.cb_VideoSource1_Preset_ConstantBitrate.Checked = True
+            ClickControl(frm.btn_VideoSource1_Quality_AddPreset_Save)
+            Assert.Equal(2, cboList.Items.Count)
+            Dim itmX As ComboboxItem = CType(cboList.Items(1), ComboboxItem)
+            Assert.Equal("HD", itmX.Text)
+            Assert.StartsWith("25str58313", CStr(itmX.Value))
+
+            cboList.SelectedIndex = 1
+            frm.txt_VideoSource1_Quality_PresetName.Text = "HD 720"
+            ClickControl(frm.btn_VideoSource1_Quality_AddPreset_Save)
+            Assert.Equal(2, cboList.Items.Count)
+            Assert.Equal("HD 720", CType(cboList.Items(1), ComboboxItem).Text)
+
+            ClickControl(frm.btn_VideoSource1_Quality_AddPreset_Close)
+            Assert.Equal({"HD 720"}, frm.cboVideoQuality1.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray())
+            Assert.Equal("HD 720", frm.cboVideoQuality1.Text)
+            Assert.False(frm.pnl_TPVideoQuality1_PresetEditor.Visible)
+
+            cboList.SelectedIndex = 1
+            ClickLink(frm.ll_VideoSource1_Quality_RemovePreset)
+            Assert.Equal(1, cboList.Items.Count)
+            Assert.Equal(0, cboList.SelectedIndex)
+            Assert.Equal("str92985", frm.cb_VideoSource1_Preset_Framerate.Text)
+        Finally
+            tmrX.Stop()
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData("", 1)>
+    <InlineData(" hd ", 2)>
+    <InlineData("SD", 3)>
+    Public Sub PresetNameEmptyOrRepeatedIsRefused(ByVal strName As String, ByVal intCount As Integer)
+        Dim frm As frmMain = StartMainForm()
+        Dim lstSeen As New List(Of Form)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK, lstSeen)
+        Try
+            Dim cboList As ComboBox = frm.cb_VideoSource2_Quality_PresetEditor
+            If intCount > 1 Then
+                cboList.SelectedIndex = 0
+                frm.txt_VideoSource2_Quality_PresetName.Text = "HD"
+                ClickControl(frm.btn_VideoSource2_Quality_AddPreset_Save)
+            End If
+            cboList.SelectedIndex = 0
+            frm.txt_VideoSource2_Quality_PresetName.Text = strName
+            ClickControl(frm.btn_VideoSource2_Quality_AddPreset_Save)
+            Assert.Equal(intCount, cboList.Items.Count)
+            Assert.Equal(If(intCount = 3, 0, 1), lstSeen.Count)
+        Finally
+            tmrX.Stop()
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NetworkEntryIsAddedChangedAndRemovedFromBothLists()
+        Dim frm As frmMain = StartMainForm()
+        Dim lstSeen As New List(Of Form)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes, lstSeen)
+        Try
+            Dim cboEdit As ComboBox = frm.cb_VideoSource1_Network_EditPresets_AddressList
+            cboEdit.SelectedIndex = 0
+            frm.txt_VideoSource1_Network_EditPresets_DeviceName.Text = "Cam"
+            frm.txt_VideoSource1_Network_EditPresets_DeviceURL.Text = "rtsp:str64740cam/live"
+            ClickControl(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
+            Assert.Equal(2, cboEdit.Items.Count)
+            For Each cboX As ComboBox In {frm.cb_VideoSource1_Network_AddressList, frm.cb_VideoSource2_Network_AddressList}
+                Assert.Equal("Cam", cboX.Items.Cast(Of ComboboxItem)().Single().Text)
+            Next
+
+            frm.txt_VideoSource1_Network_EditPresets_DeviceName.Text = "Cam 2"
+            ClickControl(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
+            Assert.Equal("Cam 2", CType(frm.cb_VideoSource2_Network_AddressList.Items(0), ComboboxItem).Text)
+
+            ClickLink(frm.ll_VideoSource1_Network_EditPresets_RemovePreset)
+            Assert.Equal(1, cboEdit.Items.Count)
+            Assert.Empty(frm.cb_VideoSource1_Network_AddressList.Items)
+            Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
+        Finally
+            tmrX.Stop()
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData("", "rtsp:str64740cam", "", "")>
+    <InlineData("Cam", "rtsp://cam", "", "")>
+    <InlineData("Cam", "rtsp:str64740cam", "user", "")>
+    Public Sub NetworkEntryWithMissingPartsIsRefused(ByVal strName As String, ByVal strUrl As String, ByVal strUser As String, ByVal strPassword As String)
+        Dim frm As frmMain = StartMainForm()
+        Dim lstSeen As New List(Of Form)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK, lstSeen)
+        Try
+            frm.cb_VideoSource2_Network_EditPresets_AddressList.SelectedIndex = 0
+            frm.txt_VideoSource2_Network_EditPresets_DeviceName.Text = strName
+            frm.txt_VideoSource2_Network_EditPresets_DeviceURL.Text = strUrl
+            frm.txt_VideoSource2_Network_EditPresets_DeviceUsername.Text = strUser
+            frm.txt_VideoSource2_Network_EditPresets_DevicePassword.Text = strPassword
+            ClickControl(frm.btn_VideoSource2_Network_EditPresets_Device_SaveDevice)
+            Assert.Equal(1, frm.cb_VideoSource2_Network_EditPresets_AddressList.Items.Count)
+            Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
+            Assert.Single(lstSeen)
+        Finally
+            tmrX.Stop()
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A slot is added as UpdateRecordingRow adds it (OnStartClick cannot reach it: see the report), the
+    ''' schedule is switched on, its timer starts the recording at the slot's time and stops it at its end,
+    ''' and the slot's delete link removes the row and its plan file.
+    ''' </summary>
+    <Fact>
+    Public Sub ActiveScheduleStartsAndStopsTheRecordingOfASlotAndTheSlotIsDeleted()
+        Dim frm As frmMain = StartMainForm()
+        Dim lstSeen As New List(Of Form)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes, lstSeen)
+        Try
+            frm.txtChannel.Text = "chan"
+            frm.txtParamTitle.Text = "Cours"
+            frm.cboAudioDevice.SelectedIndex = frm.cboAudioDevice.Items.Cast(Of Object)().ToList().FindIndex(Function(o) o.ToString().Contains("Microphone"))
+            frm.txtPlanName.Text = "Cours"
+            frm.txtPlanDiffHour.Text = "0.002"
+            ClickControl(frm.btn_Scheduler_AddNewItem)
+            Assert.Equal(Date.Now.Hour, frm.cboPlanHour.SelectedIndex)
+            Dim dtStart As Date = Date.Now.AddSeconds(2)
+            CallPrivate(frm, "UpdateRecordingRow", dtStart, -1, 0D)
+            Assert.Equal(1, frm.monScheduleGrid.Rows.Count)
+            Dim rowX As DataGridViewRow = frm.monScheduleGrid.Rows(0)
+            Assert.Equal(dtStart.Ticks.ToString(), CStr(rowX.Cells(frm.colScheduleId.Index).Value))
+            Dim strPlan As String = IO.Path.Combine(Prop.BaseMP4Path, "str99154", dtStart.Ticks & "str77220.002str99171")
+            Assert.True(IO.File.Exists(strPlan))
+
+            ClickControl(frm.btnScheduleToggle)
+            Assert.True(frm.tmr_ScheduleActive.Enabled)
+            Dim dtEnd As Date = Date.Now.AddSeconds(20)
+            Do Until frm.btnStartRecording.Text <> "str26400" OrElse Date.Now > dtEnd
+                Pump(200)
+            Loop
+            Assert.NotEqual("str26400", frm.btnStartRecording.Text)
+            Do Until frm.btnStartRecording.Text = "str26400" OrElse Date.Now > dtEnd
+                Pump(200)
+            Loop
+            Assert.Equal("str26400", frm.btnStartRecording.Text)
+
+            ClickControl(frm.btnScheduleToggle)
+            Assert.False(frm.tmr_ScheduleActive.Enabled)
+            Dim objArgs As New DataGridViewCellMouseEventArgs(frm.colBtnDelete.Index, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.monScheduleGrid, {objArgs})
+            Assert.Equal(0, frm.monScheduleGrid.Rows.Count)
+            Assert.False(IO.File.Exists(strPlan))
+        Finally
+            tmrX.Stop()
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData("", "1")>
+    <InlineData("Cours", "0")>
+    <InlineData("Cours", "x")>
+    Public Sub PlanWithoutNameOrDurationIsRefused(ByVal strName As String, ByVal strDuration As String)
+        Dim frm As frmMain = StartMainForm()
+        Dim lstSeen As New List(Of Form)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK, lstSeen)
+        Try
+            frm.txtEditedRowIndex.Text = "0"
+            frm.txtPlanName.Text = strName
+            frm.txtPlanDiffHour.Text = strDuration
+            ClickControl(frm.btn_Scheduler_AddNewItem)
+            Assert.Equal("0", frm.txtEditedRowIndex.Text)
+        Finally
+            tmrX.Stop()
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EmptyScheduleIsNotSwitchedOn()
+        Dim frm As frmMain = StartMainForm()
+        Dim lstSeen As New List(Of Form)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK, lstSeen)
+        Try
+            ClickControl(frm.btnScheduleToggle)
+            Assert.Single(lstSeen)
+            Assert.False(frm.tmr_ScheduleActive.Enabled)
+            Assert.True(frm.btnStartRecording.Enabled)
+        Finally
+            tmrX.Stop()
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+End Class
