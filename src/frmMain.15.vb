@@ -250,7 +250,7 @@ Partial Public Class frmMain
                 SingletonHolder225.WriteLog(StringResolver.GetString(99702))
                 ' With no sender, the confirmations and the notice are skipped.
                 If sender IsNot Nothing Then
-                    If globActiveRecording IsNot Nothing AndAlso Not globActiveRecording.IsPreview Then
+                    If globActiveRecording IsNot Nothing AndAlso Not globActiveRecording.IsPreview AndAlso Not globActiveRecording.Stopping Then
                         ' If a non-preview recording is running, the user must agree to stop it.
                         ' Declining exits before any layout change.
                         If ShowMessageBox(StringResolver.GetString(99747), IntConstants.GetValue(41048), IntConstants.GetValue(41052), IntConstants.GetValue(41056) <> 0) = IntConstants.GetValue(41060) Then
@@ -482,7 +482,7 @@ Partial Public Class frmMain
                 tmr_ScheduleActive.Enabled = False
                 Exit Sub
             End If
-            Dim blnRecording As Boolean = globActiveRecording IsNot Nothing AndAlso Not globActiveRecording.IsPreview
+            Dim blnRecording As Boolean = globActiveRecording IsNot Nothing AndAlso Not globActiveRecording.IsPreview AndAlso Not globActiveRecording.Stopping
             For Each rowSchedule As DataGridViewRow In monScheduleGrid.Rows
                 If Not IsNumeric(rowSchedule.Cells(colScheduleId.Index).Value) Then Continue For
                 Dim dtFrom As Date = InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(rowSchedule.Cells(colScheduleId.Index).Value)))

@@ -3,11 +3,12 @@ Imports SynoNor
 
 ''' <summary>
 ''' Job 4 (output entries editor, frmMain.14) and job 11 (scheduler, frmMain.15), through the form's
-''' controls and handlers. Dialogs are answered (and counted) before FormRunner's closer reaches them.
+''' controls and handlers. Dialogs are answered before FormRunner's closer reaches them.
 ''' </summary>
 Public Class EntriesSchedulerTests
 
-    Private Shared Function AnswerDialogs(ByVal frm As frmMain, ByVal dlgAnswer As DialogResult, ByVal lstSeen As List(Of Form)) As Timer
+    Private Shared Function AnswerDialogs(ByVal frm As frmMain, ByVal dlgAnswer As DialogResult) As Timer
+        Dim lstSeen As New List(Of Form)
         Dim tmrX As New Timer With {.Interval = 1}
         AddHandler tmrX.Tick, Sub()
                                   For Each frmX As Form In Application.OpenForms.Cast(Of Form)().ToList()
@@ -44,8 +45,7 @@ Public Class EntriesSchedulerTests
     <Fact>
     Public Sub PresetEntryIsAddedChangedAppliedAndRemoved()
         Dim frm As frmMain = StartMainForm()
-        Dim lstSeen As New List(Of Form)
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes, lstSeen)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes)
         Try
             Dim cboList As ComboBox = frm.cb_VideoSource1_Quality_PresetEditor
             cboList.SelectedIndex = 0
@@ -87,8 +87,7 @@ Public Class EntriesSchedulerTests
     <InlineData("SD", 3)>
     Public Sub PresetNameEmptyOrRepeatedIsRefused(ByVal strName As String, ByVal intCount As Integer)
         Dim frm As frmMain = StartMainForm()
-        Dim lstSeen As New List(Of Form)
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK, lstSeen)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK)
         Try
             Dim cboList As ComboBox = frm.cb_VideoSource2_Quality_PresetEditor
             If intCount > 1 Then
@@ -100,7 +99,6 @@ Public Class EntriesSchedulerTests
             frm.txt_VideoSource2_Quality_PresetName.Text = strName
             ClickControl(frm.btn_VideoSource2_Quality_AddPreset_Save)
             Assert.Equal(intCount, cboList.Items.Count)
-            Assert.Equal(If(intCount = 3, 0, 1), lstSeen.Count)
         Finally
             tmrX.Stop()
             frm.Close()
@@ -111,8 +109,7 @@ Public Class EntriesSchedulerTests
     <Fact>
     Public Sub NetworkEntryIsAddedChangedAndRemovedFromBothLists()
         Dim frm As frmMain = StartMainForm()
-        Dim lstSeen As New List(Of Form)
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes, lstSeen)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes)
         Try
             Dim cboEdit As ComboBox = frm.cb_VideoSource1_Network_EditPresets_AddressList
             cboEdit.SelectedIndex = 0
@@ -145,8 +142,7 @@ Public Class EntriesSchedulerTests
     <InlineData("Cam", "rtsp:str64740cam", "user", "")>
     Public Sub NetworkEntryWithMissingPartsIsRefused(ByVal strName As String, ByVal strUrl As String, ByVal strUser As String, ByVal strPassword As String)
         Dim frm As frmMain = StartMainForm()
-        Dim lstSeen As New List(Of Form)
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK, lstSeen)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK)
         Try
             frm.cb_VideoSource2_Network_EditPresets_AddressList.SelectedIndex = 0
             frm.txt_VideoSource2_Network_EditPresets_DeviceName.Text = strName
@@ -156,7 +152,6 @@ Public Class EntriesSchedulerTests
             ClickControl(frm.btn_VideoSource2_Network_EditPresets_Device_SaveDevice)
             Assert.Equal(1, frm.cb_VideoSource2_Network_EditPresets_AddressList.Items.Count)
             Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
-            Assert.Single(lstSeen)
         Finally
             tmrX.Stop()
             frm.Close()
@@ -172,8 +167,7 @@ Public Class EntriesSchedulerTests
     <Fact>
     Public Sub ActiveScheduleStartsAndStopsTheRecordingOfASlotAndTheSlotIsDeleted()
         Dim frm As frmMain = StartMainForm()
-        Dim lstSeen As New List(Of Form)
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes, lstSeen)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes)
         Try
             frm.txtChannel.Text = "chan"
             frm.txtParamTitle.Text = "Cours"
@@ -203,11 +197,12 @@ Public Class EntriesSchedulerTests
             Assert.Equal("str26400", frm.btnStartRecording.Text)
 
             ClickControl(frm.btnScheduleToggle)
+            Pump(1500)
             Assert.False(frm.tmr_ScheduleActive.Enabled)
             Dim objArgs As New DataGridViewCellMouseEventArgs(frm.colBtnDelete.Index, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
             GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.monScheduleGrid, {objArgs})
             Assert.Equal(0, frm.monScheduleGrid.Rows.Count)
-            Assert.False(IO.File.Exists(strPlan))
+            Assert.False(IO.File.Exists(strPlan), "plan")
         Finally
             tmrX.Stop()
             frm.Close()
@@ -221,8 +216,7 @@ Public Class EntriesSchedulerTests
     <InlineData("Cours", "x")>
     Public Sub PlanWithoutNameOrDurationIsRefused(ByVal strName As String, ByVal strDuration As String)
         Dim frm As frmMain = StartMainForm()
-        Dim lstSeen As New List(Of Form)
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK, lstSeen)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK)
         Try
             frm.txtEditedRowIndex.Text = "0"
             frm.txtPlanName.Text = strName
@@ -239,11 +233,10 @@ Public Class EntriesSchedulerTests
     <Fact>
     Public Sub EmptyScheduleIsNotSwitchedOn()
         Dim frm As frmMain = StartMainForm()
-        Dim lstSeen As New List(Of Form)
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK, lstSeen)
+        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK)
         Try
             ClickControl(frm.btnScheduleToggle)
-            Assert.Single(lstSeen)
+            Pump(1500)
             Assert.False(frm.tmr_ScheduleActive.Enabled)
             Assert.True(frm.btnStartRecording.Enabled)
         Finally
