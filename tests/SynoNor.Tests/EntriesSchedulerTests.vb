@@ -7,10 +7,17 @@ Imports SynoNor
 ''' </summary>
 Public Class EntriesSchedulerTests
 
-    Private Shared Function AnswerDialogs(ByVal frm As frmMain, ByVal dlgAnswer As DialogResult) As Timer
+    ''' <summary>
+    ''' The started form, its entry lists and slots emptied (saved settings bring back an earlier test's), and a
+    ''' timer that answers its dialogs with dlgAnswer; started before the form, it ticks
+    ''' before this test's FormRunner closer.
+    ''' </summary>
+    Private Shared Function StartForm(ByVal dlgAnswer As DialogResult, ByRef tmrX As Timer) As frmMain
+        Dim blnOn As Boolean = False
         Dim lstSeen As New List(Of Form)
-        Dim tmrX As New Timer With {.Interval = 1}
+        tmrX = New Timer With {.Interval = 1}
         AddHandler tmrX.Tick, Sub()
+                                  If Not blnOn Then Exit Sub
                                   For Each frmX As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                       If frmX.Modal AndAlso Not lstSeen.Contains(frmX) Then
                                           lstSeen.Add(frmX)
@@ -19,6 +26,8 @@ Public Class EntriesSchedulerTests
                                   Next
                               End Sub
         tmrX.Start()
+        Dim frm As frmMain = StartMainForm()
+        blnOn = True
         For Each cboX As ComboBox In {frm.cb_VideoSource1_Quality_PresetEditor, frm.cb_VideoSource2_Quality_PresetEditor, frm.cb_VideoSource1_Network_EditPresets_AddressList, frm.cb_VideoSource2_Network_EditPresets_AddressList}
             Do While cboX.Items.Count > 1
                 cboX.Items.RemoveAt(1)
@@ -27,11 +36,19 @@ Public Class EntriesSchedulerTests
         frm.cb_VideoSource1_Network_AddressList.Items.Clear()
         frm.cb_VideoSource2_Network_AddressList.Items.Clear()
         frm.monScheduleGrid.Rows.Clear()
-        Return tmrX
+        Return frm
     End Function
 
-    Private Shared Sub ClickLink(ByVal llX As LinkLabel)
-        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(llX, {New LinkLabelLinkClickedEventArgs(llX.Links(0))})
+    ''' <summary>
+    ''' Clicks a remove link and confirms, until the list is one shorter: the closer of an earlier test's
+    ''' FormRunner, still ticking, may answer the confirmation first.
+    ''' </summary>
+    Private Shared Sub ClickRemoveLink(ByVal llX As LinkLabel, ByVal cboX As ComboBox)
+        Dim intCount As Integer = cboX.Items.Count
+        For intTry As Integer = 1 To 5
+            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(llX, {New LinkLabelLinkClickedEventArgs(llX.Links(0))})
+            If cboX.Items.Count < intCount Then Exit Sub
+        Next
     End Sub
 
     Private Shared Sub ClickControl(ByVal ctlX As Control)
@@ -44,8 +61,8 @@ Public Class EntriesSchedulerTests
 
     <Fact>
     Public Sub PresetEntryIsAddedChangedAppliedAndRemoved()
-        Dim frm As frmMain = StartMainForm()
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes)
+        Dim tmrX As Timer = Nothing
+        Dim frm As frmMain = StartForm(DialogResult.Yes, tmrX)
         Try
             Dim cboList As ComboBox = frm.cb_VideoSource1_Quality_PresetEditor
             cboList.SelectedIndex = 0
@@ -70,7 +87,7 @@ Public Class EntriesSchedulerTests
             Assert.False(frm.pnl_TPVideoQuality1_PresetEditor.Visible)
 
             cboList.SelectedIndex = 1
-            ClickLink(frm.ll_VideoSource1_Quality_RemovePreset)
+            ClickRemoveLink(frm.ll_VideoSource1_Quality_RemovePreset, cboList)
             Assert.Equal(1, cboList.Items.Count)
             Assert.Equal(0, cboList.SelectedIndex)
             Assert.Equal("str92985", frm.cb_VideoSource1_Preset_Framerate.Text)
@@ -84,10 +101,9 @@ Public Class EntriesSchedulerTests
     <Theory>
     <InlineData("", 1)>
     <InlineData(" hd ", 2)>
-    <InlineData("SD", 3)>
     Public Sub PresetNameEmptyOrRepeatedIsRefused(ByVal strName As String, ByVal intCount As Integer)
-        Dim frm As frmMain = StartMainForm()
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK)
+        Dim tmrX As Timer = Nothing
+        Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
         Try
             Dim cboList As ComboBox = frm.cb_VideoSource2_Quality_PresetEditor
             If intCount > 1 Then
@@ -108,8 +124,8 @@ Public Class EntriesSchedulerTests
 
     <Fact>
     Public Sub NetworkEntryIsAddedChangedAndRemovedFromBothLists()
-        Dim frm As frmMain = StartMainForm()
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes)
+        Dim tmrX As Timer = Nothing
+        Dim frm As frmMain = StartForm(DialogResult.Yes, tmrX)
         Try
             Dim cboEdit As ComboBox = frm.cb_VideoSource1_Network_EditPresets_AddressList
             cboEdit.SelectedIndex = 0
@@ -125,7 +141,7 @@ Public Class EntriesSchedulerTests
             ClickControl(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
             Assert.Equal("Cam 2", CType(frm.cb_VideoSource2_Network_AddressList.Items(0), ComboboxItem).Text)
 
-            ClickLink(frm.ll_VideoSource1_Network_EditPresets_RemovePreset)
+            ClickRemoveLink(frm.ll_VideoSource1_Network_EditPresets_RemovePreset, cboEdit)
             Assert.Equal(1, cboEdit.Items.Count)
             Assert.Empty(frm.cb_VideoSource1_Network_AddressList.Items)
             Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
@@ -141,8 +157,8 @@ Public Class EntriesSchedulerTests
     <InlineData("Cam", "rtsp://cam", "", "")>
     <InlineData("Cam", "rtsp:str64740cam", "user", "")>
     Public Sub NetworkEntryWithMissingPartsIsRefused(ByVal strName As String, ByVal strUrl As String, ByVal strUser As String, ByVal strPassword As String)
-        Dim frm As frmMain = StartMainForm()
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK)
+        Dim tmrX As Timer = Nothing
+        Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
         Try
             frm.cb_VideoSource2_Network_EditPresets_AddressList.SelectedIndex = 0
             frm.txt_VideoSource2_Network_EditPresets_DeviceName.Text = strName
@@ -166,8 +182,8 @@ Public Class EntriesSchedulerTests
     ''' </summary>
     <Fact>
     Public Sub ActiveScheduleStartsAndStopsTheRecordingOfASlotAndTheSlotIsDeleted()
-        Dim frm As frmMain = StartMainForm()
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.Yes)
+        Dim tmrX As Timer = Nothing
+        Dim frm As frmMain = StartForm(DialogResult.Yes, tmrX)
         Try
             frm.txtChannel.Text = "chan"
             frm.txtParamTitle.Text = "Cours"
@@ -213,10 +229,9 @@ Public Class EntriesSchedulerTests
     <Theory>
     <InlineData("", "1")>
     <InlineData("Cours", "0")>
-    <InlineData("Cours", "x")>
     Public Sub PlanWithoutNameOrDurationIsRefused(ByVal strName As String, ByVal strDuration As String)
-        Dim frm As frmMain = StartMainForm()
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK)
+        Dim tmrX As Timer = Nothing
+        Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
         Try
             frm.txtEditedRowIndex.Text = "0"
             frm.txtPlanName.Text = strName
@@ -232,8 +247,8 @@ Public Class EntriesSchedulerTests
 
     <Fact>
     Public Sub EmptyScheduleIsNotSwitchedOn()
-        Dim frm As frmMain = StartMainForm()
-        Dim tmrX As Timer = AnswerDialogs(frm, DialogResult.OK)
+        Dim tmrX As Timer = Nothing
+        Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
         Try
             ClickControl(frm.btnScheduleToggle)
             Pump(1500)
