@@ -3218,12 +3218,6 @@ Partial Class frmMain
         Me.cboSubEventDates.Size = New Size(200, 21)
         Me.grpProgressLight.Location = New Point(215, 90)
         Me.grpProgressLight.Size = New Size(75, 40)
-        Me.grpPlanEditor.Controls.Add(Me.btn_AddScheduledItem_Add)
-        Me.btn_AddScheduledItem_Add.Location = New Point(10, 315)
-        Me.btn_AddScheduledItem_Add.Size = New Size(80, 24)
-        Me.Panel6.Controls.Add(Me.btn_Scheduler_AddNewItem)
-        Me.btn_Scheduler_AddNewItem.Location = New Point(190, 10)
-        Me.btn_Scheduler_AddNewItem.Size = New Size(90, 24)
         Me.StatusStrip1.Items.Add(Me.tsslStatus)
         ' -- end placement --
         Me.ResumeLayout(False)
