@@ -23,6 +23,7 @@ Friend Module FormRunner
                                     End Sub
         tmrDialogs.Start()
         Dim frmX As New frmMain()
+        AddHandler frmX.FormClosed, Sub() tmrDialogs.Dispose()
         frmX.Show()
         Pump(8000)
         Return frmX
