@@ -568,7 +568,18 @@ Partial Public Class frmMain
         Catch ex As Exception
             subLogErr(ex, "")
         End Try
-        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+        Me.BeginInvoke(New MethodInvoker(AddressOf prCloseForGood))
+    End Sub
+
+    Private Sub prCloseForGood()
+        Me.Close()
+        ' Mono drops a close asked for while a modal dialog is open: it is asked again a moment later.
+        If Me.IsDisposed Then Exit Sub
+        Dim tmrRetry As New Timer With {.Interval = 500, .Enabled = True}
+        AddHandler tmrRetry.Tick, Sub()
+                                      tmrRetry.Dispose()
+                                      prCloseForGood()
+                                  End Sub
     End Sub
 
     Private Sub prSetSettingsDefaults(ByVal objSettings As My.MySettings, ByVal boolSave As Boolean)
