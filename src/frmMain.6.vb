@@ -547,7 +547,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub prFFMpegAddAllEncoders()
         Try
-            Dim psi As New ProcessStartInfo(Prop.FFMPEGFnP, "-hide_banner -encoders") With {.UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True}
+            Dim psi As New ProcessStartInfo(FileNames.FfmpegPath, "-hide_banner -encoders") With {.UseShellExecute = False, .RedirectStandardOutput = True, .CreateNoWindow = True}
             Using p As Process = Process.Start(psi)
                 subLog(p.StandardOutput.ReadToEnd())
             End Using

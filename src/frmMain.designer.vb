@@ -2729,54 +2729,123 @@ Partial Class frmMain
         Me.mi_PictureInPicture = New System.Windows.Forms.ToolStripMenuItem()
         Me.mi_EnableDiskSpaceChecking = New System.Windows.Forms.ToolStripMenuItem()
         Me.tmr_Preview = New System.Windows.Forms.Timer(Me.components)
+        Me.pnl_VideoSource1ParentContainer = New System.Windows.Forms.Panel()
+        Me.pnl_VideoSource2ParentContainer = New System.Windows.Forms.Panel()
+        Me.ll_VideoSource1_Screen_SelectRegion = New System.Windows.Forms.LinkLabel()
+        '
+        'tp_Video1: the device settings buttons, the source options and the screen region link
+        '
+        Me.tp_Video1.Controls.Add(Me.btn_VideoSource1_Device_Config)
+        Me.tp_Video1.Controls.Add(Me.btn_VideoSource2_Device_Config)
+        Me.tp_Video1.Controls.Add(Me.btn_AudioSource_Config)
+        Me.tp_Video1.Controls.Add(Me.pnl_VideoSource1ParentContainer)
+        Me.tp_Video1.Controls.Add(Me.pnl_VideoSource2ParentContainer)
+        Me.tp_Video1.Controls.Add(Me.ll_VideoSource1_Screen_SelectRegion)
+        '
+        'pnl_VideoSource1ParentContainer
+        '
+        Me.pnl_VideoSource1ParentContainer.Controls.AddRange(New System.Windows.Forms.Control() {Me.rb_VideoSource1_NoVideo, Me.rb_VideoSource1_UseDevice, Me.rb_VideoSource1_UseScreen, Me.rb_VideoSource1_UseNetwork, Me.rb_VideoSource1_UseVideoFile, Me.rb_VideoSource1_UseImageFile})
+        Me.pnl_VideoSource1ParentContainer.Location = New System.Drawing.Point(10, 360)
+        Me.pnl_VideoSource1ParentContainer.Name = "pnl_VideoSource1ParentContainer"
+        Me.pnl_VideoSource1ParentContainer.Size = New System.Drawing.Size(460, 50)
+        '
+        'pnl_VideoSource2ParentContainer
+        '
+        Me.pnl_VideoSource2ParentContainer.Controls.AddRange(New System.Windows.Forms.Control() {Me.rb_VideoSource2_UseScreen, Me.rb_VideoSource2_UseDevice, Me.rb_VideoSource2_UseNetwork})
+        Me.pnl_VideoSource2ParentContainer.Location = New System.Drawing.Point(10, 415)
+        Me.pnl_VideoSource2ParentContainer.Name = "pnl_VideoSource2ParentContainer"
+        Me.pnl_VideoSource2ParentContainer.Size = New System.Drawing.Size(460, 25)
+        '
+        'll_VideoSource1_Screen_SelectRegion
+        '
+        Me.ll_VideoSource1_Screen_SelectRegion.AutoSize = True
+        Me.ll_VideoSource1_Screen_SelectRegion.Location = New System.Drawing.Point(380, 448)
+        Me.ll_VideoSource1_Screen_SelectRegion.Name = "ll_VideoSource1_Screen_SelectRegion"
+        Me.ll_VideoSource1_Screen_SelectRegion.Text = "Zone de l'écran"
         '
         'btn_VideoSource1_Device_Config
         '
+        Me.btn_VideoSource1_Device_Config.Location = New System.Drawing.Point(10, 445)
         Me.btn_VideoSource1_Device_Config.Name = "btn_VideoSource1_Device_Config"
+        Me.btn_VideoSource1_Device_Config.Size = New System.Drawing.Size(110, 23)
+        Me.btn_VideoSource1_Device_Config.Text = "Réglages vidéo 1"
         '
         'btn_VideoSource2_Device_Config
         '
+        Me.btn_VideoSource2_Device_Config.Location = New System.Drawing.Point(130, 445)
         Me.btn_VideoSource2_Device_Config.Name = "btn_VideoSource2_Device_Config"
+        Me.btn_VideoSource2_Device_Config.Size = New System.Drawing.Size(110, 23)
+        Me.btn_VideoSource2_Device_Config.Text = "Réglages vidéo 2"
         '
         'btn_AudioSource_Config
         '
+        Me.btn_AudioSource_Config.Location = New System.Drawing.Point(250, 445)
         Me.btn_AudioSource_Config.Name = "btn_AudioSource_Config"
+        Me.btn_AudioSource_Config.Size = New System.Drawing.Size(110, 23)
+        Me.btn_AudioSource_Config.Text = "Réglages audio"
         '
         'rb_VideoSource1_NoVideo
         '
+        Me.rb_VideoSource1_NoVideo.AutoSize = True
+        Me.rb_VideoSource1_NoVideo.Location = New System.Drawing.Point(0, 0)
         Me.rb_VideoSource1_NoVideo.Name = "rb_VideoSource1_NoVideo"
+        Me.rb_VideoSource1_NoVideo.Text = "Pas de vidéo"
         '
         'rb_VideoSource1_UseDevice
         '
+        Me.rb_VideoSource1_UseDevice.AutoSize = True
+        Me.rb_VideoSource1_UseDevice.Location = New System.Drawing.Point(150, 0)
         Me.rb_VideoSource1_UseDevice.Name = "rb_VideoSource1_UseDevice"
+        Me.rb_VideoSource1_UseDevice.Text = "Périphérique"
         '
         'rb_VideoSource1_UseScreen
         '
+        Me.rb_VideoSource1_UseScreen.AutoSize = True
+        Me.rb_VideoSource1_UseScreen.Location = New System.Drawing.Point(300, 0)
         Me.rb_VideoSource1_UseScreen.Name = "rb_VideoSource1_UseScreen"
+        Me.rb_VideoSource1_UseScreen.Text = "Écran"
         '
         'rb_VideoSource1_UseNetwork
         '
+        Me.rb_VideoSource1_UseNetwork.AutoSize = True
+        Me.rb_VideoSource1_UseNetwork.Location = New System.Drawing.Point(0, 25)
         Me.rb_VideoSource1_UseNetwork.Name = "rb_VideoSource1_UseNetwork"
+        Me.rb_VideoSource1_UseNetwork.Text = "Réseau"
         '
         'rb_VideoSource1_UseVideoFile
         '
+        Me.rb_VideoSource1_UseVideoFile.AutoSize = True
+        Me.rb_VideoSource1_UseVideoFile.Location = New System.Drawing.Point(150, 25)
         Me.rb_VideoSource1_UseVideoFile.Name = "rb_VideoSource1_UseVideoFile"
+        Me.rb_VideoSource1_UseVideoFile.Text = "Fichier vidéo"
         '
         'rb_VideoSource1_UseImageFile
         '
+        Me.rb_VideoSource1_UseImageFile.AutoSize = True
+        Me.rb_VideoSource1_UseImageFile.Location = New System.Drawing.Point(300, 25)
         Me.rb_VideoSource1_UseImageFile.Name = "rb_VideoSource1_UseImageFile"
+        Me.rb_VideoSource1_UseImageFile.Text = "Image"
         '
         'rb_VideoSource2_UseDevice
         '
+        Me.rb_VideoSource2_UseDevice.AutoSize = True
+        Me.rb_VideoSource2_UseDevice.Location = New System.Drawing.Point(150, 0)
         Me.rb_VideoSource2_UseDevice.Name = "rb_VideoSource2_UseDevice"
+        Me.rb_VideoSource2_UseDevice.Text = "Périphérique 2"
         '
         'rb_VideoSource2_UseScreen
         '
+        Me.rb_VideoSource2_UseScreen.AutoSize = True
+        Me.rb_VideoSource2_UseScreen.Location = New System.Drawing.Point(0, 0)
         Me.rb_VideoSource2_UseScreen.Name = "rb_VideoSource2_UseScreen"
+        Me.rb_VideoSource2_UseScreen.Text = "Écran 2"
         '
         'rb_VideoSource2_UseNetwork
         '
+        Me.rb_VideoSource2_UseNetwork.AutoSize = True
+        Me.rb_VideoSource2_UseNetwork.Location = New System.Drawing.Point(300, 0)
         Me.rb_VideoSource2_UseNetwork.Name = "rb_VideoSource2_UseNetwork"
+        Me.rb_VideoSource2_UseNetwork.Text = "Réseau 2"
         '
         'rb_VideoSource1_Screen_CaptureMonitor
         '
@@ -2799,16 +2868,19 @@ Partial Class frmMain
         '
         Me.mi_DualEncodeMode.CheckOnClick = True
         Me.mi_DualEncodeMode.Name = "mi_DualEncodeMode"
+        Me.mi_DualEncodeMode.Text = "Double encodage"
         '
         'mi_PictureInPicture
         '
         Me.mi_PictureInPicture.CheckOnClick = True
         Me.mi_PictureInPicture.Name = "mi_PictureInPicture"
+        Me.mi_PictureInPicture.Text = "Image dans l'image"
         '
         'mi_EnableDiskSpaceChecking
         '
         Me.mi_EnableDiskSpaceChecking.CheckOnClick = True
         Me.mi_EnableDiskSpaceChecking.Name = "mi_EnableDiskSpaceChecking"
+        Me.mi_EnableDiskSpaceChecking.Text = "Vérifier l'espace disque"
         '
         'btnStartRecording: HandleRecordToggle starts a recording while the button shows this text
         '
@@ -2824,6 +2896,8 @@ Partial Class frmMain
         Me.ddPreviewSizes0.SelectedIndex = 0
         Me.ddPreviewSizes1.Items.Add(New SynoNor.ComboboxItem("1.0", "1.0", New System.Collections.ArrayList(), Nothing))
         Me.ddPreviewSizes1.SelectedIndex = 0
+        Me.SettingsToolStrip.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mi_DualEncodeMode, Me.mi_PictureInPicture})
+        Me.AdvancedToolStrip.DropDownItems.Add(Me.mi_EnableDiskSpaceChecking)
         AddHandler Me.btn_VideoSource1_Device_Config.Click, AddressOf SelectCaptureDevice
         AddHandler Me.btn_VideoSource2_Device_Config.Click, AddressOf SelectCaptureDevice
         AddHandler Me.btn_AudioSource_Config.Click, AddressOf SelectCaptureDevice
@@ -2831,6 +2905,11 @@ Partial Class frmMain
         AddHandler Me.ddVideoSources1.SelectedIndexChanged, AddressOf UpdateControlStates
         AddHandler Me.chkAudioOnly.CheckedChanged, AddressOf chkAudioOnly_CheckedChanged
         AddHandler Me.cboAudioDevice.SelectedIndexChanged, AddressOf ddAudioDevices1_SelectedIndexChanged
+        AddHandler Me.ll_VideoSource1_Screen_SelectRegion.LinkClicked, Sub(sender As Object, e As LinkLabelLinkClickedEventArgs)
+                                                                            If Not isFormOpen(globFrmSelectRegion) Then globFrmSelectRegion = New frmSelectRegion()
+                                                                            globFrmSelectRegion.Show()
+                                                                        End Sub
+        AddHandler Me.ll_VideoSource1_Screen_SelectRegion.LinkClicked, AddressOf OnSelectRegionChanged
         ' -- end devices --
         ' -- controls of recording --
         AddHandler Me.btn_Record_PauseResume.Click, AddressOf TogglePause
