@@ -1,0 +1,176 @@
+Imports System.Reflection
+Imports System.Drawing
+Imports SynoNor
+
+''' <summary>
+''' Job 3 (capture sources) and job 5 (screen region).
+''' </summary>
+Public Class SourcesTests
+
+    Private Shared Function CallPrivate(ByVal objX As Object, ByVal strName As String, ParamArray aArgs As Object()) As Object
+        Return objX.GetType().GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(objX, aArgs)
+    End Function
+
+    Private Shared Sub SetField(ByVal objX As Object, ByVal strName As String, ByVal objValue As Object)
+        objX.GetType().GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(objX, objValue)
+    End Sub
+
+    ''' <summary>A user's click, also on a button of a tab page not shown.</summary>
+    Private Shared Sub Click(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function ItemTexts(ByVal cbX As ComboBox) As String()
+        Return cbX.Items.Cast(Of ComboboxItem)().Select(Function(o) o.Text).ToArray()
+    End Function
+
+    ''' <summary>Runs a test on a started main form whose devices come from the lines given.</summary>
+    Private Shared Sub WithDevices(ByVal strDevices As String, ByVal actTest As Action(Of frmMain))
+        Dim strFile As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(strFile, strDevices)
+        Environment.SetEnvironmentVariable("SYNONOR_DEVICES", strFile)
+        Dim frm As frmMain = StartMainForm()
+        Try
+            actTest(frm)
+        Finally
+            Environment.SetEnvironmentVariable("SYNONOR_DEVICES", Nothing)
+            For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                If frmOpen IsNot frm Then frmOpen.Close()
+            Next
+            frm.Close()
+            frm.Dispose()
+            IO.File.Delete(strFile)
+        End Try
+    End Sub
+
+    Private Const DevicesTwoCameras As String = "video | Cam A | mon-a | 1280x720@30 640x480@30" & vbLf &
+        "video | Cam B | mon-b | 1920x1080@30 inputs=HDMI" & vbLf &
+        "audio | Microphone (Cam A) | {aud-a} | active" & vbLf & "audio | Line In | {aud-b} | active"
+
+    <Fact>
+    Public Sub DeviceListsShowTheDevicesWithResolutionsAndASettingsPageOpens()
+        WithDevices(DevicesTwoCameras, Sub(frm)
+                                           Assert.Equal({"Cam A", "Cam B"}, ItemTexts(frm.ddVideoSources0))
+                                           Assert.Equal({"Cam A", "Cam B"}, ItemTexts(frm.ddVideoSources1))
+                                           Dim itmA As ComboboxItem = CType(frm.ddVideoSources0.Items(0), ComboboxItem)
+                                           Assert.Equal("mon-a", itmA.Value)
+                                           ' sorted as text: "1280x720" before "640x480"
+                                           Assert.Equal({"1280x720", "640x480"}, CType(itmA.Tag, ArrayList).Cast(Of String)().ToArray())
+                                           ' the audio list: the "none" entry first, then the devices by name with their ids
+                                           Dim lstAudio As ComboboxItem() = frm.cboAudioDevice.Items.Cast(Of ComboboxItem)().ToArray()
+                                           Assert.Equal(3, lstAudio.Length)
+                                           Assert.Equal({"{aud-b}", "{aud-a}"}, lstAudio.Skip(1).Select(Function(o) CStr(o.Value)).ToArray())
+                                           frm.cboAudioDevice.SelectedIndex = 1
+                                           Assert.True(frm.btn_AudioSource_Config.Enabled)
+                                           frm.cboAudioDevice.SelectedIndex = 0
+                                           Assert.False(frm.btn_AudioSource_Config.Enabled)
+
+                                           frm.ddVideoSources0.SelectedIndex = 0
+                                           Click(frm.btn_VideoSource1_Device_Config)
+                                           Pump(500)
+                                           Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) f.Text.Contains("Cam A"))
+                                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RefreshNumbersRepeatedNamesLeavesOutPixelworksAndKeepsTheChoice()
+        WithDevices(DevicesTwoCameras, Sub(frm)
+                                           frm.ddVideoSources0.SelectedIndex = 0
+                                           frm.ddVideoSources1.SelectedIndex = 1
+                                           IO.File.WriteAllText(Environment.GetEnvironmentVariable("SYNONOR_DEVICES"),
+                                               "video | Pixelworks | mon-p | 640x480" & vbLf & "video | Cam B | mon-b2 | 640x480" & vbLf &
+                                               "video | Cam A | mon-a | 640x480" & vbLf & "video | cam b | mon-b | 320x240" & vbLf & "video | OBS Video | mon-o | 640x480")
+                                           CallPrivate(frm, "RefreshVideoDevices")
+                                           Assert.Equal({"Cam B", "Cam A", "cam b (2)", "OBS Video"}, ItemTexts(frm.ddVideoSources0))
+                                           Assert.Equal("Cam A", frm.ddVideoSources0.Text)
+                                           Assert.Equal("cam b (2)", frm.ddVideoSources1.Text)
+                                           Assert.Empty(CType(CType(frm.ddVideoSources0.Items(3), ComboboxItem).Tag, ArrayList))
+
+                                           IO.File.WriteAllText(Environment.GetEnvironmentVariable("SYNONOR_DEVICES"), "")
+                                           CallPrivate(frm, "RefreshVideoDevices")
+                                           Assert.Equal({"No Video Sources Currently Available"}, ItemTexts(frm.ddVideoSources1))
+                                           Assert.Equal(0, frm.ddVideoSources0.SelectedIndex)
+                                       End Sub)
+    End Sub
+
+    <Theory>
+    <InlineData(True, False, True)>
+    <InlineData(False, True, True)>
+    <InlineData(False, False, False)>
+    Public Sub SameDeviceForBothVideosSwitchesTheOtherToTheScreenWithTwoStreams(ByVal boolPip As Boolean, ByVal boolDual As Boolean, ByVal boolSwitched As Boolean)
+        WithDevices(DevicesTwoCameras, Sub(frm)
+                                           SetField(frm, "globBoolAuthenticatedOK", True)
+                                           frm.mi_PictureInPicture.Checked = boolPip
+                                           frm.mi_DualEncodeMode.Checked = boolDual
+                                           frm.ddVideoSources0.SelectedIndex = 0
+                                           frm.ddVideoSources1.SelectedIndex = 1
+                                           frm.rb_VideoSource2_UseDevice.Checked = True
+                                           frm.ddVideoSources0.SelectedIndex = 1
+                                           Pump(1000)
+                                           Assert.Equal(boolSwitched, frm.rb_VideoSource2_UseScreen.Checked)
+                                           Assert.Equal(Not boolSwitched, frm.rb_VideoSource2_UseDevice.Checked)
+                                           Assert.Equal(boolSwitched, frm.rb_VideoSource2_Screen_CaptureMonitor.Checked)
+                                           Assert.True(frm.btn_VideoSource1_Device_Config.Enabled)
+                                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsPageOfADeviceNoLongerPresentOpensNothing()
+        WithDevices(DevicesTwoCameras, Sub(frm)
+                                           frm.ddVideoSources1.SelectedIndex = 0
+                                           IO.File.WriteAllText(Environment.GetEnvironmentVariable("SYNONOR_DEVICES"), "video | Cam B | mon-b | 640x480")
+                                           Dim intForms As Integer = Application.OpenForms.Count
+                                           Click(frm.btn_VideoSource2_Device_Config)
+                                           Pump(1000)
+                                           Assert.Equal(intForms, Application.OpenForms.Count)
+                                       End Sub)
+    End Sub
+
+    Private Shared Sub RaiseMouse(ByVal ctl As Control, ByVal strEvent As String, ByVal x As Integer, ByVal y As Integer)
+        GetType(Control).GetMethod(strEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub RegionIsDraggedResizedAndHandedBackOnOkButEmptyOnCancel()
+        Using frmRegion As New frmSelectRegion()
+            frmRegion.Show()
+            Pump(300)
+            frmRegion.Location = New Point(100, 100)
+            RaiseMouse(frmRegion.lbl_Instructions, "OnMouseDown", 10, 10)
+            RaiseMouse(frmRegion.lbl_Instructions, "OnMouseUp", 50, 30)
+            Assert.Equal(New Point(140, 120), frmRegion.Location)
+            Dim szBefore As Size = frmRegion.Size
+            RaiseMouse(frmRegion.pb_Resize, "OnMouseDown", 5, 5)
+            RaiseMouse(frmRegion.pb_Resize, "OnMouseUp", 45, 25)
+            Assert.Equal(New Size(szBefore.Width + 40, szBefore.Height + 20), frmRegion.Size)
+            Assert.Equal(New Point(140, 120), frmRegion.Location)
+            Dim rectExpected As New Rectangle(frmRegion.Location, frmRegion.Size)
+            frmRegion.btn_OK.PerformClick()
+            Assert.True(frmRegion.globBoolRegionSelectedOK)
+            Assert.Equal(rectExpected, frmRegion.globRectResult)
+        End Using
+        Using frmRegion As New frmSelectRegion()
+            frmRegion.Show()
+            Pump(300)
+            frmRegion.btn_Cancel.PerformClick()
+            Assert.False(frmRegion.globBoolRegionSelectedOK)
+            Assert.True(frmRegion.globRectResult.IsEmpty)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RegionLinkOpensTheRegionFormAndBringsItForward()
+        WithDevices(DevicesTwoCameras, Sub(frm)
+                                           Dim llRegion As LinkLabel = frm.ll_VideoSource1_Screen_SelectRegion
+                                           Dim miClick As MethodInfo = GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                           miClick.Invoke(llRegion, {New LinkLabelLinkClickedEventArgs(llRegion.Links(0))})
+                                           Pump(500)
+                                           Dim frmRegion As frmSelectRegion = Application.OpenForms.OfType(Of frmSelectRegion)().Single()
+                                           frmRegion.WindowState = FormWindowState.Minimized
+                                           miClick.Invoke(llRegion, {New LinkLabelLinkClickedEventArgs(llRegion.Links(0))})
+                                           Pump(500)
+                                           Assert.Same(frmRegion, Application.OpenForms.OfType(Of frmSelectRegion)().Single())
+                                           Assert.Equal(FormWindowState.Normal, frmRegion.WindowState)
+                                       End Sub)
+    End Sub
+End Class
