@@ -93,6 +93,16 @@ Public Class SourcesTests
                                        End Sub)
     End Sub
 
+    <Fact>
+    Public Sub AudioRefreshKeepsTheChosenDevice()
+        WithDevices(DevicesTwoCameras, Sub(frm)
+                                           frm.cboAudioDevice.SelectedIndex = 2
+                                           CallPrivate(frm, "BuildDeviceList")
+                                           Assert.Equal(3, frm.cboAudioDevice.Items.Count)
+                                           Assert.Equal("{aud-a}", CStr(CType(frm.cboAudioDevice.SelectedItem, ComboboxItem).Value))
+                                       End Sub)
+    End Sub
+
     <Theory>
     <InlineData(True, False, True)>
     <InlineData(False, True, True)>
