@@ -22,6 +22,10 @@ Public Class frmSelectRegion
         ptResizeStart = New Point(Me.Width, Me.Height)
 
         Me.Size = New Size(200, 75)
+        ' Mono leaves the bottom-anchored buttons and grip below the smaller client area: they are put back at its bottom.
+        btn_OK.Top = Me.ClientSize.Height - btn_OK.Height
+        btn_Cancel.Top = btn_OK.Top
+        pb_Resize.Top = Me.ClientSize.Height - pb_Resize.Height
 
         If globBoolHighlightOnly = True Then
             ' Highlight mode removes the buttons, label and grip, so OK and Cancel cannot be used

@@ -145,6 +145,7 @@ Public Class SourcesTests
         Using frmRegion As New frmSelectRegion()
             frmRegion.Show()
             Pump(300)
+            Assert.True(frmRegion.btn_OK.Bottom <= frmRegion.ClientSize.Height AndAlso frmRegion.pb_Resize.Bottom <= frmRegion.ClientSize.Height)
             frmRegion.Location = New Point(100, 100)
             RaiseMouse(frmRegion.lbl_Instructions, "OnMouseDown", 10, 10)
             RaiseMouse(frmRegion.lbl_Instructions, "OnMouseUp", 50, 30)
