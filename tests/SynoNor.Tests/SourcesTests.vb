@@ -136,6 +136,28 @@ Public Class SourcesTests
                                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Job 18's uninstall switch leaves by Application.Exit while the rest of the start still asks its
+    ''' questions: the close that follows must end the form once the open dialog is answered.
+    ''' </summary>
+    <Fact>
+    Public Sub ExitAskedWhileADialogIsOpenClosesTheFormAfterIt()
+        Dim frm As frmMain = StartMainForm()
+        Try
+            Using dlgX As New Form()
+                AddHandler dlgX.Shown, Sub() Application.Exit()
+                dlgX.ShowDialog()
+            End Using
+            Dim dtEnd As Date = Date.Now.AddSeconds(15)
+            Do Until frm.IsDisposed OrElse Date.Now > dtEnd
+                Pump(200)
+            Loop
+            Assert.True(frm.IsDisposed)
+        Finally
+            If Not frm.IsDisposed Then frm.Dispose()
+        End Try
+    End Sub
+
     Private Shared Sub RaiseMouse(ByVal ctl As Control, ByVal strEvent As String, ByVal x As Integer, ByVal y As Integer)
         GetType(Control).GetMethod(strEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
     End Sub
