@@ -124,6 +124,21 @@ Public Class SourcesTests
                                        End Sub)
     End Sub
 
+    ''' <summary>A window message after more than 10 quiet seconds rebuilds the lists when the chosen microphone is not the default one.</summary>
+    <Theory>
+    <InlineData(0, -11, True)>
+    <InlineData(2, -11, False)>
+    <InlineData(0, -2, False)>
+    Public Sub DeviceChangeCheckRefreshesTheListsWhenTheDefaultMicrophoneIsNotChosen(ByVal intAudio As Integer, ByVal intSecondsAgo As Integer, ByVal boolRefreshed As Boolean)
+        WithDevices(DevicesTwoCameras, Sub(frm)
+                                           frm.cboAudioDevice.SelectedIndex = intAudio
+                                           IO.File.AppendAllText(Environment.GetEnvironmentVariable("SYNONOR_DEVICES"), vbLf & "video | Cam C | mon-c | 640x480")
+                                           SetField(frm, "globDTLastLocallyCalledWNDProc", Date.Now.AddSeconds(intSecondsAgo))
+                                           CallPrivate(frm, "WndProc", Message.Create(frm.Handle, 0, IntPtr.Zero, IntPtr.Zero))
+                                           Assert.Equal(boolRefreshed, ItemTexts(frm.ddVideoSources0).Contains("Cam C"))
+                                       End Sub)
+    End Sub
+
     <Fact>
     Public Sub SettingsPageOfADeviceNoLongerPresentOpensNothing()
         WithDevices(DevicesTwoCameras, Sub(frm)
