@@ -2818,32 +2818,11 @@ Partial Class frmMain
         Me.mi_PictureInPicture = New System.Windows.Forms.ToolStripMenuItem()
         Me.mi_EnableDiskSpaceChecking = New System.Windows.Forms.ToolStripMenuItem()
         Me.tmr_Preview = New System.Windows.Forms.Timer(Me.components)
-        Me.pnl_VideoSource1ParentContainer = New System.Windows.Forms.Panel()
-        Me.pnl_VideoSource2ParentContainer = New System.Windows.Forms.Panel()
         Me.ll_VideoSource1_Screen_SelectRegion = New System.Windows.Forms.LinkLabel()
         '
-        'tp_Video1: the device settings buttons, the source options and the screen region link
+        'tp_Video1: the screen region link
         '
-        Me.tp_Video1.Controls.Add(Me.btn_VideoSource1_Device_Config)
-        Me.tp_Video1.Controls.Add(Me.btn_VideoSource2_Device_Config)
-        Me.tp_Video1.Controls.Add(Me.btn_AudioSource_Config)
-        Me.tp_Video1.Controls.Add(Me.pnl_VideoSource1ParentContainer)
-        Me.tp_Video1.Controls.Add(Me.pnl_VideoSource2ParentContainer)
         Me.tp_Video1.Controls.Add(Me.ll_VideoSource1_Screen_SelectRegion)
-        '
-        'pnl_VideoSource1ParentContainer
-        '
-        Me.pnl_VideoSource1ParentContainer.Controls.AddRange(New System.Windows.Forms.Control() {Me.rb_VideoSource1_NoVideo, Me.rb_VideoSource1_UseDevice, Me.rb_VideoSource1_UseScreen, Me.rb_VideoSource1_UseNetwork, Me.rb_VideoSource1_UseVideoFile, Me.rb_VideoSource1_UseImageFile})
-        Me.pnl_VideoSource1ParentContainer.Location = New System.Drawing.Point(10, 360)
-        Me.pnl_VideoSource1ParentContainer.Name = "pnl_VideoSource1ParentContainer"
-        Me.pnl_VideoSource1ParentContainer.Size = New System.Drawing.Size(460, 50)
-        '
-        'pnl_VideoSource2ParentContainer
-        '
-        Me.pnl_VideoSource2ParentContainer.Controls.AddRange(New System.Windows.Forms.Control() {Me.rb_VideoSource2_UseScreen, Me.rb_VideoSource2_UseDevice, Me.rb_VideoSource2_UseNetwork})
-        Me.pnl_VideoSource2ParentContainer.Location = New System.Drawing.Point(10, 415)
-        Me.pnl_VideoSource2ParentContainer.Name = "pnl_VideoSource2ParentContainer"
-        Me.pnl_VideoSource2ParentContainer.Size = New System.Drawing.Size(460, 25)
         '
         'll_VideoSource1_Screen_SelectRegion
         '
@@ -2985,8 +2964,6 @@ Partial Class frmMain
         Me.ddPreviewSizes0.SelectedIndex = 0
         Me.ddPreviewSizes1.Items.Add(New SynoNor.ComboboxItem("1.0", "1.0", New System.Collections.ArrayList(), Nothing))
         Me.ddPreviewSizes1.SelectedIndex = 0
-        Me.SettingsToolStrip.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mi_DualEncodeMode, Me.mi_PictureInPicture})
-        Me.AdvancedToolStrip.DropDownItems.Add(Me.mi_EnableDiskSpaceChecking)
         AddHandler Me.btn_VideoSource1_Device_Config.Click, AddressOf SelectCaptureDevice
         AddHandler Me.btn_VideoSource2_Device_Config.Click, AddressOf SelectCaptureDevice
         AddHandler Me.btn_AudioSource_Config.Click, AddressOf SelectCaptureDevice
