@@ -29,6 +29,9 @@ Public Class SourcesTests
         Dim strFile As String = IO.Path.GetTempFileName()
         IO.File.WriteAllText(strFile, strDevices)
         Environment.SetEnvironmentVariable("SYNONOR_DEVICES", strFile)
+        ' Each case starts from the default settings, not from what an earlier case saved.
+        SynoNor.My.MySettings.Default.Reset()
+        IO.File.Delete(IO.Path.Combine(Application.StartupPath, "str111782"))
         Dim frm As frmMain = StartMainForm()
         Try
             actTest(frm)
