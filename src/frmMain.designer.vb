@@ -970,7 +970,7 @@ Partial Class frmMain
         '
         'WebView21
         '
-        Me.WebView21.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
+        Me.WebView21.Dock = DockStyle.Bottom
         Me.WebView21.Location = New Point(0, 142)
         Me.WebView21.Name = "WebView21"
         Me.WebView21.Size = New Size(300, 358)
