@@ -803,6 +803,21 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
+    ''' Ends the sign-in token on the server; the sign-out then returns to the login page.
+    ''' </summary>
+    Private Sub OnLogoutClick(ByVal sender As Object, ByVal e As EventArgs) Handles mi_Logout.Click
+        Try
+            funcServerRequest("Logout.aspx", "EncoderKey=" & Uri.EscapeDataString(Prop.EncoderKey) & "&Token=" & Uri.EscapeDataString(globStrAuthToken))
+        Catch ex As Exception
+            subExceptionManager(ex, "")
+        End Try
+        globStrAuthToken = ""
+        Prop.UserCanAutoAuth = False
+        subSaveEncoderFile()
+        tmrSignout.Enabled = True
+    End Sub
+
+    ''' <summary>
     ''' Once signed in, the sections are enabled and the permission restriction applied a moment
     ''' later, when the dashboard has settled.
     ''' </summary>

@@ -238,6 +238,7 @@ Partial Class frmMain
         Me.mnuEncoderQuality1 = New ToolStripMenuItem()
         Me.mnuEncoderQuality2 = New ToolStripMenuItem()
         Me.mnuEncoderQuality3 = New ToolStripMenuItem()
+        Me.mi_Logout = New ToolStripMenuItem()
         Me.AdvancedToolStrip = New ToolStripMenuItem()
         Me.mnuSkipComponentCheck = New ToolStripMenuItem()
         Me.mnuMonitoringDisplay = New ToolStripMenuItem()
@@ -598,9 +599,14 @@ Partial Class frmMain
         '
         'SettingsToolStrip
         '
-        Me.SettingsToolStrip.DropDownItems.AddRange(New ToolStripItem() {Me.mnuAutoStart, Me.mnuSendErrorReports, Me.mnuSyncReliveList, Me.mnuEncoderQuality})
+        Me.SettingsToolStrip.DropDownItems.AddRange(New ToolStripItem() {Me.mnuAutoStart, Me.mnuSendErrorReports, Me.mnuSyncReliveList, Me.mnuEncoderQuality, Me.mi_Logout})
         Me.SettingsToolStrip.Name = "SettingsToolStrip"
         Me.SettingsToolStrip.Text = "&Paramètres"
+        '
+        'mi_Logout
+        '
+        Me.mi_Logout.Name = "mi_Logout"
+        Me.mi_Logout.Text = "Se déconnecter"
         '
         'mnuAutoStart
         '

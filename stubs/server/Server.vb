@@ -300,7 +300,7 @@ Module Server
             Return ""
         End If
         Dim verAsked As Version = Nothing
-        If Not Version.TryParse(colParams("Version"), verAsked) Then Return funcRefuse("no version")
+        If Not Version.TryParse(Split(colParams("Version") & "", "+")(0), verAsked) Then Return funcRefuse("no version")
         If verNewest Is Nothing OrElse verNewest <= verAsked Then Return ANSWER_OK
         Return verNewest.ToString() & vbCrLf & strBaseUrl & "Update.aspx?File=" & Uri.EscapeDataString(strNewest)
     End Function
