@@ -197,10 +197,10 @@ Partial Public Class frmMain
 						dr("Name") = ctrl.Name
 						If TypeOf ctrl Is RadioButton Then
 							addRow = True
-							dr("Value") = DirectCast(ctrl, RadioButton).Checked
+							dr("Value") = If(DirectCast(ctrl, RadioButton).Checked, StringResolver.GetString(13151), StringResolver.GetString(7705))
 						ElseIf TypeOf ctrl Is CheckBox Then
 							addRow = True
-							dr("Value") = DirectCast(ctrl, CheckBox).Checked
+							dr("Value") = If(DirectCast(ctrl, CheckBox).Checked, StringResolver.GetString(13151), StringResolver.GetString(7705))
 						ElseIf TypeOf ctrl Is TextBox Then
 							addRow = True
 							If DirectCast(ctrl, TextBox).UseSystemPasswordChar Then

@@ -780,6 +780,7 @@ Partial Class frmMain
         '
         Me.cboProtocol.DropDownStyle = ComboBoxStyle.DropDownList
         Me.cboProtocol.Items.AddRange(New Object() {"http://", "https://"})
+        Me.cboProtocol.SelectedIndex = 0
         Me.cboProtocol.Location = New Point(10, 22)
         Me.cboProtocol.Name = "cboProtocol"
         Me.cboProtocol.Size = New Size(80, 21)
