@@ -1,0 +1,233 @@
+Imports System.IO
+Imports System.Net
+Imports System.Reflection
+Imports SynoNor
+
+''' <summary>
+''' Jobs 2, 10, 12, 13 and 14: sign-in and sign-out, the publishing queue, settings kept between runs,
+''' error reports and the proxy, each through the main form against the server replacement.
+''' </summary>
+Public Class ServerJobsTests
+
+    ''' <summary>A first start: no encoder key, no saved interface.</summary>
+    Private Shared Function StartClean() As frmMain
+        File.Delete(Path.Combine(Application.StartupPath, "Encoder.txt"))
+        File.Delete(Path.Combine(Application.StartupPath, "str111782"))
+        SynoNor.My.MySettings.Default.LastInterface = ""
+        SynoNor.My.MySettings.Default.Save()
+        Prop.EncoderKey = ""
+        Dim frm As frmMain = StartMainForm()
+        frm.btnStart.PerformClick()
+        Pump(1000)
+        Return frm
+    End Function
+
+    Private Shared Function PageControls(ByVal ctl As Control) As IEnumerable(Of Control)
+        Return ctl.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(PageControls(c)))
+    End Function
+
+    Private Shared Function CallPrivate(ByVal frm As frmMain, ByVal strName As String, ParamArray args As Object()) As Object
+        Return GetType(frmMain).GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)
+    End Function
+
+    Private Shared Sub Finish(ByVal frm As frmMain)
+        frm.Close()
+        Pump(500)
+        frm.Dispose()
+        SynoNor.My.MySettings.Default.LastInterface = ""
+        SynoNor.My.MySettings.Default.Save()
+    End Sub
+
+    ''' <summary>Puts a finished recording of intBytes bytes in the queue as RunEncodeJob does (egv).</summary>
+    Private Shared Function QueueRecording(ByVal frm As frmMain, ByVal intBytes As Integer) As Byte()
+        Prop.BaseMP4Path = Path.Combine(Path.GetTempPath(), "synonor-mp4-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Prop.BaseMP4Path)
+        FileNames.PublishFolder = Path.Combine(Prop.BaseMP4Path, "Publish")
+        Dim objRecording As New clsActiveRecording()
+        GetType(frmMain).GetField("globActiveRecording", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, objRecording)
+        Dim bytData(intBytes - 1) As Byte
+        Call New Random(7).NextBytes(bytData)
+        File.WriteAllBytes(objRecording.FnP_PostFlatten(0), bytData)
+        Assert.True(CBool(CallPrivate(frm, "egv", True)))
+        CallPrivate(frm, "OnGridKeyDown", frm.dgvEncodingQueue, New KeyEventArgs(Keys.F5))
+        Return bytData
+    End Function
+
+    <Fact>
+    Public Sub Job2_RegistersSignsInOnTheLoginPageAndSignsOut()
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartClean()
+            Try
+                Assert.Matches("^[0-9a-f]{32}$", Prop.EncoderKey)
+                Assert.True(File.Exists(Path.Combine(srv.DataFolder, "encoders", Prop.EncoderKey & ".txt")))
+                frm.WebView21.Controls.Find("User", True)(0).Text = ServerRunner.User
+                frm.WebView21.Controls.Find("Password", True)(0).Text = ServerRunner.Password
+                PageControls(frm.WebView21).OfType(Of Button)().First(Function(b) b.Text = "Sign in").PerformClick()
+                Pump(1500)
+                Assert.Equal("Tableau de bord de Demo", frm.lblSectionStatus.Text)
+                Assert.Single(Directory.GetFiles(Path.Combine(srv.DataFolder, "tokens")))
+
+                frm.mi_Logout.PerformClick()
+                Pump(1500)
+                Assert.True(frm.pnlLogin.Visible)
+                Assert.NotEmpty(frm.WebView21.Controls.Find("Password", True))
+                Assert.Empty(Directory.GetFiles(Path.Combine(srv.DataFolder, "tokens")))
+            Finally
+                Finish(frm)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job2_AnUnknownTokenIsRefusedAndForgotten()
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartClean()
+            Try
+                Assert.False(frm.TryAutoAuthenticate("0123456789abcdef0123456789abcdef"))
+                Assert.False(Prop.UserCanAutoAuth)
+                Assert.Equal("", File.ReadAllLines(Path.Combine(Application.StartupPath, "Encoder.txt"))(1))
+            Finally
+                Finish(frm)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job10_PublishUploadsTheQueuedRecordingInChunks()
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartClean()
+            Try
+                Dim bytData As Byte() = QueueRecording(frm, 300000)
+                Assert.Equal(1, frm.dgvEncodingQueue.Rows.Count)
+                frm.btnPublish.PerformClick()
+                Pump(500)
+                Dim drgr As DataGridViewRow = frm.dgvEncodingQueue.Rows(0)
+                Assert.StartsWith("Termine", CStr(drgr.Cells(frm.colStatus.Index).Value))
+                Assert.IsType(Of DataGridViewLinkCell)(drgr.Cells(frm.colMP4.Index))
+                Dim strStream As String = CStr(drgr.Cells(frm.colID.Index).Value)
+                Dim arrFiles As String() = Directory.GetFiles(Path.Combine(srv.DataFolder, "uploads", Prop.EncoderKey, strStream))
+                Assert.Equal(bytData, File.ReadAllBytes(Assert.Single(arrFiles)))
+                Assert.Equal("str48895", frm.btnPublish.Text)
+            Finally
+                Finish(frm)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job10_StopEndsTheUploadAndLeavesNoFinishedFile()
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartClean()
+            Dim tmrStop As New Timer With {.Interval = 5}
+            Try
+                QueueRecording(frm, 3000000)
+                AddHandler tmrStop.Tick, Sub()
+                                             If Prop.CurrentQueueItem IsNot Nothing AndAlso Prop.CurrentQueueItem.UploadProgress > 0 Then
+                                                 tmrStop.Stop()
+                                                 frm.btnPublish.PerformClick()
+                                             End If
+                                         End Sub
+                tmrStop.Start()
+                frm.btnPublish.PerformClick()
+                Pump(500)
+                Assert.Contains("arrêtée", CStr(frm.dgvEncodingQueue.Rows(0).Cells(frm.colStatus.Index).Value))
+                Assert.Empty(Directory.GetFiles(Path.Combine(srv.DataFolder, "uploads"), "0_*", SearchOption.AllDirectories))
+            Finally
+                tmrStop.Dispose()
+                Finish(frm)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job12_ChangedControlsAndMenuChecksComeBackAfterARestart()
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartClean()
+            frm.txtChannel.Text = "canal-7"
+            frm.chkUseSystemProxy.Checked = True
+            frm.mnuSyncReliveList.Checked = True
+            frm.Close()
+            Pump(500)
+            frm.Dispose()
+            frm = StartMainForm()
+            Try
+                Assert.Equal("canal-7", frm.txtChannel.Text)
+                Assert.True(frm.chkUseSystemProxy.Checked)
+                Assert.True(frm.mnuSyncReliveList.Checked)
+                Assert.False(frm.mnuAutoStart.Checked)
+                Assert.Equal(srv.Url, CallPrivate(frm, "GetServerUrl"))
+            Finally
+                Finish(frm)
+            End Try
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub Job13_LoggedErrorsReachTheServerWhenReportsAreOn(ByVal blnSend As Boolean)
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartClean()
+            Try
+                frm.mnuSendErrorReports.Checked = blnSend
+                Prop.lstErrors.Clear()
+                Prop.lstErrors.Add("disk full on drive Z")
+                CallPrivate(frm, "StartErrorReport")
+                Pump(2000)
+                Assert.Empty(Prop.lstErrors)
+                Dim strReports As String = Path.Combine(srv.DataFolder, "reports")
+                Dim arrReports As String() = If(Directory.Exists(strReports), Directory.GetFiles(strReports), New String() {})
+                Assert.Equal(blnSend, arrReports.Any(Function(f) File.ReadAllText(f).Contains("&Error1=disk full on drive Z;")))
+            Finally
+                Finish(frm)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job14_AManualProxyAppliesToWebRequestsButNotToLocalOnes()
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartClean()
+            Try
+                frm.chkUseProxy.Checked = True
+                frm.txtProxyHost.Text = "http://proxy.example"
+                frm.txtProxyPort.Text = "3128"
+                frm.txtProxyPassword.Text = "pw"
+                CallPrivate(frm, "ApplyProxySettings")
+                Assert.Equal(New Uri("http://proxy.example:3128/"), WebRequest.DefaultWebProxy.GetProxy(New Uri("http://media.example/x")))
+                Assert.True(WebRequest.DefaultWebProxy.IsBypassed(New Uri(srv.Url)))
+                frm.chkUseProxy.Checked = False
+                CallPrivate(frm, "ApplyProxySettings")
+                Assert.True(WebRequest.DefaultWebProxy.IsBypassed(New Uri("http://media.example/x")))
+            Finally
+                Finish(frm)
+            End Try
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("open", True)>
+    <InlineData("closed", False)>
+    <InlineData("none", False)>
+    Public Sub Job14_CheckProxyConnectionReachesTheHostAndPort(ByVal strCase As String, ByVal blnExpected As Boolean)
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartClean()
+            Dim objListener As New Sockets.TcpListener(IPAddress.Loopback, 0)
+            objListener.Start()
+            Try
+                Dim intPort As Integer = CType(objListener.LocalEndpoint, IPEndPoint).Port
+                If strCase = "closed" Then objListener.Stop()
+                frm.chkUseInternalServer.Checked = False
+                GetType(frmMain).GetField("globActiveRecording", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, New clsActiveRecording())
+                Prop.RTMPServerHostname = If(strCase = "none", "rtmp-host", "http://127.0.0.1:" & intPort & "/live")
+                Dim args As Object() = {""}
+                Assert.Equal(blnExpected, CBool(GetType(frmMain).GetMethod("CheckProxyConnection", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)))
+                Assert.Equal(If(strCase = "none", "8080", CStr(intPort)), CStr(args(0)))
+            Finally
+                objListener.Stop()
+                Prop.RTMPServerHostname = ""
+                Finish(frm)
+            End Try
+        End Using
+    End Sub
+End Class
