@@ -42,6 +42,9 @@ Partial Public Class frmMain
                         Prop.CurrentQueueItem.MoveProgressCell.Value = CStr(Prop.CurrentQueueItem.UploadProgress) & " %"
                         Prop.CurrentQueueItem.StatusCell.Value = Prop.CurrentQueueItem.Status
                         subLogToFile("Encoding failed!")
+                    Else
+                        Prop.CurrentQueueItem.MoveProgressCell.Value = CStr(Prop.CurrentQueueItem.UploadProgress) & " %"
+                        Prop.CurrentQueueItem.StatusCell.Value = Prop.CurrentQueueItem.Status
                     End If
                 End If
 

@@ -2699,7 +2699,7 @@ Partial Class frmMain
         AddHandler Me.btnStartRecording.Click, AddressOf HandleRecordToggle
         AddHandler Me.btnStartPreview.Click, AddressOf PrepareNewRecording
         AddHandler Me.btnPublish.Click, AddressOf OnPublishStopClick
-        AddHandler Me.tp_Publish.Enter, AddressOf OnRefreshRequested
+        AddHandler Me.tabMain.SelectedIndexChanged, AddressOf OnRefreshRequested
         AddHandler Me.dgvEncodingQueue.CellMouseClick, AddressOf OnGridCellClick
         AddHandler Me.dgvEncodingQueue.KeyDown, AddressOf OnGridKeyDown
         AddHandler Me.txtServerAddress.Leave, AddressOf ShowOptionsDialog

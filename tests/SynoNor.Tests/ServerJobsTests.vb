@@ -34,6 +34,10 @@ Public Class ServerJobsTests
         frm.Close()
         Pump(500)
         frm.Dispose()
+        If Prop.BaseMP4Path.Contains("synonor-mp4-") Then
+            Directory.Delete(Prop.BaseMP4Path, True)
+            Prop.BaseMP4Path = ""
+        End If
         SynoNor.My.MySettings.Default.LastInterface = ""
         SynoNor.My.MySettings.Default.Save()
     End Sub
@@ -131,6 +135,7 @@ Public Class ServerJobsTests
                 frm.btnPublish.PerformClick()
                 Pump(500)
                 Assert.Contains("arrêtée", CStr(frm.dgvEncodingQueue.Rows(0).Cells(frm.colStatus.Index).Value))
+                Assert.EndsWith(" %", CStr(frm.dgvEncodingQueue.Rows(0).Cells(frm.colMoveProgress.Index).Value))
                 Assert.Empty(Directory.GetFiles(Path.Combine(srv.DataFolder, "uploads"), "0_*", SearchOption.AllDirectories))
             Finally
                 tmrStop.Dispose()
