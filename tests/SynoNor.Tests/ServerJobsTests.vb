@@ -191,22 +191,17 @@ Public Class ServerJobsTests
 
     <Fact>
     Public Sub Job14_AManualProxyAppliesToWebRequestsButNotToLocalOnes()
-        Using srv As New ServerRunner()
-            Dim frm As frmMain = StartClean()
-            Try
-                frm.chkUseProxy.Checked = True
-                frm.txtProxyHost.Text = "http://proxy.example"
-                frm.txtProxyPort.Text = "3128"
-                frm.txtProxyPassword.Text = "pw"
-                CallPrivate(frm, "ApplyProxySettings")
-                Assert.Equal(New Uri("http://proxy.example:3128/"), WebRequest.DefaultWebProxy.GetProxy(New Uri("http://media.example/x")))
-                Assert.True(WebRequest.DefaultWebProxy.IsBypassed(New Uri(srv.Url)))
-                frm.chkUseProxy.Checked = False
-                CallPrivate(frm, "ApplyProxySettings")
-                Assert.True(WebRequest.DefaultWebProxy.IsBypassed(New Uri("http://media.example/x")))
-            Finally
-                Finish(frm)
-            End Try
+        Using frm As New frmMain()
+            frm.chkUseProxy.Checked = True
+            frm.txtProxyHost.Text = "http://proxy.example"
+            frm.txtProxyPort.Text = "3128"
+            frm.txtProxyPassword.Text = "pw"
+            CallPrivate(frm, "ApplyProxySettings")
+            Assert.Equal(New Uri("http://proxy.example:3128/"), WebRequest.DefaultWebProxy.GetProxy(New Uri("http://media.example/x")))
+            Assert.True(WebRequest.DefaultWebProxy.IsBypassed(New Uri("http://localhost:8123/")))
+            frm.chkUseProxy.Checked = False
+            CallPrivate(frm, "ApplyProxySettings")
+            Assert.True(WebRequest.DefaultWebProxy.IsBypassed(New Uri("http://media.example/x")))
         End Using
     End Sub
 
@@ -215,24 +210,19 @@ Public Class ServerJobsTests
     <InlineData("closed", False)>
     <InlineData("none", False)>
     Public Sub Job14_CheckProxyConnectionReachesTheHostAndPort(ByVal strCase As String, ByVal blnExpected As Boolean)
-        Using srv As New ServerRunner()
-            Dim frm As frmMain = StartClean()
-            Dim objListener As New Sockets.TcpListener(IPAddress.Loopback, 0)
-            objListener.Start()
-            Try
-                Dim intPort As Integer = CType(objListener.LocalEndpoint, IPEndPoint).Port
-                If strCase = "closed" Then objListener.Stop()
-                frm.chkUseInternalServer.Checked = False
-                GetType(frmMain).GetField("globActiveRecording", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, New clsActiveRecording())
-                Prop.RTMPServerHostname = If(strCase = "none", "rtmp-host", "http://127.0.0.1:" & intPort & "/live")
-                Dim args As Object() = {""}
-                Assert.Equal(blnExpected, CBool(GetType(frmMain).GetMethod("CheckProxyConnection", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)))
-                Assert.Equal(If(strCase = "none", "8080", CStr(intPort)), CStr(args(0)))
-            Finally
-                objListener.Stop()
-                Prop.RTMPServerHostname = ""
-                Finish(frm)
-            End Try
+        Dim objListener As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        objListener.Start()
+        Using frm As New frmMain()
+            Dim intPort As Integer = CType(objListener.LocalEndpoint, IPEndPoint).Port
+            If strCase = "closed" Then objListener.Stop()
+            frm.chkUseInternalServer.Checked = False
+            GetType(frmMain).GetField("globActiveRecording", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, New clsActiveRecording())
+            Prop.RTMPServerHostname = If(strCase = "none", "rtmp-host", "http://127.0.0.1:" & intPort & "/live")
+            Dim args As Object() = {""}
+            Assert.Equal(blnExpected, CBool(GetType(frmMain).GetMethod("CheckProxyConnection", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)))
+            Assert.Equal(If(strCase = "none", "8080", CStr(intPort)), CStr(args(0)))
         End Using
+        objListener.Stop()
+        Prop.RTMPServerHostname = ""
     End Sub
 End Class
