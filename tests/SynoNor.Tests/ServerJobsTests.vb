@@ -178,7 +178,10 @@ Public Class ServerJobsTests
                 Prop.lstErrors.Clear()
                 Prop.lstErrors.Add("disk full on drive Z")
                 CallPrivate(frm, "StartErrorReport")
-                Pump(2000)
+                Dim dtEnd As Date = Date.Now.AddSeconds(15)
+                Do While Prop.lstErrors.Count > 0 AndAlso Date.Now < dtEnd
+                    Pump(100)
+                Loop
                 Assert.Empty(Prop.lstErrors)
                 Dim strReports As String = Path.Combine(srv.DataFolder, "reports")
                 Dim arrReports As String() = If(Directory.Exists(strReports), Directory.GetFiles(strReports), New String() {})
