@@ -37,6 +37,7 @@ Public Class ServerJobsTests
         If Prop.BaseMP4Path.Contains("synonor-mp4-") Then
             Directory.Delete(Prop.BaseMP4Path, True)
             Prop.BaseMP4Path = ""
+            FileNames.PublishFolder = Path.Combine(Application.StartupPath, "Publish")
         End If
         SynoNor.My.MySettings.Default.LastInterface = ""
         SynoNor.My.MySettings.Default.Save()
