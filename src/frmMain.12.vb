@@ -42,6 +42,9 @@ Partial Public Class frmMain
                         Prop.CurrentQueueItem.MoveProgressCell.Value = CStr(Prop.CurrentQueueItem.UploadProgress) & " %"
                         Prop.CurrentQueueItem.StatusCell.Value = Prop.CurrentQueueItem.Status
                         subLogToFile("Encoding failed!")
+                    Else
+                        Prop.CurrentQueueItem.MoveProgressCell.Value = CStr(Prop.CurrentQueueItem.UploadProgress) & " %"
+                        Prop.CurrentQueueItem.StatusCell.Value = Prop.CurrentQueueItem.Status
                     End If
                 End If
 
@@ -800,6 +803,21 @@ Partial Public Class frmMain
         subShowSection(grbEncodingManagerCommands, True, False)
         subAuthenticatedOK()
         RefreshEncodingQueue()
+    End Sub
+
+    ''' <summary>
+    ''' Ends the sign-in token on the server; the sign-out then returns to the login page.
+    ''' </summary>
+    Private Sub OnLogoutClick(ByVal sender As Object, ByVal e As EventArgs) Handles mi_Logout.Click
+        Try
+            funcServerRequest("Logout.aspx", "EncoderKey=" & Uri.EscapeDataString(Prop.EncoderKey) & "&Token=" & Uri.EscapeDataString(globStrAuthToken))
+        Catch ex As Exception
+            subExceptionManager(ex, "")
+        End Try
+        globStrAuthToken = ""
+        Prop.UserCanAutoAuth = False
+        subSaveEncoderFile()
+        tmrSignout.Enabled = True
     End Sub
 
     ''' <summary>

@@ -238,6 +238,7 @@ Partial Class frmMain
         Me.mnuEncoderQuality1 = New ToolStripMenuItem()
         Me.mnuEncoderQuality2 = New ToolStripMenuItem()
         Me.mnuEncoderQuality3 = New ToolStripMenuItem()
+        Me.mi_Logout = New ToolStripMenuItem()
         Me.AdvancedToolStrip = New ToolStripMenuItem()
         Me.mnuSkipComponentCheck = New ToolStripMenuItem()
         Me.mnuMonitoringDisplay = New ToolStripMenuItem()
@@ -599,9 +600,14 @@ Partial Class frmMain
         '
         'SettingsToolStrip
         '
-        Me.SettingsToolStrip.DropDownItems.AddRange(New ToolStripItem() {Me.mnuAutoStart, Me.mnuSendErrorReports, Me.mnuSyncReliveList, Me.mnuEncoderQuality})
+        Me.SettingsToolStrip.DropDownItems.AddRange(New ToolStripItem() {Me.mnuAutoStart, Me.mnuSendErrorReports, Me.mnuSyncReliveList, Me.mnuEncoderQuality, Me.mi_Logout})
         Me.SettingsToolStrip.Name = "SettingsToolStrip"
         Me.SettingsToolStrip.Text = "&Paramètres"
+        '
+        'mi_Logout
+        '
+        Me.mi_Logout.Name = "mi_Logout"
+        Me.mi_Logout.Text = "Se déconnecter"
         '
         'mnuAutoStart
         '
@@ -973,8 +979,7 @@ Partial Class frmMain
         '
         'WebView21
         '
-        Me.WebView21.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
-        Me.WebView21.Location = New Point(0, 0)
+        Me.WebView21.Dock = DockStyle.Fill
         Me.WebView21.Name = "WebView21"
         Me.WebView21.Size = New Size(300, 500)
         '
@@ -2781,7 +2786,7 @@ Partial Class frmMain
         AddHandler Me.btnStartRecording.Click, AddressOf HandleRecordToggle
         AddHandler Me.btnStartPreview.Click, AddressOf PrepareNewRecording
         AddHandler Me.btnPublish.Click, AddressOf OnPublishStopClick
-        AddHandler Me.tp_Publish.Enter, AddressOf OnRefreshRequested
+        AddHandler Me.tabMain.SelectedIndexChanged, AddressOf OnRefreshRequested
         AddHandler Me.dgvEncodingQueue.CellMouseClick, AddressOf OnGridCellClick
         AddHandler Me.dgvEncodingQueue.KeyDown, AddressOf OnGridKeyDown
         AddHandler Me.txtServerAddress.Leave, AddressOf ShowOptionsDialog
