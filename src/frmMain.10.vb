@@ -248,7 +248,7 @@ Partial Public Class frmMain
                     Try
                         ' A failed write is caught here, and the existence check below decides
                         ' whether to stop, with the caught message added to the log.
-                        My.Computer.FileSystem.WriteAllText(strListFile, strFileList, False, System.Text.Encoding.Default)
+                        My.Computer.FileSystem.WriteAllText(strListFile, strFileList, False, New System.Text.UTF8Encoding(False))
                     Catch ex As Exception
                         strWriteError = ex.Message
                     End Try
@@ -454,7 +454,7 @@ Partial Public Class frmMain
         Try
             subStatus(strStatus)
             Dim blnProbe As Boolean = strExe = FileNames.FfprobePath
-            Dim strTarget As String = If(strInput = strOutput, strOutput & ".tmp.mp4", strOutput)
+            Dim strTarget As String = If(strInput = strOutput AndAlso Not blnProbe, strOutput & ".tmp.mp4", strOutput)
             Dim strCmd As String = strArgs & If(strArgs.EndsWith("-i"), " ", " -i ") & """" & strInput & """"
             If Not blnProbe Then
                 strCmd = "-y " & strCmd & If(strInput = strOutput, " -shortest", " -c copy") & " """ & strTarget & """"

@@ -9,10 +9,10 @@ Partial Class frmMain
   Friend WithEvents tmr_FormLoad As System.Windows.Forms.Timer
   Friend WithEvents mi_AuthenticationSettings As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents txt_FirstRun As System.Windows.Forms.TextBox
-  Friend WithEvents chk_Settings_Broadcast As System.Windows.Forms.CheckBox
+  Friend WithEvents chkLiveBroadcast As System.Windows.Forms.CheckBox
   Friend WithEvents btn_Categories_Cancel As CustomButton
   Friend WithEvents btn_Categories_OK As CustomButton
-  Friend WithEvents chk_Settings_Archive As System.Windows.Forms.CheckBox
+  Friend WithEvents chkRecordMeeting As System.Windows.Forms.CheckBox
   Friend WithEvents mi_OpenPublishingQueue As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents mi_OpenVideoFolder As System.Windows.Forms.ToolStripMenuItem
   Friend WithEvents Label7 As System.Windows.Forms.Label

@@ -111,8 +111,6 @@ Partial Class frmMain
     Friend WithEvents lblPaused As Label
     Friend WithEvents chkMaxRecordingLength As CheckBox
     Friend WithEvents cboMaxRecordingLength As ComboBox
-    Friend WithEvents chkLiveBroadcast As CheckBox
-    Friend WithEvents chkRecordMeeting As CheckBox
     Friend WithEvents lblScheduleActive As Label
     Friend WithEvents pnlVUMeter As Panel
     Friend WithEvents trkVUGain As TrackBar
