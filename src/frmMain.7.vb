@@ -486,6 +486,7 @@ Partial Public Class frmMain
                 Exit Sub
             End If
             SingletonHolder440.kbp(InstanceHolder069.hhw(Me), IntConstants.dqv(29848) <> 0)
+            If globActiveRecording IsNot Nothing AndAlso globActiveRecording.IsPreview Then EndEncoderProcesses()
         Catch ex As Exception
             SingletonHolder374.jmd(ex, "")
         End Try
