@@ -33,6 +33,8 @@ Public Class RecordingTests
     End Function
 
     Private Shared Sub CloseForm(ByVal frm As frmMain)
+        ' A recording still running when a test fails leaves no encoder behind.
+        CallForm(frm, "EndEncoderProcesses")
         frm.Close()
         frm.Dispose()
     End Sub
