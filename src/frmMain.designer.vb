@@ -2993,12 +2993,7 @@ Partial Class frmMain
         'lbl_Record_Status
         '
         Me.lbl_Record_Status.AutoSize = True
-        Me.lbl_Record_Status.Location = New System.Drawing.Point(330, 95)
         Me.lbl_Record_Status.Name = "lbl_Record_Status"
-        Me.pnlRecording.Controls.Add(Me.lbl_Record_Status)
-        Me.btn_Record_PauseResume.Location = New System.Drawing.Point(250, 42)
-        Me.btn_Record_PauseResume.Size = New System.Drawing.Size(75, 23)
-        Me.pnlRecording.Controls.Add(Me.btn_Record_PauseResume)
         '
         'pnl_PTZ1
         '
