@@ -53,7 +53,11 @@ Public Class RecordingTests
         Try
             frm.chkRecordMeeting.Checked = True
             Click(frm.btnStartRecording)
-            Pump(4000)
+            ' ffmpeg takes a moment to write its first bytes on a busy machine.
+            For intTry As Integer = 1 To 30
+                Pump(500)
+                If intTry >= 8 AndAlso Rec(frm) IsNot Nothing AndAlso IO.File.Exists(Rec(frm).FnP(0)) AndAlso New IO.FileInfo(Rec(frm).FnP(0)).Length > 0 Then Exit For
+            Next
             Dim objRec As clsActiveRecording = Rec(frm)
             Assert.False(objRec.IsPreview)
             Assert.True(New IO.FileInfo(objRec.FnP(0)).Length > 0)
