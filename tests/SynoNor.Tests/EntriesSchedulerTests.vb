@@ -51,14 +51,6 @@ Public Class EntriesSchedulerTests
         Next
     End Sub
 
-    Private Shared Sub ClickControl(ByVal ctlX As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctlX, {EventArgs.Empty})
-    End Sub
-
-    Private Shared Function CallPrivate(ByVal frm As frmMain, ByVal strName As String, ByVal ParamArray arrArgs As Object()) As Object
-        Return GetType(frmMain).GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, arrArgs)
-    End Function
-
     <Fact>
     Public Sub PresetEntryIsAddedChangedAppliedAndRemoved()
         Dim tmrX As Timer = Nothing
@@ -69,7 +61,7 @@ Public Class EntriesSchedulerTests
             frm.txt_VideoSource1_Quality_PresetName.Text = "HD"
             frm.cb_VideoSource1_Preset_Framerate.SelectedIndex = 1
             frm.cb_VideoSource1_Preset_ConstantBitrate.Checked = True
-            ClickControl(frm.btn_VideoSource1_Quality_AddPreset_Save)
+            Click(frm.btn_VideoSource1_Quality_AddPreset_Save)
             Assert.Equal(2, cboList.Items.Count)
             Dim itmX As ComboboxItem = CType(cboList.Items(1), ComboboxItem)
             Assert.Equal("HD", itmX.Text)
@@ -77,11 +69,11 @@ Public Class EntriesSchedulerTests
 
             cboList.SelectedIndex = 1
             frm.txt_VideoSource1_Quality_PresetName.Text = "HD 720"
-            ClickControl(frm.btn_VideoSource1_Quality_AddPreset_Save)
+            Click(frm.btn_VideoSource1_Quality_AddPreset_Save)
             Assert.Equal(2, cboList.Items.Count)
             Assert.Equal("HD 720", CType(cboList.Items(1), ComboboxItem).Text)
 
-            ClickControl(frm.btn_VideoSource1_Quality_AddPreset_Close)
+            Click(frm.btn_VideoSource1_Quality_AddPreset_Close)
             Assert.Equal({"HD 720"}, frm.cboVideoQuality1.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray())
             Assert.Equal("HD 720", frm.cboVideoQuality1.Text)
             Assert.False(frm.pnl_TPVideoQuality1_PresetEditor.Visible)
@@ -109,11 +101,11 @@ Public Class EntriesSchedulerTests
             If intCount > 1 Then
                 cboList.SelectedIndex = 0
                 frm.txt_VideoSource2_Quality_PresetName.Text = "HD"
-                ClickControl(frm.btn_VideoSource2_Quality_AddPreset_Save)
+                Click(frm.btn_VideoSource2_Quality_AddPreset_Save)
             End If
             cboList.SelectedIndex = 0
             frm.txt_VideoSource2_Quality_PresetName.Text = strName
-            ClickControl(frm.btn_VideoSource2_Quality_AddPreset_Save)
+            Click(frm.btn_VideoSource2_Quality_AddPreset_Save)
             Assert.Equal(intCount, cboList.Items.Count)
         Finally
             tmrX.Stop()
@@ -131,14 +123,14 @@ Public Class EntriesSchedulerTests
             cboEdit.SelectedIndex = 0
             frm.txt_VideoSource1_Network_EditPresets_DeviceName.Text = "Cam"
             frm.txt_VideoSource1_Network_EditPresets_DeviceURL.Text = "rtsp:str64740cam/live"
-            ClickControl(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
+            Click(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
             Assert.Equal(2, cboEdit.Items.Count)
             For Each cboX As ComboBox In {frm.cb_VideoSource1_Network_AddressList, frm.cb_VideoSource2_Network_AddressList}
                 Assert.Equal("Cam", cboX.Items.Cast(Of ComboboxItem)().Single().Text)
             Next
 
             frm.txt_VideoSource1_Network_EditPresets_DeviceName.Text = "Cam 2"
-            ClickControl(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
+            Click(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
             Assert.Equal("Cam 2", CType(frm.cb_VideoSource2_Network_AddressList.Items(0), ComboboxItem).Text)
 
             ClickRemoveLink(frm.ll_VideoSource1_Network_EditPresets_RemovePreset, cboEdit)
@@ -165,7 +157,7 @@ Public Class EntriesSchedulerTests
             frm.txt_VideoSource2_Network_EditPresets_DeviceURL.Text = strUrl
             frm.txt_VideoSource2_Network_EditPresets_DeviceUsername.Text = strUser
             frm.txt_VideoSource2_Network_EditPresets_DevicePassword.Text = strPassword
-            ClickControl(frm.btn_VideoSource2_Network_EditPresets_Device_SaveDevice)
+            Click(frm.btn_VideoSource2_Network_EditPresets_Device_SaveDevice)
             Assert.Equal(1, frm.cb_VideoSource2_Network_EditPresets_AddressList.Items.Count)
             Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
         Finally
@@ -190,7 +182,7 @@ Public Class EntriesSchedulerTests
             frm.cboAudioDevice.SelectedIndex = frm.cboAudioDevice.Items.Cast(Of Object)().ToList().FindIndex(Function(o) o.ToString().Contains("Microphone"))
             frm.txtPlanName.Text = "Cours"
             frm.txtPlanDiffHour.Text = "0.002"
-            ClickControl(frm.btn_Scheduler_AddNewItem)
+            Click(frm.btn_Scheduler_AddNewItem)
             Assert.Equal(Date.Now.Hour, frm.cboPlanHour.SelectedIndex)
             Dim dtStart As Date = Date.Now.AddSeconds(2)
             CallPrivate(frm, "UpdateRecordingRow", dtStart, -1, 0D)
@@ -200,7 +192,7 @@ Public Class EntriesSchedulerTests
             Dim strPlan As String = IO.Path.Combine(Prop.BaseMP4Path, "str99154", dtStart.Ticks & "str77220.002str99171")
             Assert.True(IO.File.Exists(strPlan))
 
-            ClickControl(frm.btnScheduleToggle)
+            Click(frm.btnScheduleToggle)
             Assert.True(frm.tmr_ScheduleActive.Enabled)
             Dim dtEnd As Date = Date.Now.AddSeconds(20)
             Do Until frm.btnStartRecording.Text <> "str26400" OrElse Date.Now > dtEnd
@@ -212,7 +204,7 @@ Public Class EntriesSchedulerTests
             Loop
             Assert.Equal("str26400", frm.btnStartRecording.Text)
 
-            ClickControl(frm.btnScheduleToggle)
+            Click(frm.btnScheduleToggle)
             Pump(1500)
             Assert.False(frm.tmr_ScheduleActive.Enabled)
             Dim objArgs As New DataGridViewCellMouseEventArgs(frm.colBtnDelete.Index, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
@@ -236,7 +228,7 @@ Public Class EntriesSchedulerTests
             frm.txtEditedRowIndex.Text = "0"
             frm.txtPlanName.Text = strName
             frm.txtPlanDiffHour.Text = strDuration
-            ClickControl(frm.btn_Scheduler_AddNewItem)
+            Click(frm.btn_Scheduler_AddNewItem)
             Assert.Equal("0", frm.txtEditedRowIndex.Text)
         Finally
             tmrX.Stop()
@@ -250,7 +242,7 @@ Public Class EntriesSchedulerTests
         Dim tmrX As Timer = Nothing
         Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
         Try
-            ClickControl(frm.btnScheduleToggle)
+            Click(frm.btnScheduleToggle)
             Pump(1500)
             Assert.False(frm.tmr_ScheduleActive.Enabled)
             Assert.True(frm.btnStartRecording.Enabled)

@@ -14,6 +14,16 @@ Friend Module FormRunner
         Loop
     End Sub
 
+    ''' <summary>A user's click, also on a control of a tab page not shown.</summary>
+    Friend Sub Click(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Calls a method no event of the test reaches.</summary>
+    Friend Function CallPrivate(ByVal objX As Object, ByVal strName As String, ParamArray aArgs As Object()) As Object
+        Return objX.GetType().GetMethod(strName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(objX, aArgs)
+    End Function
+
     Friend Function StartMainForm() As frmMain
         Dim tmrDialogs As New Timer With {.Interval = 300}
         AddHandler tmrDialogs.Tick, Sub()

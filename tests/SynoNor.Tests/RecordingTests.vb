@@ -10,10 +10,6 @@ Public Class RecordingTests
 
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    Private Shared Sub Click(ByVal ctl As Control)
-        GetType(Control).GetMethod("OnClick", Flags).Invoke(ctl, {EventArgs.Empty})
-    End Sub
-
     Private Shared Function Rec(ByVal frm As frmMain) As clsActiveRecording
         Return CType(GetType(frmMain).GetField("globActiveRecording", Flags).GetValue(frm), clsActiveRecording)
     End Function

@@ -26,10 +26,6 @@ Public Class ServerJobsTests
         Return ctl.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(PageControls(c)))
     End Function
 
-    Private Shared Function CallPrivate(ByVal frm As frmMain, ByVal strName As String, ParamArray args As Object()) As Object
-        Return GetType(frmMain).GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)
-    End Function
-
     Private Shared Sub Finish(ByVal frm As frmMain)
         frm.Close()
         Pump(500)

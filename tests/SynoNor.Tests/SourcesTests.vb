@@ -7,17 +7,8 @@ Imports SynoNor
 ''' </summary>
 Public Class SourcesTests
 
-    Private Shared Function CallPrivate(ByVal objX As Object, ByVal strName As String, ParamArray aArgs As Object()) As Object
-        Return objX.GetType().GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(objX, aArgs)
-    End Function
-
     Private Shared Sub SetField(ByVal objX As Object, ByVal strName As String, ByVal objValue As Object)
         objX.GetType().GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(objX, objValue)
-    End Sub
-
-    ''' <summary>A user's click, also on a button of a tab page not shown.</summary>
-    Private Shared Sub Click(ByVal ctl As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {EventArgs.Empty})
     End Sub
 
     Private Shared Function ItemTexts(ByVal cbX As ComboBox) As String()
