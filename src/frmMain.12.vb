@@ -771,14 +771,15 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Signs the encoder in with a token: the one given (from the login page) or the one kept.
+    ''' Signs the encoder in with a token: the one given (from the login page) or the one kept. The
+    ''' answer also gives the site's live-broadcast host.
     ''' </summary>
     Friend Function TryAutoAuthenticate(Optional ByVal strToken As String = "") As Boolean
         Try
             If strToken = "" Then strToken = globStrAuthToken
             If strToken = "" OrElse Prop.EncoderKey = "" Then Return False
             Dim arrAnswer As String() = Split(funcServerRequest("Login.aspx", "EncoderKey=" & Uri.EscapeDataString(Prop.EncoderKey) & "&Token=" & Uri.EscapeDataString(strToken)), vbCrLf)
-            If arrAnswer.Length < 4 OrElse arrAnswer(0) <> StringResolver.drc(24186) Then
+            If arrAnswer.Length < 5 OrElse arrAnswer(0) <> StringResolver.drc(24186) Then
                 subWriteLog("Automatic sign-in refused: " & indBasics.GetBase64UTF8StringDecoded(arrAnswer(0)))
                 globStrAuthToken = ""
                 Prop.UserCanAutoAuth = False
@@ -788,6 +789,7 @@ Partial Public Class frmMain
             Prop.OwnerName = arrAnswer(1)
             Prop.OwnerFullName = arrAnswer(2)
             globStrAuthToken = arrAnswer(3)
+            Prop.RTMPServerHostname = arrAnswer(4)
             Prop.UserCanAutoAuth = True
             subSaveEncoderFile()
             Return True

@@ -88,7 +88,7 @@ Module Server
             ElseIf funcIsPage(strPath, "Register.aspx") Then
                 strAnswer = funcRegister(colParams)
             ElseIf funcIsPage(strPath, "Login.aspx") Then
-                strAnswer = funcLogin(colParams)
+                strAnswer = funcLogin(colParams, objRequest.Url.Authority)
             ElseIf funcIsPage(strPath, "Logout.aspx") Then
                 strAnswer = funcLogout(strMethod, colParams)
             ElseIf funcIsPage(strPath, "LastUpload.aspx") Then
@@ -208,7 +208,8 @@ Module Server
     End Function
 
     ' Sign-in of the program: by user and password, or by a token from an earlier sign-in.
-    Private Function funcLogin(ByVal colParams As NameValueCollection) As String
+    ' The answer ends with the site's live-broadcast (RTMP) host: this server's own address, which takes the broadcasts.
+    Private Function funcLogin(ByVal colParams As NameValueCollection, ByVal strHost As String) As String
         If Not funcKnownEncoder(colParams("EncoderKey")) Then Return funcRefuse("unknown encoder key")
         Dim strToken As String = colParams("Token")
         If String.IsNullOrEmpty(strToken) Then
@@ -217,7 +218,7 @@ Module Server
             strToken = ""
         End If
         If strToken = "" Then Return funcRefuse("sign-in refused")
-        Return String.Join(vbCrLf, ANSWER_OK, strAccountUser, strAccountFullName, strToken)
+        Return String.Join(vbCrLf, ANSWER_OK, strAccountUser, strAccountFullName, strToken, strHost)
     End Function
 
     ' The program (POST) or the browser control (GET) ends a token; the page tells the program it signed out.

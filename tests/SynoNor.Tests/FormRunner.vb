@@ -1,5 +1,8 @@
 Imports SynoNor
 
+' The forms of the tests share Mono's one X11 connection: the test classes run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Starts the main form as My.MyApplication does and pumps its messages; dialogs the program opens
 ''' (message boxes, a second window) are answered with their default button so a run goes on unattended.
@@ -24,7 +27,13 @@ Friend Module FormRunner
         Return objX.GetType().GetMethod(strName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(objX, aArgs)
     End Function
 
-    Friend Function StartMainForm() As frmMain
+    ''' <summary>Starts the main form; unless blnSavedSettings, from the default settings, not from what an earlier start saved.</summary>
+    Friend Function StartMainForm(Optional ByVal blnSavedSettings As Boolean = False) As frmMain
+        If Not blnSavedSettings Then
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "str111782"))
+            SynoNor.My.MySettings.Default.LastInterface = ""
+            SynoNor.My.MySettings.Default.Save()
+        End If
         Dim tmrDialogs As New Timer With {.Interval = 300}
         AddHandler tmrDialogs.Tick, Sub()
                                         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()

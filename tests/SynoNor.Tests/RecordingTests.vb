@@ -14,10 +14,6 @@ Public Class RecordingTests
         Return CType(GetType(frmMain).GetField("globActiveRecording", Flags).GetValue(frm), clsActiveRecording)
     End Function
 
-    Private Shared Function CallForm(ByVal frm As frmMain, ByVal strName As String, ParamArray arrArgs As Object()) As Object
-        Return GetType(frmMain).GetMethod(strName, Flags).Invoke(frm, arrArgs)
-    End Function
-
     ''' <summary>The form, started, with the recording parameters filled in and the stand-in microphone chosen.</summary>
     Private Shared Function ReadyForm(ByVal strTitle As String) As frmMain
         If IO.Directory.Exists(FileNames.IncompleteFilesFolder) Then IO.Directory.Delete(FileNames.IncompleteFilesFolder, True)
@@ -30,7 +26,7 @@ Public Class RecordingTests
 
     Private Shared Sub CloseForm(ByVal frm As frmMain)
         ' A recording still running when a test fails leaves no encoder behind.
-        CallForm(frm, "EndEncoderProcesses")
+        CallPrivate(frm, "EndEncoderProcesses")
         frm.Close()
         frm.Dispose()
     End Sub
@@ -43,7 +39,7 @@ Public Class RecordingTests
         End Using
     End Function
 
-    <Fact(Skip:="Fails since the merge: the recording writes no file (audio-only encoder run, the video option not set); passed on its branch: to be found")>
+    <Fact>
     Public Sub RecordingWritesItsFileCountsPausesAndIsJoinedAtStop()
         Dim frm As frmMain = ReadyForm("t1")
         Try
@@ -83,13 +79,19 @@ Public Class RecordingTests
     <Fact>
     Public Sub LiveBroadcastIsRegisteredWhileRecordingAndReportedWhenTheMaximumLengthStopsIt()
         Using srv As New ServerRunner()
+            ' A first start: no encoder key yet.
+            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "Encoder.txt"))
+            Prop.EncoderKey = ""
             Dim frm As frmMain = ReadyForm("t2")
             Try
-                ' The broadcast goes to an RTMP host that answers; here the server's own port.
-                Prop.RTMPServerHostname = "127.0.0.1:" & srv.Port
-                frm.cboProtocol.SelectedIndex = 0
-                frm.txtServerAddress.Text = "127.0.0.1:" & srv.Port & "/str109601/"
-                Assert.True(CBool(CallForm(frm, "RegisterEncoder")))
+                ' Registered and signed in on the login page: the sign-in gives the broadcast host.
+                frm.btnStart.PerformClick()
+                Pump(1000)
+                frm.WebView21.Controls.Find("User", True)(0).Text = ServerRunner.User
+                frm.WebView21.Controls.Find("Password", True)(0).Text = ServerRunner.Password
+                frm.WebView21.Controls.Find("User", True)(0).Parent.Controls.OfType(Of Button)().First(Function(b) b.Text = "Sign in").PerformClick()
+                Pump(1500)
+                Assert.Equal("127.0.0.1:" & srv.Port, Prop.RTMPServerHostname)
                 frm.chkLiveBroadcast.Checked = True
                 frm.chkMaxRecordingLength.Checked = True
                 frm.cboMaxRecordingLength.Text = "1"
@@ -137,7 +139,7 @@ Public Class RecordingTests
             Assert.True(objRec.IsPreview)
             Dim objEncoder As Process = objRec.EncodeProcess(0)
             Assert.False(objEncoder.HasExited)
-            CallForm(frm, "StopPreview", 0)
+            CallPrivate(frm, "StopPreview", 0)
             Assert.True(objEncoder.HasExited)
         Finally
             CloseForm(frm)
@@ -153,13 +155,13 @@ Public Class RecordingTests
         Try
             Click(frm.btnStartPreview)
             Pump(1000)
-            CallForm(frm, "EndEncoderProcesses")
+            CallPrivate(frm, "EndEncoderProcesses")
             frm.trkVUGain.Value = intGain
             VUMeter.Reset()
             ' Five changes raise the peak to 1000, the sixth (500) is drawn.
             For Each intLevel As Integer In {200, 400, 600, 800, 1000, 500}
                 Dim m As Message = Message.Create(frm.Handle, &H8002, IntPtr.Zero, New IntPtr(intLevel))
-                CallForm(frm, "WndProc", m)
+                CallPrivate(frm, "WndProc", m)
             Next
             Assert.Equal(CInt(frm.pnlVUMeter.Width * intPercent / 100), frm.picVULeft.Width)
             Assert.Equal(1000, VUMeter.LeftMax)

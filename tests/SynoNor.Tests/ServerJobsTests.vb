@@ -12,9 +12,6 @@ Public Class ServerJobsTests
     ''' <summary>A first start: no encoder key, no saved interface.</summary>
     Private Shared Function StartClean() As frmMain
         File.Delete(Path.Combine(Application.StartupPath, "Encoder.txt"))
-        File.Delete(Path.Combine(Application.StartupPath, "str111782"))
-        SynoNor.My.MySettings.Default.LastInterface = ""
-        SynoNor.My.MySettings.Default.Save()
         Prop.EncoderKey = ""
         Dim frm As frmMain = StartMainForm()
         frm.btnStart.PerformClick()
@@ -151,7 +148,7 @@ Public Class ServerJobsTests
             frm.Close()
             Pump(500)
             frm.Dispose()
-            frm = StartMainForm()
+            frm = StartMainForm(True)
             Try
                 Assert.Equal("canal-7", frm.txtChannel.Text)
                 Assert.True(frm.chkUseSystemProxy.Checked)
@@ -165,7 +162,7 @@ Public Class ServerJobsTests
     End Sub
 
     <Theory>
-    <InlineData(True, Skip:="Flaky right after a build: the report is sometimes not sent within 15 s; race to be found")>
+    <InlineData(True)>
     <InlineData(False)>
     Public Sub Job13_LoggedErrorsReachTheServerWhenReportsAreOn(ByVal blnSend As Boolean)
         Using srv As New ServerRunner()

@@ -20,9 +20,6 @@ Public Class SourcesTests
         Dim strFile As String = IO.Path.GetTempFileName()
         IO.File.WriteAllText(strFile, strDevices)
         Environment.SetEnvironmentVariable("SYNONOR_DEVICES", strFile)
-        ' Each case starts from the default settings, not from what an earlier case saved.
-        SynoNor.My.MySettings.Default.LastInterface = ""
-        IO.File.Delete(IO.Path.Combine(Application.StartupPath, "str111782"))
         Dim frm As frmMain = StartMainForm()
         Try
             actTest(frm)
@@ -100,7 +97,7 @@ Public Class SourcesTests
     <Theory>
     <InlineData(True, False, True)>
     <InlineData(False, True, True)>
-    <InlineData(False, False, False, Skip:="Fails in the merged program: video 2 ends on the screen option with neither option on; to be found")>
+    <InlineData(False, False, False)>
     Public Sub SameDeviceForBothVideosSwitchesTheOtherToTheScreenWithTwoStreams(ByVal boolPip As Boolean, ByVal boolDual As Boolean, ByVal boolSwitched As Boolean)
         WithDevices(DevicesTwoCameras, Sub(frm)
                                            SetField(frm, "globBoolAuthenticatedOK", True)
@@ -109,6 +106,8 @@ Public Class SourcesTests
                                            frm.ddVideoSources0.SelectedIndex = 0
                                            frm.ddVideoSources1.SelectedIndex = 1
                                            frm.rb_VideoSource2_UseDevice.Checked = True
+                                           ' The start checks the only screen option of video 2; the switch checks it again.
+                                           frm.rb_VideoSource2_Screen_CaptureMonitor.Checked = False
                                            frm.ddVideoSources0.SelectedIndex = 1
                                            Pump(1000)
                                            Assert.Equal(boolSwitched, frm.rb_VideoSource2_UseScreen.Checked)

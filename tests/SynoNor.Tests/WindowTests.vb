@@ -4,9 +4,6 @@ Imports System.Drawing
 Imports System.Reflection
 Imports SynoNor
 
-' The forms of the tests share Mono's one X11 connection: the test classes run one after another.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Jobs 16, 17, 19 and 20: drag and drop, the status light, closing, the window's menus.
 ''' </summary>
