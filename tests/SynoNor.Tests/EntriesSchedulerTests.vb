@@ -8,7 +8,7 @@ Imports SynoNor
 Public Class EntriesSchedulerTests
 
     ''' <summary>
-    ''' The started form, its entry lists and slots emptied (saved settings bring back an earlier test's), and a
+    ''' The started form, its slots emptied (an earlier test's plan files bring them back), and a
     ''' timer that answers its dialogs with dlgAnswer; started before the form, it ticks
     ''' before this test's FormRunner closer.
     ''' </summary>
@@ -28,13 +28,6 @@ Public Class EntriesSchedulerTests
         tmrX.Start()
         Dim frm As frmMain = StartMainForm()
         blnOn = True
-        For Each cboX As ComboBox In {frm.cb_VideoSource1_Quality_PresetEditor, frm.cb_VideoSource2_Quality_PresetEditor, frm.cb_VideoSource1_Network_EditPresets_AddressList, frm.cb_VideoSource2_Network_EditPresets_AddressList}
-            Do While cboX.Items.Count > 1
-                cboX.Items.RemoveAt(1)
-            Loop
-        Next
-        frm.cb_VideoSource1_Network_AddressList.Items.Clear()
-        frm.cb_VideoSource2_Network_AddressList.Items.Clear()
         frm.monScheduleGrid.Rows.Clear()
         Return frm
     End Function

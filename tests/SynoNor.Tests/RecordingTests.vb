@@ -79,18 +79,13 @@ Public Class RecordingTests
     <Fact>
     Public Sub LiveBroadcastIsRegisteredWhileRecordingAndReportedWhenTheMaximumLengthStopsIt()
         Using srv As New ServerRunner()
-            ' A first start: no encoder key yet.
-            IO.File.Delete(IO.Path.Combine(Application.StartupPath, "Encoder.txt"))
-            Prop.EncoderKey = ""
+            ServerRunner.ForgetEncoder()
             Dim frm As frmMain = ReadyForm("t2")
             Try
                 ' Registered and signed in on the login page: the sign-in gives the broadcast host.
                 frm.btnStart.PerformClick()
                 Pump(1000)
-                frm.WebView21.Controls.Find("User", True)(0).Text = ServerRunner.User
-                frm.WebView21.Controls.Find("Password", True)(0).Text = ServerRunner.Password
-                frm.WebView21.Controls.Find("User", True)(0).Parent.Controls.OfType(Of Button)().First(Function(b) b.Text = "Sign in").PerformClick()
-                Pump(1500)
+                ServerRunner.SignIn(frm)
                 Assert.Equal("127.0.0.1:" & srv.Port, Prop.RTMPServerHostname)
                 frm.chkLiveBroadcast.Checked = True
                 frm.chkMaxRecordingLength.Checked = True

@@ -11,16 +11,11 @@ Public Class ServerJobsTests
 
     ''' <summary>A first start: no encoder key, no saved interface.</summary>
     Private Shared Function StartClean() As frmMain
-        File.Delete(Path.Combine(Application.StartupPath, "Encoder.txt"))
-        Prop.EncoderKey = ""
+        ServerRunner.ForgetEncoder()
         Dim frm As frmMain = StartMainForm()
         frm.btnStart.PerformClick()
         Pump(1000)
         Return frm
-    End Function
-
-    Private Shared Function PageControls(ByVal ctl As Control) As IEnumerable(Of Control)
-        Return ctl.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(PageControls(c)))
     End Function
 
     Private Shared Sub Finish(ByVal frm As frmMain)
@@ -58,10 +53,7 @@ Public Class ServerJobsTests
             Try
                 Assert.Matches("^[0-9a-f]{32}$", Prop.EncoderKey)
                 Assert.True(File.Exists(Path.Combine(srv.DataFolder, "encoders", Prop.EncoderKey & ".txt")))
-                frm.WebView21.Controls.Find("User", True)(0).Text = ServerRunner.User
-                frm.WebView21.Controls.Find("Password", True)(0).Text = ServerRunner.Password
-                PageControls(frm.WebView21).OfType(Of Button)().First(Function(b) b.Text = "Sign in").PerformClick()
-                Pump(1500)
+                ServerRunner.SignIn(frm)
                 Assert.Equal("Tableau de bord de Demo", frm.lblSectionStatus.Text)
                 Assert.Single(Directory.GetFiles(Path.Combine(srv.DataFolder, "tokens")))
 

@@ -33,6 +33,21 @@ Friend Class ServerRunner
         End Get
     End Property
 
+    ''' <summary>A first start of the program: no encoder key kept.</summary>
+    Friend Shared Sub ForgetEncoder()
+        IO.File.Delete(IO.Path.Combine(Application.StartupPath, "Encoder.txt"))
+        SynoNor.Prop.EncoderKey = ""
+    End Sub
+
+    ''' <summary>Signs the account in on the login page the program shows.</summary>
+    Friend Shared Sub SignIn(ByVal frm As SynoNor.frmMain)
+        Dim txtUser As Control = frm.WebView21.Controls.Find("User", True)(0)
+        txtUser.Text = User
+        frm.WebView21.Controls.Find("Password", True)(0).Text = Password
+        txtUser.Parent.Controls.OfType(Of Button)().First(Function(b) b.Text = "Sign in").PerformClick()
+        Pump(1500)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not objProcess.HasExited Then objProcess.Kill()
         objProcess.WaitForExit()
