@@ -4,8 +4,9 @@ Namespace Global.App.Instances
             Return Left(strText, intLength)
         End Function
 
-        Public Shared Function Extract(ByVal strText As String, ByVal intLength As Integer) As String
-            Return jvd(strText, intLength)
+        ''' <summary>The saved entry's user and password, encrypted as TextTransformer.Apply decrypts them.</summary>
+        Public Shared Function Extract(ByVal strText As String, ByVal intKey As Integer) As String
+            Return funcEncrypt2(strText, intKey)
         End Function
 
         Public Shared Function Slice(ByVal strText As String, ByVal intLength As Integer) As String
