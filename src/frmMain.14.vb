@@ -267,6 +267,8 @@ Partial Public Class frmMain
 
             targetCombo.Items.Remove(targetCombo.SelectedItem)
             targetCombo.SelectedIndex = IntConstants.GetValue(39248)
+            ' Only a user's choice raises SelectionChangeCommitted: the new-entry slot's fields are set here.
+            OnSourceComboChanged(targetCombo, EventArgs.Empty)
         Catch ex As Exception
             SingletonHolder374.HandleError(ex, "")
         End Try

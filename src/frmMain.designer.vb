@@ -2607,8 +2607,8 @@ Partial Class frmMain
         'tmr_ScheduleActive
         '
         Me.tmr_ScheduleActive.Interval = 1000
-        AddHandler Me.cb_VideoSource1_Quality_PresetEditor.SelectedIndexChanged, AddressOf Me.OnSourceComboChanged
-        AddHandler Me.cb_VideoSource2_Quality_PresetEditor.SelectedIndexChanged, AddressOf Me.OnSourceComboChanged
+        AddHandler Me.cb_VideoSource1_Quality_PresetEditor.SelectionChangeCommitted, AddressOf Me.OnSourceComboChanged
+        AddHandler Me.cb_VideoSource2_Quality_PresetEditor.SelectionChangeCommitted, AddressOf Me.OnSourceComboChanged
         AddHandler Me.cb_VideoSource2_Network_EditPresets_AddressList.SelectedIndexChanged, AddressOf Me.RefreshControlEnabledState
         AddHandler Me.btn_VideoSource1_Quality_AddPreset_Close.Click, AddressOf Me.RebuildComboSelections
         AddHandler Me.btn_VideoSource2_Quality_AddPreset_Close.Click, AddressOf Me.RebuildComboSelections
