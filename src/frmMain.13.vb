@@ -458,6 +458,26 @@ Partial Public Class frmMain
 		End Try
 	End Sub
 
+	''' <summary>
+	''' Opens the region picker for the source whose link was clicked (an open one is brought forward
+	''' by OnSelectRegionChanged); closed with OK, its rectangle goes into that source's region box,
+	''' which the settings keep. Cancel leaves the box as it was.
+	''' </summary>
+	Private Sub OpenSelectRegion(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+		Try
+			If isFormOpen(globFrmSelectRegion) Then Exit Sub
+			Dim txtRegion As TextBox = If(sender Is ll_VideoSource2_Screen_SelectRegion, txt_VideoSource2_Screen_SelectedRegion, txt_VideoSource1_Screen_SelectedRegion)
+			Dim frmRegion As New frmSelectRegion()
+			AddHandler frmRegion.FormClosed, Sub()
+												 If frmRegion.globBoolRegionSelectedOK Then txtRegion.Text = frmRegion.globRectResult.ToString()
+											 End Sub
+			globFrmSelectRegion = frmRegion
+			frmRegion.Show()
+		Catch ex As Exception
+			ShowErrorMessage(ex, "")
+		End Try
+	End Sub
+
 #End Region
 
 #Region "Settings helpers"

@@ -2822,17 +2822,44 @@ Partial Class frmMain
         Me.mi_EnableDiskSpaceChecking = New System.Windows.Forms.ToolStripMenuItem()
         Me.tmr_Preview = New System.Windows.Forms.Timer(Me.components)
         Me.ll_VideoSource1_Screen_SelectRegion = New System.Windows.Forms.LinkLabel()
+        Me.ll_VideoSource2_Screen_SelectRegion = New System.Windows.Forms.LinkLabel()
+        Me.txt_VideoSource1_Screen_SelectedRegion = New System.Windows.Forms.TextBox()
+        Me.txt_VideoSource2_Screen_SelectedRegion = New System.Windows.Forms.TextBox()
         '
-        'tp_Video1: the screen region link
+        'tp_Video1: the screen region links and the boxes their chosen regions are handed back to
         '
         Me.tp_Video1.Controls.Add(Me.ll_VideoSource1_Screen_SelectRegion)
+        Me.tp_Video1.Controls.Add(Me.txt_VideoSource1_Screen_SelectedRegion)
+        Me.tp_Video1.Controls.Add(Me.ll_VideoSource2_Screen_SelectRegion)
+        Me.tp_Video1.Controls.Add(Me.txt_VideoSource2_Screen_SelectedRegion)
         '
         'll_VideoSource1_Screen_SelectRegion
         '
         Me.ll_VideoSource1_Screen_SelectRegion.AutoSize = True
-        Me.ll_VideoSource1_Screen_SelectRegion.Location = New System.Drawing.Point(380, 448)
+        Me.ll_VideoSource1_Screen_SelectRegion.Location = New System.Drawing.Point(10, 505)
         Me.ll_VideoSource1_Screen_SelectRegion.Name = "ll_VideoSource1_Screen_SelectRegion"
         Me.ll_VideoSource1_Screen_SelectRegion.Text = "Zone de l'écran"
+        '
+        'txt_VideoSource1_Screen_SelectedRegion
+        '
+        Me.txt_VideoSource1_Screen_SelectedRegion.Location = New System.Drawing.Point(220, 503)
+        Me.txt_VideoSource1_Screen_SelectedRegion.Name = "txt_VideoSource1_Screen_SelectedRegion"
+        Me.txt_VideoSource1_Screen_SelectedRegion.ReadOnly = True
+        Me.txt_VideoSource1_Screen_SelectedRegion.Size = New System.Drawing.Size(200, 20)
+        '
+        'll_VideoSource2_Screen_SelectRegion
+        '
+        Me.ll_VideoSource2_Screen_SelectRegion.AutoSize = True
+        Me.ll_VideoSource2_Screen_SelectRegion.Location = New System.Drawing.Point(10, 530)
+        Me.ll_VideoSource2_Screen_SelectRegion.Name = "ll_VideoSource2_Screen_SelectRegion"
+        Me.ll_VideoSource2_Screen_SelectRegion.Text = "Zone de l'écran 2"
+        '
+        'txt_VideoSource2_Screen_SelectedRegion
+        '
+        Me.txt_VideoSource2_Screen_SelectedRegion.Location = New System.Drawing.Point(220, 528)
+        Me.txt_VideoSource2_Screen_SelectedRegion.Name = "txt_VideoSource2_Screen_SelectedRegion"
+        Me.txt_VideoSource2_Screen_SelectedRegion.ReadOnly = True
+        Me.txt_VideoSource2_Screen_SelectedRegion.Size = New System.Drawing.Size(200, 20)
         '
         'btn_VideoSource1_Device_Config
         '
@@ -2974,11 +3001,10 @@ Partial Class frmMain
         AddHandler Me.ddVideoSources1.SelectedIndexChanged, AddressOf UpdateControlStates
         AddHandler Me.chkAudioOnly.CheckedChanged, AddressOf chkAudioOnly_CheckedChanged
         AddHandler Me.cboAudioDevice.SelectedIndexChanged, AddressOf ddAudioDevices1_SelectedIndexChanged
-        AddHandler Me.ll_VideoSource1_Screen_SelectRegion.LinkClicked, Sub(sender As Object, e As LinkLabelLinkClickedEventArgs)
-                                                                            If Not isFormOpen(globFrmSelectRegion) Then globFrmSelectRegion = New frmSelectRegion()
-                                                                            globFrmSelectRegion.Show()
-                                                                        End Sub
+        AddHandler Me.ll_VideoSource1_Screen_SelectRegion.LinkClicked, AddressOf OpenSelectRegion
         AddHandler Me.ll_VideoSource1_Screen_SelectRegion.LinkClicked, AddressOf OnSelectRegionChanged
+        AddHandler Me.ll_VideoSource2_Screen_SelectRegion.LinkClicked, AddressOf OpenSelectRegion
+        AddHandler Me.ll_VideoSource2_Screen_SelectRegion.LinkClicked, AddressOf OnSelectRegionChanged
         ' -- end devices --
         ' -- controls of recording --
         Me.lbl_Record_Status = New System.Windows.Forms.Label()
