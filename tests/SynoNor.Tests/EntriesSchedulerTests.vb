@@ -44,13 +44,19 @@ Public Class EntriesSchedulerTests
         Next
     End Sub
 
+    ''' <summary>A user's choice in a list: the selection and the SelectionChangeCommitted that only a user's choice raises.</summary>
+    Private Shared Sub Choose(ByVal cboX As ComboBox, ByVal intIndex As Integer)
+        cboX.SelectedIndex = intIndex
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(cboX, {EventArgs.Empty})
+    End Sub
+
     <Fact>
     Public Sub PresetEntryIsAddedChangedAppliedAndRemoved()
         Dim tmrX As Timer = Nothing
         Dim frm As frmMain = StartForm(DialogResult.Yes, tmrX)
         Try
             Dim cboList As ComboBox = frm.cb_VideoSource1_Quality_PresetEditor
-            cboList.SelectedIndex = 0
+            Choose(cboList, 0)
             frm.txt_VideoSource1_Quality_PresetName.Text = "HD"
             frm.cb_VideoSource1_Preset_Framerate.SelectedIndex = 1
             frm.cb_VideoSource1_Preset_ConstantBitrate.Checked = True
@@ -58,9 +64,14 @@ Public Class EntriesSchedulerTests
             Assert.Equal(2, cboList.Items.Count)
             Dim itmX As ComboboxItem = CType(cboList.Items(1), ComboboxItem)
             Assert.Equal("HD", itmX.Text)
-            Assert.StartsWith("25str58313", CStr(itmX.Value))
+            ' the new preset is stored with its CBR box checked (the last field)
+            Assert.Equal("25str58313str92992str58313str92999str583131", CStr(itmX.Value))
 
-            cboList.SelectedIndex = 1
+            ' the user's choice of the entry loads it
+            frm.txt_VideoSource1_Quality_PresetName.Text = ""
+            Choose(cboList, 1)
+            Assert.Equal("HD", frm.txt_VideoSource1_Quality_PresetName.Text)
+            Assert.True(frm.ll_VideoSource1_Quality_RemovePreset.Enabled)
             frm.txt_VideoSource1_Quality_PresetName.Text = "HD 720"
             Click(frm.btn_VideoSource1_Quality_AddPreset_Save)
             Assert.Equal(2, cboList.Items.Count)
@@ -71,11 +82,12 @@ Public Class EntriesSchedulerTests
             Assert.Equal("HD 720", frm.cboVideoQuality1.Text)
             Assert.False(frm.pnl_TPVideoQuality1_PresetEditor.Visible)
 
-            cboList.SelectedIndex = 1
+            Choose(cboList, 1)
             ClickRemoveLink(frm.ll_VideoSource1_Quality_RemovePreset, cboList)
             Assert.Equal(1, cboList.Items.Count)
             Assert.Equal(0, cboList.SelectedIndex)
             Assert.Equal("str92985", frm.cb_VideoSource1_Preset_Framerate.Text)
+            Assert.False(frm.ll_VideoSource1_Quality_RemovePreset.Enabled)
         Finally
             tmrX.Stop()
             frm.Close()
@@ -116,11 +128,18 @@ Public Class EntriesSchedulerTests
             cboEdit.SelectedIndex = 0
             frm.txt_VideoSource1_Network_EditPresets_DeviceName.Text = "Cam"
             frm.txt_VideoSource1_Network_EditPresets_DeviceURL.Text = "rtsp:str64740cam/live"
+            frm.txt_VideoSource1_Network_EditPresets_DeviceUsername.Text = "alice"
+            frm.txt_VideoSource1_Network_EditPresets_DevicePassword.Text = "s3cret"
             Click(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
             Assert.Equal(2, cboEdit.Items.Count)
             For Each cboX As ComboBox In {frm.cb_VideoSource1_Network_AddressList, frm.cb_VideoSource2_Network_AddressList}
                 Assert.Equal("Cam", cboX.Items.Cast(Of ComboboxItem)().Single().Text)
             Next
+            ' the user and password are stored encrypted; the address chosen reads them back whole (BuildDisplayText,
+            ' whose one caller, the preview or recording start, keeps only the part after them for the PTZ address)
+            Assert.DoesNotContain("s3cret", CStr(CType(frm.cb_VideoSource1_Network_AddressList.Items(0), ComboboxItem).Description))
+            frm.cb_VideoSource1_Network_AddressList.SelectedIndex = 0
+            Assert.Equal("rtsp:str64740alicestr7708s3cretstr15801cam/live", CallPrivate(frm, "BuildDisplayText", 0))
 
             frm.txt_VideoSource1_Network_EditPresets_DeviceName.Text = "Cam 2"
             Click(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)

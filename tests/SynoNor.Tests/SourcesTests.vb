@@ -199,19 +199,34 @@ Public Class SourcesTests
         End Using
     End Sub
 
+    ''' <summary>The region link of a source opens the picker (an open one is brought forward); OK hands its rectangle to that source's box, Cancel leaves the box.</summary>
     <Fact>
-    Public Sub RegionLinkOpensTheRegionFormAndBringsItForward()
+    Public Sub RegionLinkOpensTheRegionFormBringsItForwardAndOkHandsTheRectangleToItsSource()
         WithDevices(DevicesTwoCameras, Sub(frm)
-                                           Dim llRegion As LinkLabel = frm.ll_VideoSource1_Screen_SelectRegion
                                            Dim miClick As MethodInfo = GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                           miClick.Invoke(llRegion, {New LinkLabelLinkClickedEventArgs(llRegion.Links(0))})
-                                           Pump(500)
-                                           Dim frmRegion As frmSelectRegion = Application.OpenForms.OfType(Of frmSelectRegion)().Single()
+                                           Dim fnOpen As Func(Of LinkLabel, frmSelectRegion) = Function(llRegion)
+                                                                                                   miClick.Invoke(llRegion, {New LinkLabelLinkClickedEventArgs(llRegion.Links(0))})
+                                                                                                   Pump(500)
+                                                                                                   Return Application.OpenForms.OfType(Of frmSelectRegion)().Single()
+                                                                                               End Function
+                                           Dim frmRegion As frmSelectRegion = fnOpen(frm.ll_VideoSource2_Screen_SelectRegion)
                                            frmRegion.WindowState = FormWindowState.Minimized
-                                           miClick.Invoke(llRegion, {New LinkLabelLinkClickedEventArgs(llRegion.Links(0))})
-                                           Pump(500)
-                                           Assert.Same(frmRegion, Application.OpenForms.OfType(Of frmSelectRegion)().Single())
+                                           Assert.Same(frmRegion, fnOpen(frm.ll_VideoSource2_Screen_SelectRegion))
                                            Assert.Equal(FormWindowState.Normal, frmRegion.WindowState)
+                                           frmRegion.Location = New Point(120, 80)
+                                           Dim strRegion As String = New Rectangle(frmRegion.Location, frmRegion.Size).ToString()
+                                           frmRegion.btn_OK.PerformClick()
+                                           Pump(300)
+                                           Assert.Equal(strRegion, frm.txt_VideoSource2_Screen_SelectedRegion.Text)
+                                           Assert.Equal("", frm.txt_VideoSource1_Screen_SelectedRegion.Text)
+
+                                           fnOpen(frm.ll_VideoSource2_Screen_SelectRegion).btn_Cancel.PerformClick()
+                                           Pump(300)
+                                           Assert.Equal(strRegion, frm.txt_VideoSource2_Screen_SelectedRegion.Text)
+                                           fnOpen(frm.ll_VideoSource1_Screen_SelectRegion).btn_OK.PerformClick()
+                                           Pump(300)
+                                           Assert.StartsWith("{X=", frm.txt_VideoSource1_Screen_SelectedRegion.Text)
+                                           Assert.Equal(strRegion, frm.txt_VideoSource2_Screen_SelectedRegion.Text)
                                        End Sub)
     End Sub
 End Class
