@@ -135,9 +135,8 @@ Partial Public Class frmMain
                 End If
             End If
             If Environment.GetCommandLineArgs().Length = 2 Then
-                ' Here the literal is not passed through UCase, so it must already be upper case
-                ' to match.
-                If Replace(UCase(Trim(Environment.GetCommandLineArgs()(1).ToString())), "str7722", "") = "str111718" Then
+                ' The argument is compared upper-cased with the key upper-cased, as above.
+                If Replace(UCase(Trim(Environment.GetCommandLineArgs()(1).ToString())), "str7722", "") = UCase("str111718") Then
                     globBoolLockedMode = True
                     For Each mnuItem As ToolStripMenuItem In MenuStrip1.Items
                         If mnuItem IsNot HelpToolStripMenuItem Then
@@ -238,6 +237,7 @@ Partial Public Class frmMain
                 pnlSetup.Visible = True
             Else
                 pnlMain.Visible = True
+                ReloadIfConnected(True)
             End If
         Catch ex As Exception
             ' The same file is removed when startup fails, so a later start does not skip

@@ -131,8 +131,13 @@ Partial Public Class frmMain
         Me.Refresh()
     End Sub
 
+    ''' <summary>
+    ''' Under Mono, Reset clears the settings only once one has been read. The close that follows does not save them again.
+    ''' </summary>
     Private Sub subRemoveSettings()
+        Dim strServerUrl As String = My.Settings.ServerUrl
         My.Settings.Reset()
+        globBoolClearSettingsAndExit = True
     End Sub
 
     ''' <summary>

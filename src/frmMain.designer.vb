@@ -2939,18 +2939,21 @@ Partial Class frmMain
         '
         Me.mi_DualEncodeMode.CheckOnClick = True
         Me.mi_DualEncodeMode.Name = "mi_DualEncodeMode"
+        Me.mi_DualEncodeMode.Tag = "DualEncodeMode"
         Me.mi_DualEncodeMode.Text = "Double encodage"
         '
         'mi_PictureInPicture
         '
         Me.mi_PictureInPicture.CheckOnClick = True
         Me.mi_PictureInPicture.Name = "mi_PictureInPicture"
+        Me.mi_PictureInPicture.Tag = "PictureInPicture"
         Me.mi_PictureInPicture.Text = "Image dans l'image"
         '
         'mi_EnableDiskSpaceChecking
         '
         Me.mi_EnableDiskSpaceChecking.CheckOnClick = True
         Me.mi_EnableDiskSpaceChecking.Name = "mi_EnableDiskSpaceChecking"
+        Me.mi_EnableDiskSpaceChecking.Tag = "EnableDiskSpaceChecking"
         Me.mi_EnableDiskSpaceChecking.Text = "Vérifier l'espace disque"
         '
         'btnStartRecording: HandleRecordToggle starts a recording while the button shows this text
