@@ -89,6 +89,7 @@ Partial Public Class frmMain
     ''' Leaves the setup panel for the main one with the server address entered there.
     ''' </summary>
     Private Sub btnStart_Click(sender As Object, e As EventArgs)
+        ApplyProxySettings()
         My.Settings.FirstRun = False
         My.Settings.ServerUrl = GetServerUrl()
         My.Settings.Save()
@@ -172,7 +173,8 @@ Partial Public Class frmMain
     ''' Puts the saved server address into the protocol and address controls.
     ''' </summary>
     Private Sub subLoadSettings()
-        Dim strUrl As String = My.Settings.ServerUrl
+        ' Ini.txt gives the protocol by its key, which ApplyControlValues reads as the first protocol.
+        Dim strUrl As String = My.Settings.ServerUrl.Replace("str92862", CStr(cboProtocol.Items(0)))
         Dim intSchemeEnd As Integer = strUrl.IndexOf("://")
         If intSchemeEnd < 0 Then Exit Sub
         Dim strScheme As String = LCase(strUrl.Substring(0, intSchemeEnd + 3))

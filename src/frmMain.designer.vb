@@ -2754,8 +2754,12 @@ Partial Class frmMain
         Me.colToEncodeItem = Me.colSelect
         Me.colFilePath = Me.colMP4File
         AddHandler Me.Load, AddressOf OnStartup
-        AddHandler Me.Load, AddressOf OnFormLoad
-        AddHandler Me.Load, AddressOf OnFormLoad2
+        ' The rest of the start follows OnStartup, unless one of its switches has already closed the program.
+        AddHandler Me.Load, Sub(sender As Object, e As EventArgs)
+                                If Me.IsDisposed Then Exit Sub
+                                OnFormLoad(sender, e)
+                                OnFormLoad2(sender, e)
+                            End Sub
         AddHandler Me.Shown, AddressOf HandleWindowStateChanged
         AddHandler Me.FormClosing, AddressOf OnFormClosing
         AddHandler Me.FormClosing, Sub(sender As Object, e As FormClosingEventArgs) subShineLight(Color_ShuttingDown)
