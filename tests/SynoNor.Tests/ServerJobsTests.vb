@@ -137,6 +137,9 @@ Public Class ServerJobsTests
             frm.txtChannel.Text = "canal-7"
             frm.chkUseSystemProxy.Checked = True
             frm.mnuSyncReliveList.Checked = True
+            frm.mi_DualEncodeMode.Checked = True
+            frm.mi_PictureInPicture.Checked = True
+            frm.mi_EnableDiskSpaceChecking.Checked = True
             frm.Close()
             Pump(500)
             frm.Dispose()
@@ -145,6 +148,7 @@ Public Class ServerJobsTests
                 Assert.Equal("canal-7", frm.txtChannel.Text)
                 Assert.True(frm.chkUseSystemProxy.Checked)
                 Assert.True(frm.mnuSyncReliveList.Checked)
+                Assert.True(frm.mi_DualEncodeMode.Checked AndAlso frm.mi_PictureInPicture.Checked AndAlso frm.mi_EnableDiskSpaceChecking.Checked)
                 Assert.False(frm.mnuAutoStart.Checked)
                 Assert.Equal(srv.Url, CallPrivate(frm, "GetServerUrl"))
             Finally
@@ -191,6 +195,41 @@ Public Class ServerJobsTests
             frm.chkUseProxy.Checked = False
             CallPrivate(frm, "ApplyProxySettings")
             Assert.True(WebRequest.DefaultWebProxy.IsBypassed(New Uri("http://media.example/x")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job14_AProxyTypedOnTheSetupPanelCarriesTheLoginPageAtStart()
+        Dim objProxy As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        objProxy.Start()
+        Dim strRequest As String = ""
+        Dim thrProxy As New Threading.Thread(Sub()
+                                                 Try
+                                                     Using objClient As Sockets.TcpClient = objProxy.AcceptTcpClient()
+                                                         strRequest = New StreamReader(objClient.GetStream()).ReadLine()
+                                                         Dim bytAnswer As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 204 No Content" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                                                         objClient.GetStream().Write(bytAnswer, 0, bytAnswer.Length)
+                                                     End Using
+                                                 Catch ex As Sockets.SocketException
+                                                 End Try
+                                             End Sub) With {.IsBackground = True}
+        thrProxy.Start()
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartMainForm()
+            Try
+                ' Mono never sends a loopback address through a proxy: the address is a name.
+                frm.txtServerAddress.Text = "synonor.test:" & srv.Port & "/str109601/"
+                frm.chkUseProxy.Checked = True
+                frm.txtProxyHost.Text = "http://127.0.0.1"
+                frm.txtProxyPort.Text = CStr(CType(objProxy.LocalEndpoint, IPEndPoint).Port)
+                frm.txtProxyPassword.Text = "pw"
+                frm.btnStart.PerformClick()
+                Assert.Equal("GET http://synonor.test:" & srv.Port & "/str109601/str109608 HTTP/1.1", strRequest)
+            Finally
+                WebRequest.DefaultWebProxy = New WebProxy()
+                Finish(frm)
+                objProxy.Stop()
+            End Try
         End Using
     End Sub
 
