@@ -2754,8 +2754,12 @@ Partial Class frmMain
         Me.colToEncodeItem = Me.colSelect
         Me.colFilePath = Me.colMP4File
         AddHandler Me.Load, AddressOf OnStartup
-        AddHandler Me.Load, AddressOf OnFormLoad
-        AddHandler Me.Load, AddressOf OnFormLoad2
+        ' The rest of the start follows OnStartup, unless one of its switches has already closed the program.
+        AddHandler Me.Load, Sub(sender As Object, e As EventArgs)
+                                If Me.IsDisposed Then Exit Sub
+                                OnFormLoad(sender, e)
+                                OnFormLoad2(sender, e)
+                            End Sub
         AddHandler Me.Shown, AddressOf HandleWindowStateChanged
         AddHandler Me.FormClosing, AddressOf OnFormClosing
         AddHandler Me.FormClosing, Sub(sender As Object, e As FormClosingEventArgs) subShineLight(Color_ShuttingDown)
@@ -2966,18 +2970,21 @@ Partial Class frmMain
         '
         Me.mi_DualEncodeMode.CheckOnClick = True
         Me.mi_DualEncodeMode.Name = "mi_DualEncodeMode"
+        Me.mi_DualEncodeMode.Tag = "DualEncodeMode"
         Me.mi_DualEncodeMode.Text = "Double encodage"
         '
         'mi_PictureInPicture
         '
         Me.mi_PictureInPicture.CheckOnClick = True
         Me.mi_PictureInPicture.Name = "mi_PictureInPicture"
+        Me.mi_PictureInPicture.Tag = "PictureInPicture"
         Me.mi_PictureInPicture.Text = "Image dans l'image"
         '
         'mi_EnableDiskSpaceChecking
         '
         Me.mi_EnableDiskSpaceChecking.CheckOnClick = True
         Me.mi_EnableDiskSpaceChecking.Name = "mi_EnableDiskSpaceChecking"
+        Me.mi_EnableDiskSpaceChecking.Tag = "EnableDiskSpaceChecking"
         Me.mi_EnableDiskSpaceChecking.Text = "Vérifier l'espace disque"
         '
         'btnStartRecording: HandleRecordToggle starts a recording while the button shows this text
