@@ -156,14 +156,19 @@ Public Class ServerJobsTests
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
-    Public Sub Job13_LoggedErrorsReachTheServerWhenReportsAreOn(ByVal blnSend As Boolean)
+    Public Sub Job13_ErrorsLoggedDuringARecordingReachTheServerAtItsStopWhenReportsAreOn(ByVal blnSend As Boolean)
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartClean()
             Try
                 frm.mnuSendErrorReports.Checked = blnSend
-                Prop.lstErrors.Clear()
-                Prop.lstErrors.Add("disk full on drive Z")
-                CallPrivate(frm, "StartErrorReport")
+                frm.txtChannel.Text = "chan"
+                frm.txtParamTitle.Text = "t13"
+                Click(frm.btnStartRecording)
+                Pump(3000)
+                ' Another audio quality: its details can't be read (a hidden key) and the program logs the failure.
+                frm.cboAudioQuality.SelectedIndex = frm.cboAudioQuality.Items.Count - 1
+                Dim intErrors As Integer = Prop.lstErrors.Count
+                Click(frm.btnStartRecording)
                 Dim dtEnd As Date = Date.Now.AddSeconds(15)
                 Do While Prop.lstErrors.Count > 0 AndAlso Date.Now < dtEnd
                     Pump(100)
@@ -171,7 +176,7 @@ Public Class ServerJobsTests
                 Assert.Empty(Prop.lstErrors)
                 Dim strReports As String = Path.Combine(srv.DataFolder, "reports")
                 Dim arrReports As String() = If(Directory.Exists(strReports), Directory.GetFiles(strReports), New String() {})
-                Assert.Equal(blnSend, arrReports.Any(Function(f) File.ReadAllText(f).Contains("&Error1=disk full on drive Z;")))
+                Assert.Equal(blnSend, arrReports.Any(Function(f) Text.RegularExpressions.Regex.IsMatch(File.ReadAllText(f), "&Error" & intErrors & "=System.IndexOutOfRangeException[^;]*ShowSelectedItemInfo")))
             Finally
                 Finish(frm)
             End Try
@@ -194,24 +199,32 @@ Public Class ServerJobsTests
         End Using
     End Sub
 
+    ''' <summary>A live broadcast's start checks the site's broadcast host (the sign-in's answer); the port it tried is logged when it fails.</summary>
     <Theory>
     <InlineData("open", True)>
     <InlineData("closed", False)>
     <InlineData("none", False)>
     Public Sub Job14_CheckProxyConnectionReachesTheHostAndPort(ByVal strCase As String, ByVal blnExpected As Boolean)
-        Dim objListener As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        objListener.Start()
-        Using frm As New frmMain()
-            Dim intPort As Integer = CType(objListener.LocalEndpoint, IPEndPoint).Port
-            If strCase = "closed" Then objListener.Stop()
-            frm.chkUseInternalServer.Checked = False
-            GetType(frmMain).GetField("globActiveRecording", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, New clsActiveRecording())
-            Prop.RTMPServerHostname = If(strCase = "none", "rtmp-host", "http://127.0.0.1:" & intPort & "/live")
-            Dim args As Object() = {""}
-            Assert.Equal(blnExpected, CBool(GetType(frmMain).GetMethod("CheckProxyConnection", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, args)))
-            Assert.Equal(If(strCase = "none", "8080", CStr(intPort)), CStr(args(0)))
+        Using srv As New ServerRunner()
+            Dim frm As frmMain = StartClean()
+            Dim strLog As String = Path.Combine(Utils.funcLogFileFnP2(), "Logs", Date.Now.ToString("yyyy-MM-dd") & "_LogFile.txt")
+            Try
+                If strCase <> "none" Then ServerRunner.SignIn(frm)
+                If strCase = "closed" Then srv.Dispose()
+                frm.txtChannel.Text = "chan"
+                frm.txtParamTitle.Text = "t14"
+                frm.chkLiveBroadcast.Checked = True
+                Dim intLines As Integer = If(File.Exists(strLog), File.ReadAllLines(strLog).Length, 0)
+                Click(frm.btnStartRecording)
+                Pump(3000)
+                Assert.Equal(blnExpected, frm.btnStartRecording.Text <> "str26400")
+                Dim strLogged As String = String.Join(vbLf, File.ReadAllLines(strLog).Skip(intLines))
+                Assert.Equal(Not blnExpected, strLogged.Contains("str64422" & If(strCase = "none", "8080", CStr(srv.Port)) & "str64109"))
+                If blnExpected Then Click(frm.btnStartRecording)
+            Finally
+                Prop.RTMPServerHostname = ""
+                Finish(frm)
+            End Try
         End Using
-        objListener.Stop()
-        Prop.RTMPServerHostname = ""
     End Sub
 End Class

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Runs the web server replacement (stubs/server) on a free loopback port, with its own data folder and
-''' one account, and points the program at it as Ini.txt's SERVER_URL does.
+''' one account, and points the program at it through Ini.txt's SERVER_URL beside the program.
 ''' </summary>
 Friend Class ServerRunner
     Implements IDisposable
@@ -10,6 +10,7 @@ Friend Class ServerRunner
     Friend ReadOnly Port As Integer
     Friend ReadOnly DataFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "synonor-server-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly objProcess As Process
+    Private Shared ReadOnly IniFile As String = IO.Path.Combine(Application.StartupPath, "Ini.txt")
 
     Friend Sub New()
         Dim objProbe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
@@ -23,8 +24,8 @@ Friend Class ServerRunner
         Dim strExe As String = IO.Path.Combine(strDir, "stubs", "server", "bin", "Debug", "net48", "SynoNorServer.exe")
         objProcess = Process.Start(New ProcessStartInfo("mono", """" & strExe & """ " & Port & " """ & DataFolder & """ " & User & ":" & Password & ":Demo") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         objProcess.StandardOutput.ReadLine()
-        ' The program reads the address as Ini.txt gives it: the protocol key, then host, port and path.
-        SynoNor.Ini.SERVER_URL = "str92862127.0.0.1:" & Port & "/str109601/"
+        ' The start reads the address from Ini.txt (Ini.subParseIni): the protocol key, then host, port and path.
+        IO.File.WriteAllText(IniFile, "SERVER_URL=str92862127.0.0.1:" & Port & "/str109601/" & vbCrLf)
     End Sub
 
     Friend ReadOnly Property Url As String
@@ -51,5 +52,6 @@ Friend Class ServerRunner
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not objProcess.HasExited Then objProcess.Kill()
         objProcess.WaitForExit()
+        IO.File.Delete(IniFile)
     End Sub
 End Class
