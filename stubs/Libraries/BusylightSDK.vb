@@ -1,13 +1,8 @@
-' Stand-in for BusylightSDK (the USB status light's library). No light is attached here: the light keeps the colour
-' it was last set to.
+' Stand-in for BusylightSDK (the USB status light's library). No light is attached here: lighting it shows nothing.
 Namespace BusylightSDK
 
     Public Class SDK
-        ''' <summary>The colour last lit; Color.Empty before the first.</summary>
-        Public ReadOnly Property Colour As Color
-
         Public Sub Light(clrColour As Color)
-            _Colour = clrColour
         End Sub
     End Class
 

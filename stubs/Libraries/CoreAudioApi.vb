@@ -67,7 +67,6 @@ Namespace CoreAudioApi
         Public ReadOnly Property FriendlyName As String
         Public ReadOnly Property ID As String
         Public ReadOnly Property State As EDeviceState
-        Public ReadOnly Property DataFlow As EDataFlow = EDataFlow.eCapture
         Public ReadOnly Property Properties As PropertyStore
 
         Friend Sub New(objLine As DeviceLine)

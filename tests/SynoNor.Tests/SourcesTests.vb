@@ -7,10 +7,6 @@ Imports SynoNor
 ''' </summary>
 Public Class SourcesTests
 
-    Private Shared Sub SetField(ByVal objX As Object, ByVal strName As String, ByVal objValue As Object)
-        objX.GetType().GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(objX, objValue)
-    End Sub
-
     Private Shared Function ItemTexts(ByVal cbX As ComboBox) As String()
         Return cbX.Items.Cast(Of ComboboxItem)().Select(Function(o) o.Text).ToArray()
     End Function
@@ -63,34 +59,38 @@ Public Class SourcesTests
                                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The devices file is changed, then a window message (a resize) comes intQuietMs after the last one: the
+    ''' device-change check in WndProc.
+    ''' </summary>
+    Private Shared Sub ChangeDevices(ByVal frm As frmMain, ByVal strDevices As String, ByVal intQuietMs As Integer)
+        frm.Width += 1
+        IO.File.WriteAllText(Environment.GetEnvironmentVariable("SYNONOR_DEVICES"), strDevices)
+        Pump(intQuietMs)
+        frm.Width -= 1
+        Pump(200)
+    End Sub
+
     <Fact>
     Public Sub RefreshNumbersRepeatedNamesLeavesOutPixelworksAndKeepsTheChoice()
         WithDevices(DevicesTwoCameras, Sub(frm)
                                            frm.ddVideoSources0.SelectedIndex = 0
                                            frm.ddVideoSources1.SelectedIndex = 1
-                                           IO.File.WriteAllText(Environment.GetEnvironmentVariable("SYNONOR_DEVICES"),
-                                               "video | Pixelworks | mon-p | 640x480" & vbLf & "video | Cam B | mon-b2 | 640x480" & vbLf &
-                                               "video | Cam A | mon-a | 640x480" & vbLf & "video | cam b | mon-b | 320x240" & vbLf & "video | OBS Video | mon-o | 640x480")
-                                           CallPrivate(frm, "RefreshVideoDevices")
+                                           ' Not the default microphone: the device-change check rebuilds the lists.
+                                           frm.cboAudioDevice.SelectedIndex = 1
+                                           ChangeDevices(frm, "video | Pixelworks | mon-p | 640x480" & vbLf & "video | Cam B | mon-b2 | 640x480" & vbLf &
+                                               "video | Cam A | mon-a | 640x480" & vbLf & "video | cam b | mon-b | 320x240" & vbLf & "video | OBS Video | mon-o | 640x480" & vbLf &
+                                               "audio | Headset | {aud-c} | active" & vbLf & "audio | Line In | {aud-b} | active", 10500)
                                            Assert.Equal({"Cam B", "Cam A", "cam b (2)", "OBS Video"}, ItemTexts(frm.ddVideoSources0))
                                            Assert.Equal("Cam A", frm.ddVideoSources0.Text)
                                            Assert.Equal("cam b (2)", frm.ddVideoSources1.Text)
                                            Assert.Empty(CType(CType(frm.ddVideoSources0.Items(3), ComboboxItem).Tag, ArrayList))
+                                           Assert.Equal(3, frm.cboAudioDevice.Items.Count)
+                                           Assert.Equal("{aud-b}", CStr(CType(frm.cboAudioDevice.SelectedItem, ComboboxItem).Value))
 
-                                           IO.File.WriteAllText(Environment.GetEnvironmentVariable("SYNONOR_DEVICES"), "")
-                                           CallPrivate(frm, "RefreshVideoDevices")
+                                           ChangeDevices(frm, "", 10500)
                                            Assert.Equal({"No Video Sources Currently Available"}, ItemTexts(frm.ddVideoSources1))
                                            Assert.Equal(0, frm.ddVideoSources0.SelectedIndex)
-                                       End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub AudioRefreshKeepsTheChosenDevice()
-        WithDevices(DevicesTwoCameras, Sub(frm)
-                                           frm.cboAudioDevice.SelectedIndex = 2
-                                           CallPrivate(frm, "BuildDeviceList")
-                                           Assert.Equal(3, frm.cboAudioDevice.Items.Count)
-                                           Assert.Equal("{aud-a}", CStr(CType(frm.cboAudioDevice.SelectedItem, ComboboxItem).Value))
                                        End Sub)
     End Sub
 
@@ -99,8 +99,12 @@ Public Class SourcesTests
     <InlineData(False, True, True)>
     <InlineData(False, False, False)>
     Public Sub SameDeviceForBothVideosSwitchesTheOtherToTheScreenWithTwoStreams(ByVal boolPip As Boolean, ByVal boolDual As Boolean, ByVal boolSwitched As Boolean)
-        WithDevices(DevicesTwoCameras, Sub(frm)
-                                           SetField(frm, "globBoolAuthenticatedOK", True)
+        Using srv As New ServerRunner()
+            ServerRunner.ForgetEncoder()
+            WithDevices(DevicesTwoCameras, Sub(frm)
+                                           frm.btnStart.PerformClick()
+                                           Pump(1000)
+                                           ServerRunner.SignIn(frm)
                                            frm.mi_PictureInPicture.Checked = boolPip
                                            frm.mi_DualEncodeMode.Checked = boolDual
                                            frm.ddVideoSources0.SelectedIndex = 0
@@ -115,19 +119,18 @@ Public Class SourcesTests
                                            Assert.Equal(boolSwitched, frm.rb_VideoSource2_Screen_CaptureMonitor.Checked)
                                            Assert.True(frm.btn_VideoSource1_Device_Config.Enabled)
                                        End Sub)
+        End Using
     End Sub
 
     ''' <summary>A window message after more than 10 quiet seconds rebuilds the lists when the chosen microphone is not the default one.</summary>
     <Theory>
-    <InlineData(0, -11, True)>
-    <InlineData(2, -11, False)>
-    <InlineData(0, -2, False)>
-    Public Sub DeviceChangeCheckRefreshesTheListsWhenTheDefaultMicrophoneIsNotChosen(ByVal intAudio As Integer, ByVal intSecondsAgo As Integer, ByVal boolRefreshed As Boolean)
+    <InlineData(0, 10500, True)>
+    <InlineData(2, 10500, False)>
+    <InlineData(0, 2000, False)>
+    Public Sub DeviceChangeCheckRefreshesTheListsWhenTheDefaultMicrophoneIsNotChosen(ByVal intAudio As Integer, ByVal intQuietMs As Integer, ByVal boolRefreshed As Boolean)
         WithDevices(DevicesTwoCameras, Sub(frm)
                                            frm.cboAudioDevice.SelectedIndex = intAudio
-                                           IO.File.AppendAllText(Environment.GetEnvironmentVariable("SYNONOR_DEVICES"), vbLf & "video | Cam C | mon-c | 640x480")
-                                           SetField(frm, "globDTLastLocallyCalledWNDProc", Date.Now.AddSeconds(intSecondsAgo))
-                                           CallPrivate(frm, "WndProc", Message.Create(frm.Handle, 0, IntPtr.Zero, IntPtr.Zero))
+                                           ChangeDevices(frm, DevicesTwoCameras & vbLf & "video | Cam C | mon-c | 640x480", intQuietMs)
                                            Assert.Equal(boolRefreshed, ItemTexts(frm.ddVideoSources0).Contains("Cam C"))
                                        End Sub)
     End Sub

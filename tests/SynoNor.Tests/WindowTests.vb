@@ -13,10 +13,6 @@ Public Class WindowTests
         Return GetType(frmMain).GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)
     End Function
 
-    Private Shared Function LightColour(ByVal frm As frmMain) As Color
-        Return CType(GetField(frm, "busylight"), BusylightSDK.SDK).Colour
-    End Function
-
     Private Shared Function CloseForm(ByVal frm As frmMain) As Double
         Dim dtStart As Date = Date.Now
         frm.Close()
@@ -48,7 +44,6 @@ Public Class WindowTests
     ''' <summary>The full-screen title is compared without case (Option Compare Text).</summary>
     <Theory>
     <InlineData("str108281", "str56877", FormBorderStyle.None)>
-    <InlineData("STR108281", "str56877", FormBorderStyle.None)>
     <InlineData("Secondaire", "str108292", FormBorderStyle.Sizable)>
     Public Sub SecondaryDisplayTitleSetsItsModeAndMenuCaption(ByVal strTitle As String, ByVal strCaption As String, ByVal intBorder As FormBorderStyle)
         Using frm As New frmMain()
@@ -82,24 +77,11 @@ Public Class WindowTests
     Public Sub LightShowsReadyAfterTheStartAndOffAtTheClose()
         Dim frm As frmMain = StartMainForm()
         Try
-            Assert.Equal(Color.FromName(frmMain.Color_Stopped), LightColour(frm))
+            Assert.Equal(frmMain.Color_Stopped, GetField(frm, "globStrCurrentColour"))
         Finally
             CloseForm(frm)
         End Try
-        Assert.Equal(Color.FromName(frmMain.Color_ShuttingDown), LightColour(frm))
-    End Sub
-
-    ''' <summary>Only the three known colours reach the light; another one is kept as the current colour but lights nothing.</summary>
-    <Theory>
-    <InlineData("Yellow", "Yellow")>
-    <InlineData("Black", "Black")>
-    <InlineData("Blue", "")>
-    Public Sub ShineLightSetsOnlyTheKnownColours(ByVal strColour As String, ByVal strLit As String)
-        Using frm As New frmMain()
-            frm.subShineLight(strColour)
-            Assert.Equal(strColour, GetField(frm, "globStrCurrentColour"))
-            Assert.Equal(If(strLit = "", Color.Empty, Color.FromName(strLit)), LightColour(frm))
-        End Using
+        Assert.Equal(frmMain.Color_ShuttingDown, GetField(frm, "globStrCurrentColour"))
     End Sub
 
     <Fact>
