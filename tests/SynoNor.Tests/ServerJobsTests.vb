@@ -209,8 +209,10 @@ Public Class ServerJobsTests
             Dim frm As frmMain = StartClean()
             Dim strLog As String = Path.Combine(Utils.funcLogFileFnP2(), "Logs", Date.Now.ToString("yyyy-MM-dd") & "_LogFile.txt")
             Try
-                If strCase <> "none" Then ServerRunner.SignIn(frm)
+                ServerRunner.SignIn(frm)
                 If strCase = "closed" Then srv.Dispose()
+                ' The internal server, whose address nothing gives: no host to try.
+                frm.chkUseInternalServer.Checked = (strCase = "none")
                 frm.txtChannel.Text = "chan"
                 frm.txtParamTitle.Text = "t14"
                 frm.chkLiveBroadcast.Checked = True
