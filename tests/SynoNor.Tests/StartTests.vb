@@ -1,26 +1,10 @@
 Imports SynoNor
 
 ''' <summary>
-''' Job 1: the program starts. The main form is made as My.MyApplication makes it, loads and shows,
-''' and its device lists hold the devices the stand-in devices file names.
+''' Job 1: the program starts. The main form is made as My.MyApplication makes it, loads and shows
+''' (its device lists: SourcesTests).
 ''' </summary>
 Public Class StartTests
-
-    <Fact>
-    Public Sub MainFormOpensWithTheDevicesOfTheDevicesFile()
-        Dim frm As frmMain = StartMainForm()
-        Try
-            Assert.True(frm.Visible)
-            Dim lstVideo As String() = frm.ddVideoSources0.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
-            Dim lstAudio As String() = frm.cboAudioDevice.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
-            Assert.Contains(lstVideo, Function(s) s.Contains("HD Webcam C270"))
-            Assert.Contains(lstVideo, Function(s) s.Contains("USB Capture Card"))
-            Assert.Contains(lstAudio, Function(s) s.Contains("Line In (USB Audio Device)"))
-        Finally
-            frm.Close()
-            frm.Dispose()
-        End Try
-    End Sub
 
     ''' <summary>A later start, with the files shipped beside the program, skips the setup panel and shows the login page.</summary>
     <Fact>
@@ -36,8 +20,6 @@ Public Class StartTests
             For Each strFile As String In arrFiles
                 IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFile), IO.Path.Combine(Application.StartupPath, strFile), True)
             Next
-            ' A new start reads Ini.txt's address again: the first start took the protocol key off it.
-            SynoNor.Ini.SERVER_URL = "str92862127.0.0.1:" & srv.Port & "/str109601/"
             frm = StartMainForm()
             Try
                 Assert.False(frm.pnlSetup.Visible)
