@@ -8,10 +8,8 @@ Partial Public Class frmMain
     Private Sub OnStartClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
             Dim startDate As Date = InstanceHolder3032.GetStart(monMainCalendar.SelectionRange)
-            ' The date is rebuilt as text from the calendar's three date parts and the hour and
-            ' minute combos, then parsed with CDate. CDate follows the current culture, so the
-            ' separators and part order must match it.
-            startDate = CDate(CStr(SingletonHolder401.ReadPart(startDate)) & StringResolver.GetString(7722) & CStr(SingletonHolder219.ReadPart(startDate)) & StringResolver.GetString(7722) & CStr(DatePartReader.ReadPart(startDate)) & StringResolver.GetString(1509) & ComboSelectionReader.GetSelection(cboPlanHour) & StringResolver.GetString(7708) & ComboSelectionReader.GetSelection(cboPlanMinute))
+            ' The date is built from the calendar's three date parts and the hour and minute combos.
+            startDate = New Date(DatePartReader.ReadPart(startDate), SingletonHolder401.ReadPart(startDate), SingletonHolder219.ReadPart(startDate), CInt(ComboSelectionReader.GetSelection(cboPlanHour)), CInt(ComboSelectionReader.GetSelection(cboPlanMinute)), 0)
 
             Dim nowDate As Date = ClockSource.GetTime()
             Dim elapsed As TimeSpan = nowDate.Subtract(startDate)
@@ -40,11 +38,12 @@ Partial Public Class frmMain
                     End If
                 End If
 
-                Dim strSchedule As String = CStr(rowSchedule.Cells(colScheduleHour.Index).Value)
+                Dim strSchedule As String = CStr(rowSchedule.Cells(colScheduleId.Index).Value)
 
-                ' Rows whose hour cell does not parse as a date are never checked for overlap.
-                If IsDate(strSchedule) Then
-                    Dim dtItemFromDate As Date = CDate(strSchedule)
+                ' A row's start is read back from its id. Rows without a numeric id are never
+                ' checked for overlap.
+                If IsNumeric(strSchedule) Then
+                    Dim dtItemFromDate As Date = InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(strSchedule)))
                     Dim dtItemToDate As Date = DateShifter.Shift(dtItemFromDate, CDbl(rowSchedule.Cells(colScheduleDiffHour.Index).Value))
 
                     Dim hdsItemCollision As Boolean = IntConstants.GetValue(40912) <> 0
@@ -217,14 +216,14 @@ Partial Public Class frmMain
                 End If
 
                 ' The row is removed even if the id is not numeric or the file could not be
-                ' deleted.
-                monScheduleGrid.Rows.Remove(gridLine)
+                ' deleted, once the grid has finished handling the click.
+                BeginInvoke(New Action(Sub() monScheduleGrid.Rows.Remove(gridLine)))
             ElseIf gridColumn Is colBtnEdit Then
                 ' The row position is kept as text and read back by OnStartClick and
                 ' UpdateRecordingRow. Any row removal or sort before the edit is saved shifts
                 ' which row this index points to.
                 txtEditedRowIndex.Text = CStr(gridLine.Index)
-                SetSelectedDate(CDate(gridLine.Cells(colScheduleHour.Index).Value), CStr(gridLine.Cells(colScheduleDiffHour.Index).Value))
+                SetSelectedDate(InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(gridLine.Cells(colScheduleId.Index).Value))), CStr(gridLine.Cells(colScheduleDiffHour.Index).Value))
                 SetEditorState(grpPlanEditor, IntConstants.GetValue(41040) <> 0, IntConstants.GetValue(41044) <> 0)
             End If
         Catch ex As Exception
@@ -352,7 +351,7 @@ Partial Public Class frmMain
             End If
 
             Dim dtSelected As Date = InstanceHolder3032.GetStart(monMainCalendar.SelectionRange)
-            dtSelected = CDate(CStr(SingletonHolder401.ReadPart(dtSelected)) & StringResolver.GetString(7722) & CStr(SingletonHolder219.ReadPart(dtSelected)) & StringResolver.GetString(7722) & CStr(DatePartReader.ReadPart(dtSelected)) & StringResolver.GetString(1509) & ComboSelectionReader.GetSelection(cboPlanHour) & StringResolver.GetString(7708) & ComboSelectionReader.GetSelection(cboPlanMinute))
+            dtSelected = New Date(DatePartReader.ReadPart(dtSelected), SingletonHolder401.ReadPart(dtSelected), SingletonHolder219.ReadPart(dtSelected), CInt(ComboSelectionReader.GetSelection(cboPlanHour)), CInt(ComboSelectionReader.GetSelection(cboPlanMinute)), 0)
 
             Dim remaining As TimeSpan
             ' A past slot shows the time elapsed since it, a future slot the time left until it,
@@ -376,11 +375,11 @@ Partial Public Class frmMain
     Private Sub UpdatePendingRows(Optional ByRef intPendingRows As Integer = 0)
         Try
             ' Rows whose start is before now are counted and marked with the past state. All other
-            ' rows, including rows with an unparseable hour, get the normal state.
+            ' rows, including rows without a numeric id, get the normal state.
             For Each gridLine As DataGridViewRow In monScheduleGrid.Rows
-                Dim strSchedule As String = CStr(gridLine.Cells(colScheduleHour.Index).Value)
-                If IsDate(strSchedule) Then
-                    If CDate(strSchedule) < DateTimeProvider.GetNow() Then
+                Dim strSchedule As String = CStr(gridLine.Cells(colScheduleId.Index).Value)
+                If IsNumeric(strSchedule) Then
+                    If InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(strSchedule))) < DateTimeProvider.GetNow() Then
                         ' The count is added to the caller's value, so the caller must start it at
                         ' the right base.
                         intPendingRows = intPendingRows + IntConstants.GetValue(41296)

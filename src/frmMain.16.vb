@@ -256,10 +256,9 @@ Partial Public Class frmMain
 				cboEndHour.Items.Add(New ComboboxItem(intHour.ToString(StringResolver.GetString(7711)), "", Nothing, Nothing))
 			Next
 
-			' CDate parses with the current culture, so the composed text must be readable in the
-			' user's locale. MinDate is set first; MonthCalendar rejects a MinDate later than the
-			' current MaxDate.
-			calPlanning.MinDate = CDate(Now.Year.ToString() & StringResolver.GetString(7722) & Now.Month.ToString() & StringResolver.GetString(109315))
+			' MinDate, the first of the month, is set first; MonthCalendar rejects a MinDate later
+			' than the current MaxDate.
+			calPlanning.MinDate = New Date(Now.Year, Now.Month, 1)
 			calPlanning.MaxDate = Now.AddYears(IntConstants.GetInt(43712)).Date
 			calPlanning.TodayDate = Now.Date
 
