@@ -2597,7 +2597,7 @@ Partial Class frmMain
         Me.ll_VideoSource2_Network_EditPresets_RemovePreset.Location = New Point(370, 514)
         Me.ll_VideoSource2_Network_EditPresets_RemovePreset.Size = New Size(90, 24)
         Me.tp_Video1.Controls.AddRange(New Control() {Me.cb_VideoSource1_Network_AddressList, Me.lbl_VideoSource1_Network_Device_NoDevicesPresent, Me.txt_VideoSource1_Network_SelectedDBIDorURL, Me.cb_VideoSource1_Network_EditPresets_AddressList, Me.txt_VideoSource1_Network_EditPresets_DeviceName, Me.txt_VideoSource1_Network_EditPresets_DeviceURL, Me.txt_VideoSource1_Network_EditPresets_DeviceUsername, Me.txt_VideoSource1_Network_EditPresets_DevicePassword, Me.btn_VideoSource1_Network_EditPresets_Device_SaveDevice, Me.ll_VideoSource1_Network_EditPresets_RemovePreset, Me.cb_VideoSource2_Network_AddressList, Me.lbl_VideoSource2_Network_Device_NoDevicesPresent, Me.txt_VideoSource2_Network_SelectedDBIDorURL, Me.cb_VideoSource2_Network_EditPresets_AddressList, Me.txt_VideoSource2_Network_EditPresets_DeviceName, Me.txt_VideoSource2_Network_EditPresets_DeviceURL, Me.txt_VideoSource2_Network_EditPresets_DeviceUsername, Me.txt_VideoSource2_Network_EditPresets_DevicePassword, Me.btn_VideoSource2_Network_EditPresets_Device_SaveDevice, Me.ll_VideoSource2_Network_EditPresets_RemovePreset})
-        Me.btn_Scheduler_AddNewItem.Location = New Point(190, 180)
+        Me.btn_Scheduler_AddNewItem.Location = New Point(190, 10)
         Me.btn_Scheduler_AddNewItem.Size = New Size(90, 24)
         Me.Panel6.Controls.Add(Me.btn_Scheduler_AddNewItem)
         Me.btn_AddScheduledItem_Add.Location = New Point(190, 315)
