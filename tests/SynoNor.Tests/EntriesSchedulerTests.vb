@@ -160,10 +160,16 @@ Public Class EntriesSchedulerTests
         End Try
     End Sub
 
+    ''' <summary>A user's click on the first slot's cell of that column, through the grid's own mouse handling.</summary>
+    Private Shared Sub ClickCell(ByVal frm As frmMain, ByVal colX As DataGridViewColumn)
+        Dim rctX As Drawing.Rectangle = frm.monScheduleGrid.GetCellDisplayRectangle(colX.Index, 0, False)
+        GetType(DataGridView).GetMethod("OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.monScheduleGrid, {New MouseEventArgs(MouseButtons.Left, 1, rctX.X + 5, rctX.Y + 5, 0)})
+        Pump(300)
+    End Sub
+
     ''' <summary>
-    ''' A slot is added as UpdateRecordingRow adds it (OnStartClick cannot reach it: see the report), the
-    ''' schedule is switched on, its timer starts the recording at the slot's time and stops it at its end,
-    ''' and the slot's delete link removes the row and its plan file.
+    ''' A slot for the next minute is added through Ajouter and OK; the schedule, switched on, starts its
+    ''' recording at that time and stops it at its end; its delete link removes the row and its plan file.
     ''' </summary>
     <Fact>
     Public Sub ActiveScheduleStartsAndStopsTheRecordingOfASlotAndTheSlotIsDeleted()
@@ -176,23 +182,22 @@ Public Class EntriesSchedulerTests
             frm.txtPlanName.Text = "Cours"
             frm.txtPlanDiffHour.Text = "0.002"
             Click(frm.btn_Scheduler_AddNewItem)
-            Assert.Equal(Date.Now.Hour, frm.cboPlanHour.SelectedIndex)
-            Dim dtStart As Date = Date.Now.AddSeconds(2)
-            CallPrivate(frm, "UpdateRecordingRow", dtStart, -1, 0D)
-            Assert.Equal(1, frm.monScheduleGrid.Rows.Count)
-            Dim rowX As DataGridViewRow = frm.monScheduleGrid.Rows(0)
-            Assert.Equal(dtStart.Ticks.ToString(), CStr(rowX.Cells(frm.colScheduleId.Index).Value))
+            Dim dtStart As Date = Date.Today.AddHours(Date.Now.Hour).AddMinutes(Date.Now.Minute + 1)
+            frm.monMainCalendar.SetDate(dtStart.Date)
+            frm.cboPlanHour.SelectedIndex = dtStart.Hour
+            frm.cboPlanMinute.SelectedIndex = dtStart.Minute
+            Click(frm.btn_AddScheduledItem_Add)
+            Assert.Equal(dtStart.Ticks.ToString(), CStr(frm.monScheduleGrid.Rows(0).Cells(frm.colScheduleId.Index).Value))
             Dim strPlan As String = IO.Path.Combine(Prop.BaseMP4Path, "str99154", dtStart.Ticks & "str77220.002str99171")
             Assert.True(IO.File.Exists(strPlan))
 
             Click(frm.btnScheduleToggle)
             Assert.True(frm.tmr_ScheduleActive.Enabled)
-            Dim dtEnd As Date = Date.Now.AddSeconds(20)
-            Do Until frm.btnStartRecording.Text <> "str26400" OrElse Date.Now > dtEnd
+            Do Until frm.btnStartRecording.Text <> "str26400" OrElse Date.Now > dtStart.AddSeconds(10)
                 Pump(200)
             Loop
             Assert.NotEqual("str26400", frm.btnStartRecording.Text)
-            Do Until frm.btnStartRecording.Text = "str26400" OrElse Date.Now > dtEnd
+            Do Until frm.btnStartRecording.Text = "str26400" OrElse Date.Now > dtStart.AddSeconds(30)
                 Pump(200)
             Loop
             Assert.Equal("str26400", frm.btnStartRecording.Text)
@@ -200,8 +205,7 @@ Public Class EntriesSchedulerTests
             Click(frm.btnScheduleToggle)
             Pump(1500)
             Assert.False(frm.tmr_ScheduleActive.Enabled)
-            Dim objArgs As New DataGridViewCellMouseEventArgs(frm.colBtnDelete.Index, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-            GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.monScheduleGrid, {objArgs})
+            ClickCell(frm, frm.colBtnDelete)
             Assert.Equal(0, frm.monScheduleGrid.Rows.Count)
             Assert.False(IO.File.Exists(strPlan), "plan")
         Finally
@@ -211,18 +215,39 @@ Public Class EntriesSchedulerTests
         End Try
     End Sub
 
-    <Theory>
-    <InlineData("", "1")>
-    <InlineData("Cours", "0")>
-    Public Sub PlanWithoutNameOrDurationIsRefused(ByVal strName As String, ByVal strDuration As String)
+    ''' <summary>
+    ''' Ajouter refuses an empty name; OK refuses a slot in the past and one overlapping another, adds
+    ''' one tomorrow, and moves it when it is edited.
+    ''' </summary>
+    <Fact>
+    Public Sub SlotWithEmptyNameInThePastOrOverlappingIsRefusedAndASlotIsAddedAndEdited()
         Dim tmrX As Timer = Nothing
         Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
         Try
-            frm.txtEditedRowIndex.Text = "0"
-            frm.txtPlanName.Text = strName
-            frm.txtPlanDiffHour.Text = strDuration
+            frm.txtPlanName.Text = ""
             Click(frm.btn_Scheduler_AddNewItem)
-            Assert.Equal("0", frm.txtEditedRowIndex.Text)
+            Assert.Equal("", frm.txtEditedRowIndex.Text)
+            frm.txtPlanName.Text = "Cours"
+            Click(frm.btn_Scheduler_AddNewItem)
+            Dim dtStart As Date = Date.Today.AddDays(1).AddHours(frm.cboPlanHour.SelectedIndex).AddMinutes(frm.cboPlanMinute.SelectedIndex)
+            frm.monMainCalendar.SetDate(Date.Today.AddDays(-1))
+            Click(frm.btn_AddScheduledItem_Add)
+            Assert.Equal(0, frm.monScheduleGrid.Rows.Count)
+            frm.monMainCalendar.SetDate(dtStart.Date)
+            Click(frm.btn_AddScheduledItem_Add)
+            Assert.Equal(1, frm.monScheduleGrid.Rows.Count)
+            Click(frm.btn_Scheduler_AddNewItem)
+            frm.monMainCalendar.SetDate(dtStart.Date)
+            Click(frm.btn_AddScheduledItem_Add)
+            Assert.Equal(1, frm.monScheduleGrid.Rows.Count)
+
+            frm.cboPlanHour.SelectedIndex = (dtStart.Hour + 1) Mod 24
+            ClickCell(frm, frm.colBtnEdit)
+            Assert.Equal(dtStart.Hour, frm.cboPlanHour.SelectedIndex)
+            frm.monMainCalendar.SetDate(dtStart.AddDays(1).Date)
+            Click(frm.btn_AddScheduledItem_Add)
+            Assert.Equal(dtStart.AddDays(1).Ticks.ToString(), CStr(frm.monScheduleGrid.Rows(0).Cells(frm.colScheduleId.Index).Value))
+            ClickCell(frm, frm.colBtnDelete)
         Finally
             tmrX.Stop()
             frm.Close()
