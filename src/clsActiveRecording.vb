@@ -22,9 +22,10 @@ Public Class clsActiveRecording
     Public DualEncodeOffsetSecs As Integer
     Public RecordingFailedReason As String = ""
 
+    ''' <summary>The id of a stream's encoder; 0, as for no process, once it has exited.</summary>
     Public ReadOnly Property EncodeProcessID(ByVal intStream As Integer) As Integer
         Get
-            Return If(EncodeProcess(intStream) Is Nothing, 0, EncodeProcess(intStream).Id)
+            Return If(EncodeProcess(intStream) Is Nothing OrElse EncodeProcess(intStream).HasExited, 0, EncodeProcess(intStream).Id)
         End Get
     End Property
 

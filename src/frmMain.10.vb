@@ -448,7 +448,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Runs ffmpeg (or ffprobe) on strInput with strArgs before it; ffmpeg writes strOutput, through a
-    ''' temporary file when it is also the input. True when the tool ends without error.
+    ''' temporary file when it is also the input (an added picture or sound then lasts as long as the input).
+    ''' True when the tool ends without error.
     ''' </summary>
     Private Function RunFfmpeg(ByVal strExe As String, ByVal strTitle As String, ByVal strStatus As String, ByVal strArgs As String, ByVal strInput As String, ByVal strOutput As String, ByVal intDurationSecs As Integer) As Boolean
         Try
@@ -457,7 +458,7 @@ Partial Public Class frmMain
             Dim strTarget As String = If(strInput = strOutput AndAlso Not blnProbe, strOutput & ".tmp.mp4", strOutput)
             Dim strCmd As String = strArgs & If(strArgs.EndsWith("-i"), " ", " -i ") & """" & strInput & """"
             If Not blnProbe Then
-                strCmd = "-y " & strCmd & If(strInput = strOutput, " -shortest", " -c copy") & " """ & strTarget & """"
+                strCmd = "-y " & strCmd & If(strInput = strOutput, " -t " & Utilities.GetMediaSeconds(strInput).ToString(Globalization.CultureInfo.InvariantCulture), " -c copy") & " """ & strTarget & """"
             End If
             LogInfo(strTitle & ": " & strExe & " " & strCmd)
             Using p As Process = Process.Start(New ProcessStartInfo(strExe, strCmd) With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardError = True})

@@ -65,10 +65,11 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' The dark theme of the main form: its colours on every control, and the menu renderer on its strips.
+    ''' The dark theme of the main form: its colours on every control but the VU meter's bars and peaks, and
+    ''' the menu renderer on its strips.
     ''' </summary>
     Private Sub Controls_SetTheme_MainForm(ByVal ctlParent As Control)
-        ctlParent.BackColor = Color.FromArgb(51, 53, 54)
+        If ctlParent.Parent IsNot pnlVUMeter Then ctlParent.BackColor = Color.FromArgb(51, 53, 54)
         ctlParent.ForeColor = Color.White
         If TypeOf ctlParent Is ToolStrip Then CType(ctlParent, ToolStrip).Renderer = New CutomToolStripMenuRenderer()
         For Each ctl As Control In ctlParent.Controls

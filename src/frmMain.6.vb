@@ -79,6 +79,9 @@ Partial Public Class frmMain
             vp2 = New VideoPreviewWindow(panVideoPreviewLeft1, CStr(ddPreviewSettings1.prGetSelectedValue(CStr(0))), prScalePreviewSize(New Size(CType(ddPreviewSettings1.prGetSelectedValue(CStr(1)), ArrayList).Count, CType(ddPreviewSizes1.prGetSelectedValue(CStr(1.0)), ArrayList).Count)), Nothing)
             vp1 = New VideoPreviewWindow(panVideoPreviewLeft0, CStr(ddPreviewSettings0.prGetSelectedValue(CStr(0))), prScalePreviewSize(New Size(CType(ddPreviewSettings0.prGetSelectedValue(CStr(1)), ArrayList).Count, CType(ddPreviewSizes0.prGetSelectedValue(CStr(1.0)), ArrayList).Count)), vp2)
             vpPaused = New VideoPreviewWindow(panPreviewVideoPaused0, CStr(ddPreviewSettings1.prGetSelectedValue(CStr(0))), prScalePreviewSize(New Size(CType(ddPreviewSettings1.prGetSelectedValue(CStr(1)), ArrayList).Count, CType(ddPreviewSizes1.prGetSelectedValue(CStr(1.0)), ArrayList).Count)), Nothing)
+            ' vp1 is the main view, holding the place of vp2's picture-in-picture.
+            vp1.SetType(PreviewType.MajorView)
+            vp2.SetType(PreviewType.PiP)
 
             prAddButtonClickEvent(btnChangeDirectory0, prGetGuid(txtDirectory0))
             prAddButtonClickEvent(btnChangeDirectory1, prGetGuid(txtDirectory1))

@@ -908,6 +908,7 @@ Partial Class frmMain
         Me.btnRecordStop.Name = "btnRecordStop"
         Me.btnRecordStop.Size = New Size(90, 26)
         Me.btnRecordStop.Text = "Arrêter"
+        Me.btnRecordStop.Enabled = False
         '
         'btnStartPreview
         '
@@ -2957,15 +2958,15 @@ Partial Class frmMain
         '
         Me.btnStartRecording.Text = "str26400"
         '
-        'ddPreviewSettings0, ddPreviewSettings1, ddPreviewSizes0, ddPreviewSizes1: the preview presets InitializeApplication reads
+        'ddPreviewSettings0, ddPreviewSettings1, ddPreviewSizes0, ddPreviewSizes1: the preview presets InitializeApplication reads, 320 wide (the value) and 180 high (the count of the size's list)
         '
-        Me.ddPreviewSettings0.Items.Add(New SynoNor.ComboboxItem("320", "320", New System.Collections.ArrayList(), Nothing))
+        Me.ddPreviewSettings0.Items.Add(New SynoNor.ComboboxItem("320", "320", System.Collections.ArrayList.Repeat(0, 320), Nothing))
         Me.ddPreviewSettings0.SelectedIndex = 0
-        Me.ddPreviewSettings1.Items.Add(New SynoNor.ComboboxItem("320", "320", New System.Collections.ArrayList(), Nothing))
+        Me.ddPreviewSettings1.Items.Add(New SynoNor.ComboboxItem("320", "320", System.Collections.ArrayList.Repeat(0, 320), Nothing))
         Me.ddPreviewSettings1.SelectedIndex = 0
-        Me.ddPreviewSizes0.Items.Add(New SynoNor.ComboboxItem("1.0", "1.0", New System.Collections.ArrayList(), Nothing))
+        Me.ddPreviewSizes0.Items.Add(New SynoNor.ComboboxItem("1.0", "1.0", System.Collections.ArrayList.Repeat(0, 180), Nothing))
         Me.ddPreviewSizes0.SelectedIndex = 0
-        Me.ddPreviewSizes1.Items.Add(New SynoNor.ComboboxItem("1.0", "1.0", New System.Collections.ArrayList(), Nothing))
+        Me.ddPreviewSizes1.Items.Add(New SynoNor.ComboboxItem("1.0", "1.0", System.Collections.ArrayList.Repeat(0, 180), Nothing))
         Me.ddPreviewSizes1.SelectedIndex = 0
         AddHandler Me.btn_VideoSource1_Device_Config.Click, AddressOf SelectCaptureDevice
         AddHandler Me.btn_VideoSource2_Device_Config.Click, AddressOf SelectCaptureDevice

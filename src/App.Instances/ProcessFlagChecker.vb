@@ -1,16 +1,12 @@
 Namespace Global.App.Instances
     Friend NotInheritable Class ProcessFlagChecker
-        ''' <summary>True while an encoder process (the program's ffmpeg) runs.</summary>
+        ''' <summary>True while an encoder process the program started runs.</summary>
         Public Shared Function mma() As Boolean
-            Return Process.GetProcessesByName(EncoderName()).Length > 0
+            Return SynoNor.frmMain.globLstEncodeProcess.ToArray().Any(Function(objProcess) Not objProcess.HasExited)
         End Function
 
         Public Shared Function IsActive() As Boolean
             Return mma()
-        End Function
-
-        Friend Shared Function EncoderName() As String
-            Return IO.Path.GetFileNameWithoutExtension(Replace(SynoNor.Prop.FFMPEGFnP, "\", "/"))
         End Function
     End Class
 End Namespace

@@ -1,9 +1,10 @@
 Namespace Global.App.Instances
     Friend NotInheritable Class ProcessKiller
+        ''' <summary>Kills the encoder processes the program started that still run.</summary>
         Public Shared Sub mms()
-            For Each objProcess As Process In Process.GetProcessesByName(ProcessFlagChecker.EncoderName())
+            For Each objProcess As Process In SynoNor.frmMain.globLstEncodeProcess.ToArray()
                 Try
-                    objProcess.Kill()
+                    If Not objProcess.HasExited Then objProcess.Kill()
                 Catch ex As Exception
                     SynoNor.Utils.subLogErr(ex, "")
                 End Try
