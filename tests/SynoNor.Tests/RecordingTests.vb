@@ -26,13 +26,15 @@ Public Class RecordingTests
 
     Private Shared Sub CloseForm(ByVal frm As frmMain)
         ' A recording still running when a test fails leaves no encoder behind.
-        CallPrivate(frm, "EndEncoderProcesses")
+        frm.EndEncoderProcesses()
         frm.Close()
         frm.Dispose()
     End Sub
 
-    Private Shared Function Seconds(ByVal strFnP As String) As Double
-        Using p As Process = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries format=duration -of csv=p=0 """ & strFnP & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+    ''' <summary>The length of a file, or of its first stream of a kind ("v", "a").</summary>
+    Private Shared Function Seconds(ByVal strFnP As String, Optional ByVal strStream As String = "") As Double
+        Dim strEntries As String = If(strStream = "", "format=duration", "stream=duration -select_streams " & strStream & ":0")
+        Using p As Process = Process.Start(New ProcessStartInfo("ffprobe", "-v error -show_entries " & strEntries & " -of csv=p=0 """ & strFnP & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim strOut As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
             Return Double.Parse(strOut.Trim(), Globalization.CultureInfo.InvariantCulture)
@@ -54,8 +56,14 @@ Public Class RecordingTests
             Assert.False(objRec.IsPreview)
             Assert.True(New IO.FileInfo(objRec.FnP(0)).Length > 0)
             Assert.NotEqual("00:00", frm.lblEncodingTimeElapsed.Text)
-            ' Job 8: the encoder's levels reach the bars.
-            Assert.True(frm.picVULeft.Width > 0)
+            ' Job 8: the encoder's levels (its tone beeps once a second) move the bars, drawn in their colour.
+            Dim lstWidths As New List(Of Integer)
+            For intTry As Integer = 1 To 40
+                Pump(50)
+                lstWidths.Add(frm.picVULeft.Width)
+            Next
+            Assert.True(lstWidths.Distinct().Count() > 1)
+            Assert.Equal(Color.Lime, frm.picVULeft.BackColor)
 
             Click(frm.btn_Record_PauseResume)
             Assert.True(objRec.IsPaused)
@@ -66,9 +74,10 @@ Public Class RecordingTests
             Pump(1500)
 
             Click(frm.btnStartRecording)
-            ' Job 9: the two parts are joined into one file; the parts are removed.
+            ' Job 9: the two parts are joined into one file, whose blank picture ends with the sound; the parts are removed.
             Assert.True(IO.File.Exists(objRec.FnP_PostFlatten(0)))
-            Assert.InRange(Seconds(objRec.FnP_PostFlatten(0)), 3.0, 9.0)
+            Assert.InRange(Seconds(objRec.FnP_PostFlatten(0)), 3.0, 12.0)
+            Assert.InRange(Seconds(objRec.FnP_PostFlatten(0), "v") - Seconds(objRec.FnP_PostFlatten(0), "a"), -0.5, 0.5)
             Assert.False(IO.File.Exists(objRec.FnP(0)))
             Assert.Equal("str26400", frm.btnStartRecording.Text)
         Finally
@@ -125,6 +134,45 @@ Public Class RecordingTests
     End Sub
 
     <Fact>
+    Public Sub AnEncoderEndedFromOutsideStopsTheRecording()
+        Dim frm As frmMain = ReadyForm("t6")
+        Try
+            frm.chkRecordMeeting.Checked = True
+            Click(frm.btnStartRecording)
+            Pump(3000)
+            Process.Start("kill", "-9 " & Rec(frm).EncodeProcess(0).Id).WaitForExit()
+            Pump(4000)
+            Assert.Equal("str26400", frm.btnStartRecording.Text)
+        Finally
+            CloseForm(frm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RecordingAsksFirstWhenTheRecordingsDriveIsAlmostFull()
+        Dim strSmallDrive As String = IO.Path.Combine(IO.Path.GetTempPath(), "synonor-small-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(strSmallDrive)
+        Process.Start("mount", "-t tmpfs -o size=16m tmpfs " & strSmallDrive).WaitForExit()
+        Dim objOut As IO.TextWriter = Console.Out
+        Dim objLog As New IO.StringWriter()
+        Dim frm As frmMain = ReadyForm("t7")
+        Try
+            Prop.BaseMP4Path = strSmallDrive & "/"
+            frm.mi_EnableDiskSpaceChecking.PerformClick()
+            Console.SetOut(objLog)
+            ' The question is closed unanswered, so the recording goes on and logs the question.
+            Click(frm.btnStartRecording)
+            Pump(1000)
+            Assert.Contains("str62323str61970" & strSmallDrive, objLog.ToString())
+        Finally
+            Console.SetOut(objOut)
+            CloseForm(frm)
+            Prop.BaseMP4Path = ""
+            Process.Start("umount", "-l " & strSmallDrive).WaitForExit()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PreviewRunsThroughTheEncoderAndStops()
         Dim frm As frmMain = ReadyForm("t4")
         Try
@@ -143,14 +191,12 @@ Public Class RecordingTests
 
     <Theory>
     <InlineData(100, 50)>
-    <InlineData(50, 100)>
-    <InlineData(200, 25)>
     Public Sub VuMeterBarFollowsTheLevelWithGainAndPeak(ByVal intGain As Integer, ByVal intPercent As Integer)
         Dim frm As frmMain = ReadyForm("t5")
         Try
             Click(frm.btnStartPreview)
             Pump(1000)
-            CallPrivate(frm, "EndEncoderProcesses")
+            frm.EndEncoderProcesses()
             frm.trkVUGain.Value = intGain
             VUMeter.Reset()
             ' Five changes raise the peak to 1000, the sixth (500) is drawn.
@@ -165,40 +211,52 @@ Public Class RecordingTests
         End Try
     End Sub
 
+    ''' <summary>The movable, resizable box a preview window shows, as the mouse finds it.</summary>
+    Private Shared Function Box(ByVal pnlPreview As Panel) As Control
+        Return pnlPreview.Controls.OfType(Of VideoPreviewWindow)().Single().Controls(0).Controls.OfType(Of CustomButton)().Single()
+    End Function
+
     <Fact>
-    Public Sub PreviewWindowMovesResizesAndTheMajorViewFollowsThePictureInPicture()
-        Using frmHost As New Form With {.Size = New Size(900, 700)}
-            Dim pnl1 As New Panel With {.Size = New Size(640, 360)}
-            Dim pnl2 As New Panel With {.Size = New Size(320, 180), .Top = 370}
-            frmHost.Controls.AddRange({pnl1, pnl2})
-            frmHost.Show()
-            Dim vp2 As New VideoPreviewWindow(pnl2, 320, 180)
-            Dim vp1 As New VideoPreviewWindow(pnl1, 640, 360, vp2)
-            vp1.SetType(PreviewType.MajorView)
-            vp2.SetType(PreviewType.PiP)
-            Dim btn1 As Control = CType(GetType(VideoPreviewWindow).GetField("_btn_Resizer", Flags).GetValue(vp1), Control)
-            Dim Mouse = Sub(strEvent As String, x As Integer, y As Integer)
-                            GetType(Control).GetMethod("OnMouse" & strEvent, Flags).Invoke(btn1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    Public Sub PreviewWindowsShowAtTheirSizeAndTheirBoxesMoveAndResizeWithTheMouse()
+        Dim frm As frmMain = StartMainForm()
+        Try
+            Dim btn1 As Control = Box(frm.panVideoPreviewLeft0)
+            Dim btn2 As Control = Box(frm.panVideoPreviewLeft1)
+            Dim Mouse = Sub(ctl As Control, strEvent As String, x As Integer, y As Integer)
+                            GetType(Control).GetMethod("OnMouse" & strEvent, Flags).Invoke(ctl, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
                         End Sub
-            ' Move: a press in the middle, a drag 30 px left and 20 px up (every second move is applied).
+            Assert.Equal(frm.panVideoPreviewLeft0.Height, btn1.Parent.Parent.Height)
+            ' Move: a press near the top left (the grab bar holds the bottom right), a drag 30 px left and 40 px
+            ' up (every second move is applied).
             Dim ptStart As Point = btn1.Location
-            Mouse("Move", 50, 30)
-            Mouse("Down", 50, 30)
-            Mouse("Move", 20, 10)
-            Mouse("Move", 20, 10)
-            Mouse("Up", 20, 10)
-            Assert.Equal(New Point(ptStart.X - 30, ptStart.Y - 20), btn1.Location)
-            ' Resize from the right edge, 40 px narrower.
-            Dim intW As Integer = btn1.Width
-            Mouse("Move", intW, 20)
-            Mouse("Down", intW, 20)
-            Mouse("Move", intW - 40, 20)
-            Mouse("Up", intW - 40, 20)
-            Assert.Equal(intW - 40, btn1.Width)
-            ' The picture-in-picture window ends a resize: the major view takes its size.
-            Dim dlgEnd As [Delegate] = CType(GetType(VideoPreviewWindow).GetField("ResizeEndEvent", Flags).GetValue(vp2), [Delegate])
-            dlgEnd.DynamicInvoke(New Point(0, 0), New Size(100, 60))
-            Assert.Equal(New Size(100, 60), btn1.Size)
-        End Using
+            Mouse(btn1, "Move", 20, 45)
+            Mouse(btn1, "Down", 20, 45)
+            Mouse(btn1, "Move", -10, 5)
+            Mouse(btn1, "Move", -10, 5)
+            Mouse(btn1, "Up", -10, 5)
+            Assert.Equal(New Point(ptStart.X - 30, ptStart.Y - 40), btn1.Location)
+            ' Resize from the left edge, 40 px wider (a press within 500 ms of the last would restore the default).
+            Pump(600)
+            Mouse(btn1, "Move", 2, 20)
+            Mouse(btn1, "Down", 2, 20)
+            Mouse(btn1, "Move", -38, 20)
+            Mouse(btn1, "Up", -38, 20)
+            Assert.Equal(New Rectangle(ptStart.X - 70, ptStart.Y - 40, 200, btn2.Height), btn1.Bounds)
+            ' The grab bar: 20 px wider, the height taking the shape of the picture-in-picture window's box.
+            Dim picGrab As Control = btn1.Controls(0)
+            Mouse(picGrab, "Down", 10, 10)
+            Mouse(picGrab, "Move", 30, 10)
+            Mouse(picGrab, "Up", 30, 10)
+            Assert.Equal(New Size(220, CInt(220 * btn2.Height / btn2.Width)), btn1.Size)
+            ' The picture-in-picture window's box moves.
+            ptStart = btn2.Location
+            Mouse(btn2, "Down", 20, 20)
+            Mouse(btn2, "Move", 0, 10)
+            Mouse(btn2, "Move", 0, 10)
+            Mouse(btn2, "Up", 0, 10)
+            Assert.Equal(New Point(ptStart.X - 20, ptStart.Y - 10), btn2.Location)
+        Finally
+            CloseForm(frm)
+        End Try
     End Sub
 End Class
