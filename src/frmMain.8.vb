@@ -741,7 +741,7 @@ Partial Public Class frmMain
 #Region "Encoder"
 
     Private Const ptNone As IO.FileShare = IO.FileShare.None
-    Friend Shared globLstEncodeProcess As New List(Of Process)
+    Friend globLstEncodeProcess As New List(Of Process)
 
     ''' <summary>
     ''' Starts the encoder of a profile (stream 0 or 1); while paused, stream 0 carries the paused

@@ -2,7 +2,7 @@ Namespace Global.App.Instances
     Friend NotInheritable Class ProcessKiller
         ''' <summary>Kills the encoder processes the program started that still run.</summary>
         Public Shared Sub mms()
-            For Each objProcess As Process In SynoNor.frmMain.globLstEncodeProcess.ToArray()
+            For Each objProcess As Process In ProcessFlagChecker.OwnEncoders()
                 Try
                     If Not objProcess.HasExited Then objProcess.Kill()
                 Catch ex As Exception
