@@ -169,6 +169,7 @@ Public Class RecordingTests
             CloseForm(frm)
             Prop.BaseMP4Path = ""
             Process.Start("umount", "-l " & strSmallDrive).WaitForExit()
+            IO.Directory.Delete(strSmallDrive)
         End Try
     End Sub
 
