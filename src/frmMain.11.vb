@@ -352,18 +352,18 @@ Partial Public Class frmMain
             objRow.Cells(colAudioFile.Index).Value = strAudioFile
             ' Assigning a new cell object replaces the cell, so ReadOnly has to be set after
             ' the assignment.
-            objRow.Cells(colView.Index) = CreateTextCell(StringResolver.drc(83061))
+            SetGridCell(objRow, colView.Index, CreateTextCell(StringResolver.drc(83061)))
             objRow.Cells(colView.Index).ReadOnly = IntConstants.dqv(35264) <> 0
-            objRow.Cells(colDelete.Index) = CreateTextCell(StringResolver.drc(28479))
+            SetGridCell(objRow, colDelete.Index, CreateTextCell(StringResolver.drc(28479)))
             objRow.Cells(colDelete.Index).ReadOnly = IntConstants.dqv(35268) <> 0
             objRow.Cells(colInfo.Index).Value = StringResolver.drc(83084)
             ' Whether the row gets a link or plain text depends on the status text, which
             ' includes the check result for failed rows.
             If strStatus.ToLower.Contains(LCase(StringResolver.drc(83097))) OrElse strStatus.ToLower.Contains(LCase(StringResolver.drc(83108))) Then
-                objRow.Cells(colLink.Index) = CreateLinkCell(StringResolver.drc(83121))
+                SetGridCell(objRow, colLink.Index, CreateLinkCell(StringResolver.drc(83121)))
                 objRow.Cells(colLink.Index).ReadOnly = IntConstants.dqv(35272) <> 0
             Else
-                objRow.Cells(colLink.Index) = CreateTextCell(StringResolver.drc(83121))
+                SetGridCell(objRow, colLink.Index, CreateTextCell(StringResolver.drc(83121)))
                 objRow.Cells(colLink.Index).ReadOnly = IntConstants.dqv(35276) <> 0
             End If
         Catch ex As Exception

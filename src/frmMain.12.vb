@@ -54,8 +54,10 @@ Partial Public Class frmMain
 
             subLogToFile("Upload thread stopped...")
 
-            ' This repeats the in-loop check because the status can change after the last pass and
-            ' before the thread ends.
+            ' The status can change after the last pass and before the thread ends, so the cells take
+            ' the item's final status and progress here.
+            Prop.CurrentQueueItem.MoveProgressCell.Value = CStr(Prop.CurrentQueueItem.UploadProgress) & " %"
+            Prop.CurrentQueueItem.StatusCell.Value = Prop.CurrentQueueItem.Status
             If InStr(CStr(Prop.CurrentQueueItem.StatusCell.Value), "Encoder failed", CompareMethod.Text) <> 0 Or _
                 InStr(Prop.CurrentQueueItem.Status, "Encoder failed", CompareMethod.Text) <> 0 Then
                 'encoding failed 
@@ -75,18 +77,18 @@ Partial Public Class frmMain
                 Prop.CurrentQueueItem.MoveProgressCell.Value = "Terminé"
                 Prop.CurrentQueueItem.StatusCell.Value = "Termine" & vbNewLine & If(Prop.CurrentQueueItem.ApprovalRequired = True, "En attente d'approbation.", "")
                 TryCast(drgr.Cells(colToEncodeItem.Index), DataGridViewCheckBoxCell).Value = True
-                ' OnGridCellClick exits on read-only checkbox cells, so a finished row can no
-                ' longer be unticked.
+                ' A read-only check box does not toggle, so a finished row can no longer be
+                ' unticked.
                 TryCast(drgr.Cells(colToEncodeItem.Index), DataGridViewCheckBoxCell).ReadOnly = True
 
                 drgr.Cells(colID.Index).Value = Prop.CurrentQueueItem.ClipDataID
                 'MP4
-                drgr.Cells(colMP4.Index) = CreateLinkCell("Publier")
-                drgr.Cells(colPVR.Index) = CreateLinkCell("Publier")
+                SetGridCell(drgr, colMP4.Index, CreateLinkCell("Publier"))
+                SetGridCell(drgr, colPVR.Index, CreateLinkCell("Publier"))
 
-                drgr.Cells(colMP4FH.Index) = CreateTextCell("Publier")
+                SetGridCell(drgr, colMP4FH.Index, CreateTextCell("Publier"))
                 drgr.Cells(colMP4FH.Index).ReadOnly = True
-                drgr.Cells(colMove.Index) = CreateTextCell("Récupérer")
+                SetGridCell(drgr, colMove.Index, CreateTextCell("Récupérer"))
                 drgr.Cells(colMove.Index).ReadOnly = True
 
                 subAllowPublish(Prop.CurrentQueueItem.MP4FnP(0), False)
@@ -97,7 +99,7 @@ Partial Public Class frmMain
                 End If
                 ' A failed row keeps an active link so the source file can still be located in
                 ' Explorer.
-                drgr.Cells(colMove.Index) = CreateLinkCell("Récupérer")
+                SetGridCell(drgr, colMove.Index, CreateLinkCell("Récupérer"))
                 drgr.Cells(colMove.Index).ReadOnly = False
             End If
 
@@ -135,6 +137,15 @@ Partial Public Class frmMain
 
     End Function
 
+    ''' <summary>
+    ''' Puts objCell in the row's column intColumn. Mono's cell collection inserts the cell there
+    ''' instead of replacing the old one, which then stands one column on and is removed.
+    ''' </summary>
+    Private Sub SetGridCell(ByVal drgr As DataGridViewRow, ByVal intColumn As Integer, ByVal objCell As DataGridViewCell)
+        drgr.Cells(intColumn) = objCell
+        If drgr.Cells.Count > drgr.DataGridView.Columns.Count Then drgr.Cells.RemoveAt(intColumn + 1)
+    End Sub
+
     Private Function CreateLinkCell(ByVal str As Object) As DataGridViewLinkCell
 
         Dim localCell As New DataGridViewLinkCell
@@ -165,13 +176,9 @@ Partial Public Class frmMain
             Select Case True
                 Case TypeOf drgr.Cells(e.ColumnIndex) Is DataGridViewCheckBoxCell
 
+                    ' The check box ticks or unticks itself on its own click; toggling it here
+                    ' too would undo that.
                     If drgr.Cells(e.ColumnIndex).ReadOnly = True Then Exit Sub
-
-                    If CType(drgr.Cells(e.ColumnIndex), DataGridViewCheckBoxCell).Value = True Then
-                        CType(drgr.Cells(e.ColumnIndex), DataGridViewCheckBoxCell).Value = False
-                    Else
-                        CType(drgr.Cells(e.ColumnIndex), DataGridViewCheckBoxCell).Value = True
-                    End If
 
                 ' An empty Case lets link cells continue to the column dispatch below.
                 Case TypeOf drgr.Cells(e.ColumnIndex) Is DataGridViewLinkCell
