@@ -213,7 +213,9 @@ Partial Public Class frmMain
                     End If
                 End If
 
-                dgvEncodingQueue.Rows.Remove(drgr)
+                ' Mono's grid still reads the clicked cell after this handler, so the row goes once
+                ' the click has ended.
+                BeginInvoke(Sub() dgvEncodingQueue.Rows.Remove(drgr))
 
             ElseIf clm Is colMove Then
                 ' The path is quoted so Explorer's /select handles paths containing spaces.
