@@ -31,19 +31,71 @@ Public Class ServerJobsTests
         SynoNor.My.MySettings.Default.Save()
     End Sub
 
-    ''' <summary>Puts a finished recording of intBytes bytes in the queue as RunEncodeJob does (egv).</summary>
-    Private Shared Function QueueRecording(ByVal frm As frmMain, ByVal intBytes As Integer) As Byte()
+    ''' <summary>
+    ''' Signed in, records intCount recordings kept with "Enregistrer la réunion" and opens the tab that
+    ''' lists them to publish; lstBoxes gets each box the program shows, answered Yes (started before the
+    ''' form, the timer ticks before FormRunner's closer).
+    ''' </summary>
+    Private Shared Function RecordForPublishing(ByVal intCount As Integer, ByVal lstBoxes As List(Of Form), ByRef tmrBoxes As Timer) As frmMain
+        tmrBoxes = New Timer With {.Interval = 1}
+        AddHandler tmrBoxes.Tick, Sub()
+                                      For Each frmX As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not lstBoxes.Contains(f)).ToList()
+                                          lstBoxes.Add(frmX)
+                                          frmX.DialogResult = DialogResult.Yes
+                                      Next
+                                  End Sub
+        tmrBoxes.Start()
+        Dim frm As frmMain = StartClean()
+        ServerRunner.SignIn(frm)
         Prop.BaseMP4Path = Path.Combine(Path.GetTempPath(), "synonor-mp4-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Prop.BaseMP4Path)
         FileNames.PublishFolder = Path.Combine(Prop.BaseMP4Path, "Publish")
-        Dim objRecording As New clsActiveRecording()
-        GetType(frmMain).GetField("globActiveRecording", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, objRecording)
-        Dim bytData(intBytes - 1) As Byte
-        Call New Random(7).NextBytes(bytData)
-        File.WriteAllBytes(objRecording.FnP_PostFlatten(0), bytData)
-        Assert.True(CBool(CallPrivate(frm, "egv", True)))
-        CallPrivate(frm, "OnGridKeyDown", frm.dgvEncodingQueue, New KeyEventArgs(Keys.F5))
-        Return bytData
+        Directory.CreateDirectory(Prop.BaseMP4Path)
+        If Directory.Exists(FileNames.IncompleteFilesFolder) Then Directory.Delete(FileNames.IncompleteFilesFolder, True)
+        frm.txtChannel.Text = "chan"
+        frm.chkRecordMeeting.Checked = True
+        For intRecording As Integer = 1 To intCount
+            frm.txtParamTitle.Text = "p" & intRecording
+            Click(frm.btnStartRecording)
+            ' ffmpeg takes a moment to write its first bytes on a busy machine.
+            For intTry As Integer = 1 To 30
+                Pump(500)
+                If intTry >= 6 AndAlso Directory.GetFiles(FileNames.IncompleteFilesFolder).Any(Function(f) New FileInfo(f).Length > 0) Then Exit For
+            Next
+            Click(frm.btnStartRecording)
+            Pump(1000)
+        Next
+        frm.tabMain.SelectedTab = frm.tp_Publish
+        Pump(500)
+        Return frm
+    End Function
+
+    ''' <summary>A user's click on a cell: the grid takes the focus, the mouse goes down, up and clicks.</summary>
+    Private Shared Sub ClickCell(ByVal dgv As DataGridView, ByVal intRow As Integer, ByVal intColumn As Integer)
+        dgv.FirstDisplayedScrollingColumnIndex = intColumn
+        Dim rct As Drawing.Rectangle = dgv.GetCellDisplayRectangle(intColumn, intRow, False)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, rct.X + rct.Width \ 2, rct.Y + rct.Height \ 2, 0)
+        dgv.Focus()
+        For Each strEvent As String In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(strEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {e})
+        Next
+        Pump(300)
+    End Sub
+
+    ''' <summary>A user's click on Publish (Stop while it runs): the button takes the focus and is clicked.</summary>
+    Private Shared Sub ClickPublish(ByVal frm As frmMain)
+        frm.btnPublish.Focus()
+        frm.btnPublish.PerformClick()
+        Pump(500)
+    End Sub
+
+    ''' <summary>The finished files the server holds of a row's recording.</summary>
+    Private Shared Function Uploaded(ByVal srv As ServerRunner, ByVal frm As frmMain, ByVal intRow As Integer) As String()
+        Dim strFolder As String = Path.Combine(srv.DataFolder, "uploads", Prop.EncoderKey, indBasics.getStreamIDFromFileName(RowFile(frm, intRow)))
+        Return If(Directory.Exists(strFolder), Directory.GetFiles(strFolder, "0_*"), {})
+    End Function
+
+    Private Shared Function RowFile(ByVal frm As frmMain, ByVal intRow As Integer) As String
+        Return CStr(frm.dgvEncodingQueue.Rows(intRow).Cells(frm.colMP4File.Index).Value)
     End Function
 
     <Fact>
@@ -83,48 +135,81 @@ Public Class ServerJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job10_PublishUploadsTheQueuedRecordingInChunks()
+    Public Sub Job10_PublishesTheTickedRecordingsAndTheDeleteCellRemovesAWaitingOne()
         Using srv As New ServerRunner()
-            Dim frm As frmMain = StartClean()
+            Dim lstBoxes As New List(Of Form)
+            Dim tmrBoxes As Timer = Nothing
+            Dim frm As frmMain = RecordForPublishing(2, lstBoxes, tmrBoxes)
             Try
-                Dim bytData As Byte() = QueueRecording(frm, 300000)
-                Assert.Equal(1, frm.dgvEncodingQueue.Rows.Count)
-                frm.btnPublish.PerformClick()
-                Pump(500)
-                Dim drgr As DataGridViewRow = frm.dgvEncodingQueue.Rows(0)
+                Dim dgv As DataGridView = frm.dgvEncodingQueue
+                Assert.Equal(2, dgv.Rows.Count)
+                ' Each cell stands in its own column, the Info column holds its text.
+                Assert.Equal(dgv.Columns.Count, dgv.Rows(0).Cells.Count)
+                Assert.Equal({"str82993", "str83061", "str28479", "str83084"}, {frm.colStatus, frm.colView, frm.colDelete, frm.colInfo}.Select(Function(c) dgv.Rows(0).Cells(c.Index).Value))
+                Assert.IsType(Of DataGridViewTextBoxCell)(dgv.Rows(0).Cells(frm.colInfo.Index))
+                Dim strWaiting As String = RowFile(frm, 1)
+                ClickCell(dgv, 1, frm.colToEncodeItem.Index)
+                ClickPublish(frm)
+
+                Dim drgr As DataGridViewRow = dgv.Rows(0)
                 Assert.StartsWith("Termine", CStr(drgr.Cells(frm.colStatus.Index).Value))
+                Assert.Equal(dgv.Columns.Count, drgr.Cells.Count)
+                Assert.Equal({"Terminé", "Publier", "Publier", "Publier", "Récupérer"}, {frm.colMoveProgress, frm.colMP4, frm.colPVR, frm.colMP4FH, frm.colMove}.Select(Function(c) drgr.Cells(c.Index).Value))
                 Assert.IsType(Of DataGridViewLinkCell)(drgr.Cells(frm.colMP4.Index))
-                Dim strStream As String = CStr(drgr.Cells(frm.colID.Index).Value)
-                Dim arrFiles As String() = Directory.GetFiles(Path.Combine(srv.DataFolder, "uploads", Prop.EncoderKey, strStream))
-                Assert.Equal(bytData, File.ReadAllBytes(Assert.Single(arrFiles)))
-                Assert.Equal("str48895", frm.btnPublish.Text)
+                Assert.Equal(File.ReadAllBytes(RowFile(frm, 0)), File.ReadAllBytes(Assert.Single(Uploaded(srv, frm, 0))))
+                ' The unticked row is left out.
+                Assert.Equal("str82993", dgv.Rows(1).Cells(frm.colStatus.Index).Value)
+                Assert.Empty(Uploaded(srv, frm, 1))
+
+                ' The waiting row's delete cell asks, then removes the recording and its row.
+                Dim intBoxes As Integer = lstBoxes.Count
+                ClickCell(dgv, 1, frm.colMP4FH.Index)
+                Assert.Equal(intBoxes + 1, lstBoxes.Count)
+                Assert.False(File.Exists(strWaiting))
+                Assert.Equal(1, dgv.Rows.Count)
             Finally
+                tmrBoxes.Dispose()
                 Finish(frm)
             End Try
         End Using
     End Sub
 
     <Fact>
-    Public Sub Job10_StopEndsTheUploadAndLeavesNoFinishedFile()
+    Public Sub Job10_AfterAStopPublishingAgainCompletesAndFinishedRowsEndWithTheirState()
         Using srv As New ServerRunner()
-            Dim frm As frmMain = StartClean()
-            Dim tmrStop As New Timer With {.Interval = 5}
+            Dim lstBoxes As New List(Of Form)
+            Dim tmrBoxes As Timer = Nothing
+            Dim tmrStop As New Timer With {.Interval = 1}
+            Dim frm As frmMain = RecordForPublishing(1, lstBoxes, tmrBoxes)
+            ' The server, one request at a time, is held by a request whose body has not come: the upload
+            ' waits on its first request (str81426), is stopped there, then the server is let go.
+            Dim tcpHold As New Net.Sockets.TcpClient("127.0.0.1", srv.Port)
             Try
-                QueueRecording(frm, 3000000)
+                Dim dgv As DataGridView = frm.dgvEncodingQueue
+                Dim bytHold As Byte() = Text.Encoding.ASCII.GetBytes("POST / HTTP/1.0" & vbCrLf & "Host: 127.0.0.1:" & srv.Port & vbCrLf & "Content-Length: 1" & vbCrLf & vbCrLf)
+                tcpHold.GetStream().Write(bytHold, 0, bytHold.Length)
                 AddHandler tmrStop.Tick, Sub()
-                                             If Prop.CurrentQueueItem IsNot Nothing AndAlso Prop.CurrentQueueItem.UploadProgress > 0 Then
-                                                 tmrStop.Stop()
-                                                 frm.btnPublish.PerformClick()
-                                             End If
+                                             If frm.btnPublish.Text = "str62785" AndAlso Prop.CurrentQueueItem IsNot Nothing AndAlso Prop.CurrentQueueItem.GridRow Is dgv.Rows(0) AndAlso Prop.CurrentQueueItem.Status = "str81426" Then frm.btnPublish.PerformClick()
+                                             If CStr(dgv.Rows(0).Cells(frm.colStatus.Index).Value).Contains("arrêtée") Then tcpHold.Close()
                                          End Sub
+                Pump(300)
                 tmrStop.Start()
-                frm.btnPublish.PerformClick()
-                Pump(500)
-                Assert.Contains("arrêtée", CStr(frm.dgvEncodingQueue.Rows(0).Cells(frm.colStatus.Index).Value))
-                Assert.EndsWith(" %", CStr(frm.dgvEncodingQueue.Rows(0).Cells(frm.colMoveProgress.Index).Value))
-                Assert.Empty(Directory.GetFiles(Path.Combine(srv.DataFolder, "uploads"), "0_*", SearchOption.AllDirectories))
+                ClickPublish(frm)
+                tmrStop.Stop()
+                Assert.EndsWith(" %", CStr(dgv.Rows(0).Cells(frm.colMoveProgress.Index).Value))
+                Assert.Contains("arrêtée", CStr(dgv.Rows(0).Cells(frm.colStatus.Index).Value))
+
+                ClickPublish(frm)
+                Assert.StartsWith("Termine", CStr(dgv.Rows(0).Cells(frm.colStatus.Index).Value))
+                Assert.Equal(File.ReadAllBytes(RowFile(frm, 0)), File.ReadAllBytes(Assert.Single(Uploaded(srv, frm, 0))))
+                ' Publishing with the finished row still listed: it ends with its item's state (its data
+                ' is set aside), never Nothing, which the summary read into an error box.
+                ClickPublish(frm)
+                Assert.Equal({"str81216", "0 %"}, {frm.colStatus, frm.colMoveProgress}.Select(Function(c) dgv.Rows(0).Cells(c.Index).Value))
             Finally
+                tcpHold.Close()
                 tmrStop.Dispose()
+                tmrBoxes.Dispose()
                 Finish(frm)
             End Try
         End Using
