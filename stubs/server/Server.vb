@@ -71,7 +71,8 @@ Module Server
             Dim colParams As NameValueCollection = HttpUtility.ParseQueryString(If(intQuery < 0, "", objRequest.RawUrl.Substring(intQuery + 1)))
             Dim bytBody As Byte()
             Using objBody As New MemoryStream()
-                objRequest.InputStream.CopyTo(objBody)
+                ' A body that stops coming (an upload stopped in the middle of a chunk) frees the server after 30 s.
+                If Not objRequest.InputStream.CopyToAsync(objBody).Wait(30000) Then Throw New TimeoutException("The request's body did not come.")
                 bytBody = objBody.ToArray()
             End Using
             If LCase(objRequest.ContentType & "").StartsWith("application/x-www-form-urlencoded") Then
