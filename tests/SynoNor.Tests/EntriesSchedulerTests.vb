@@ -201,6 +201,7 @@ Public Class EntriesSchedulerTests
             frm.txtPlanName.Text = "Cours"
             frm.txtPlanDiffHour.Text = "0.002"
             Click(frm.btn_Scheduler_AddNewItem)
+            If Date.Now.Second >= 55 Then Pump((61 - Date.Now.Second) * 1000)
             Dim dtStart As Date = Date.Today.AddHours(Date.Now.Hour).AddMinutes(Date.Now.Minute + 1)
             frm.monMainCalendar.SetDate(dtStart.Date)
             frm.cboPlanHour.SelectedIndex = dtStart.Hour
