@@ -237,7 +237,6 @@ Partial Public Class frmMain
                 pnlSetup.Visible = True
             Else
                 pnlMain.Visible = True
-                ReloadIfConnected(True)
             End If
         Catch ex As Exception
             ' The same file is removed when startup fails, so a later start does not skip

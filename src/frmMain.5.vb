@@ -70,6 +70,9 @@ Partial Public Class frmMain
             UpdateControlStates(Nothing, Nothing)
             SelectCheckedRadioButtons()
             ApplyProxySettings()
+            ' A later start, which shows the main panel, loads the login page once the saved address
+            ' and the proxy are applied.
+            If pnlMain.Visible Then ReloadIfConnected(True)
             RefreshStatus()
 
             Singleton075.SetValue(InstanceHolder339.GetValue(Me), InstanceHolder0153.GetValue())

@@ -6,12 +6,42 @@ Imports SynoNor
 ''' </summary>
 Public Class StartTests
 
-    ''' <summary>A later start, with the files shipped beside the program, skips the setup panel and shows the login page.</summary>
-    <Fact>
-    Public Sub ALaterStartShowsTheMainPanelWithTheLoginPage()
+    ''' <summary>
+    ''' A later start, with the files shipped beside the program, skips the setup panel and shows the login page; with
+    ''' a proxy typed at the first start (job 14), the page is asked through it from the saved address.
+    ''' </summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub ALaterStartShowsTheMainPanelWithTheLoginPage(ByVal blnProxy As Boolean)
         Dim arrFiles As String() = {"str91007", "str91234", IO.Path.Combine("str6141", "str78580")}
+        Dim objProxy As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        objProxy.Start()
+        Dim queRequests As New Concurrent.ConcurrentQueue(Of String)
+        Dim thrProxy As New Threading.Thread(Sub()
+                                                 Try
+                                                     Do
+                                                         Using objClient As Net.Sockets.TcpClient = objProxy.AcceptTcpClient()
+                                                             queRequests.Enqueue(New IO.StreamReader(objClient.GetStream()).ReadLine())
+                                                             Dim bytAnswer As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 204 No Content" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                                                             objClient.GetStream().Write(bytAnswer, 0, bytAnswer.Length)
+                                                         End Using
+                                                     Loop
+                                                 Catch ex As Exception
+                                                 End Try
+                                             End Sub) With {.IsBackground = True}
+        thrProxy.Start()
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartMainForm()
+            If blnProxy Then
+                ' Mono never sends a loopback address through a proxy: the address is a name.
+                frm.txtServerAddress.Text = "synonor.test:" & srv.Port & "/str109601/"
+                frm.chkUseProxy.Checked = True
+                frm.txtProxyHost.Text = "http://127.0.0.1"
+                frm.txtProxyPort.Text = CStr(CType(objProxy.LocalEndpoint, Net.IPEndPoint).Port)
+                frm.txtProxyUser.Text = "user"
+                frm.txtProxyPassword.Text = "pw"
+            End If
             frm.btnStart.PerformClick()
             frm.Close()
             Pump(500)
@@ -20,12 +50,19 @@ Public Class StartTests
             For Each strFile As String In arrFiles
                 IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFile), IO.Path.Combine(Application.StartupPath, strFile), True)
             Next
-            frm = StartMainForm()
+            Net.WebRequest.DefaultWebProxy = New Net.WebProxy()
+            Dim intFirstStart As Integer = queRequests.Count
+            frm = StartMainForm(True)
             Try
                 Assert.False(frm.pnlSetup.Visible)
                 Assert.True(frm.pnlMain.Visible)
-                Assert.NotEmpty(frm.WebView21.Controls.Find("Password", True))
+                If blnProxy Then
+                    Assert.Contains("GET http://synonor.test:" & srv.Port & "/str109601/str109608 HTTP/1.1", queRequests.Skip(intFirstStart))
+                Else
+                    Assert.NotEmpty(frm.WebView21.Controls.Find("Password", True))
+                End If
             Finally
+                Net.WebRequest.DefaultWebProxy = New Net.WebProxy()
                 frm.Close()
                 Pump(500)
                 frm.Dispose()
@@ -33,6 +70,7 @@ Public Class StartTests
                     IO.File.Delete(IO.Path.Combine(Application.StartupPath, strFile))
                 Next
                 IO.Directory.Delete(IO.Path.Combine(Application.StartupPath, "str6141"))
+                objProxy.Stop()
             End Try
         End Using
     End Sub
