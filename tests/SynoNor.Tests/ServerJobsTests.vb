@@ -62,7 +62,11 @@ Public Class ServerJobsTests
                 If intTry >= 6 AndAlso Directory.GetFiles(FileNames.IncompleteFilesFolder).Any(Function(f) New FileInfo(f).Length > 0) Then Exit For
             Next
             Click(frm.btnStartRecording)
-            Pump(1000)
+            ' The queue lists the recording once its processing has ended, later on a busy machine.
+            For intTry As Integer = 1 To 60
+                Pump(500)
+                If intTry >= 2 AndAlso frm.dgvEncodingQueue.Rows.Count >= intRecording Then Exit For
+            Next
         Next
         frm.tabMain.SelectedTab = frm.tp_Publish
         Pump(500)
@@ -190,7 +194,7 @@ Public Class ServerJobsTests
                 tcpHold.GetStream().Write(bytHold, 0, bytHold.Length)
                 AddHandler tmrStop.Tick, Sub()
                                              If frm.btnPublish.Text = "str62785" AndAlso Prop.CurrentQueueItem IsNot Nothing AndAlso Prop.CurrentQueueItem.GridRow Is dgv.Rows(0) AndAlso Prop.CurrentQueueItem.Status = "str81426" Then frm.btnPublish.PerformClick()
-                                             If CStr(dgv.Rows(0).Cells(frm.colStatus.Index).Value).Contains("arrêtée") Then tcpHold.Close()
+                                             If InStr(CStr(dgv.Rows(0).Cells(frm.colStatus.Index).Value), "arrêtée") > 0 Then tcpHold.Close()
                                          End Sub
                 Pump(300)
                 tmrStop.Start()
