@@ -294,31 +294,13 @@ Public Class ServerJobsTests
 
     <Fact>
     Public Sub Job14_AProxyTypedOnTheSetupPanelCarriesTheLoginPageAtStart()
-        Dim objProxy As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        objProxy.Start()
-        Dim strRequest As String = ""
-        Dim thrProxy As New Threading.Thread(Sub()
-                                                 Try
-                                                     Using objClient As Sockets.TcpClient = objProxy.AcceptTcpClient()
-                                                         strRequest = New StreamReader(objClient.GetStream()).ReadLine()
-                                                         Dim bytAnswer As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 204 No Content" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
-                                                         objClient.GetStream().Write(bytAnswer, 0, bytAnswer.Length)
-                                                     End Using
-                                                 Catch ex As Sockets.SocketException
-                                                 End Try
-                                             End Sub) With {.IsBackground = True}
-        thrProxy.Start()
+        Dim queRequests As New Concurrent.ConcurrentQueue(Of String)
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartMainForm()
+            Dim objProxy As Sockets.TcpListener = srv.TypeProxy(frm, queRequests)
             Try
-                ' Mono never sends a loopback address through a proxy: the address is a name.
-                frm.txtServerAddress.Text = "synonor.test:" & srv.Port & "/str109601/"
-                frm.chkUseProxy.Checked = True
-                frm.txtProxyHost.Text = "http://127.0.0.1"
-                frm.txtProxyPort.Text = CStr(CType(objProxy.LocalEndpoint, IPEndPoint).Port)
-                frm.txtProxyPassword.Text = "pw"
                 frm.btnStart.PerformClick()
-                Assert.Equal("GET http://synonor.test:" & srv.Port & "/str109601/str109608 HTTP/1.1", strRequest)
+                Assert.Equal("GET http://synonor.test:" & srv.Port & "/str109601/str109608 HTTP/1.1", queRequests.FirstOrDefault())
             Finally
                 WebRequest.DefaultWebProxy = New WebProxy()
                 Finish(frm)

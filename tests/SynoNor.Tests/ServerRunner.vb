@@ -49,6 +49,36 @@ Friend Class ServerRunner
         Pump(1500)
     End Sub
 
+    ''' <summary>
+    ''' Types on the setup panel this server's address as a name (Mono never sends a loopback address through a
+    ''' proxy) and a proxy on this machine with a user and password; the proxy answers each request 204 and keeps
+    ''' its first line in queRequests. The caller stops the proxy returned.
+    ''' </summary>
+    Friend Function TypeProxy(ByVal frm As SynoNor.frmMain, ByVal queRequests As Concurrent.ConcurrentQueue(Of String)) As Net.Sockets.TcpListener
+        Dim objProxy As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        objProxy.Start()
+        Dim thrProxy As New Threading.Thread(Sub()
+                                                 Try
+                                                     Do
+                                                         Using objClient As Net.Sockets.TcpClient = objProxy.AcceptTcpClient()
+                                                             queRequests.Enqueue(New IO.StreamReader(objClient.GetStream()).ReadLine())
+                                                             Dim bytAnswer As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 204 No Content" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                                                             objClient.GetStream().Write(bytAnswer, 0, bytAnswer.Length)
+                                                         End Using
+                                                     Loop
+                                                 Catch ex As Exception
+                                                 End Try
+                                             End Sub) With {.IsBackground = True}
+        thrProxy.Start()
+        frm.txtServerAddress.Text = "synonor.test:" & Port & "/str109601/"
+        frm.chkUseProxy.Checked = True
+        frm.txtProxyHost.Text = "http://127.0.0.1"
+        frm.txtProxyPort.Text = CStr(CType(objProxy.LocalEndpoint, Net.IPEndPoint).Port)
+        frm.txtProxyUser.Text = "user"
+        frm.txtProxyPassword.Text = "pw"
+        Return objProxy
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not objProcess.HasExited Then objProcess.Kill()
         objProcess.WaitForExit()

@@ -15,33 +15,11 @@ Public Class StartTests
     <InlineData(True)>
     Public Sub ALaterStartShowsTheMainPanelWithTheLoginPage(ByVal blnProxy As Boolean)
         Dim arrFiles As String() = {"str91007", "str91234", IO.Path.Combine("str6141", "str78580")}
-        Dim objProxy As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        objProxy.Start()
         Dim queRequests As New Concurrent.ConcurrentQueue(Of String)
-        Dim thrProxy As New Threading.Thread(Sub()
-                                                 Try
-                                                     Do
-                                                         Using objClient As Net.Sockets.TcpClient = objProxy.AcceptTcpClient()
-                                                             queRequests.Enqueue(New IO.StreamReader(objClient.GetStream()).ReadLine())
-                                                             Dim bytAnswer As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 204 No Content" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
-                                                             objClient.GetStream().Write(bytAnswer, 0, bytAnswer.Length)
-                                                         End Using
-                                                     Loop
-                                                 Catch ex As Exception
-                                                 End Try
-                                             End Sub) With {.IsBackground = True}
-        thrProxy.Start()
+        Dim objProxy As Net.Sockets.TcpListener = Nothing
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartMainForm()
-            If blnProxy Then
-                ' Mono never sends a loopback address through a proxy: the address is a name.
-                frm.txtServerAddress.Text = "synonor.test:" & srv.Port & "/str109601/"
-                frm.chkUseProxy.Checked = True
-                frm.txtProxyHost.Text = "http://127.0.0.1"
-                frm.txtProxyPort.Text = CStr(CType(objProxy.LocalEndpoint, Net.IPEndPoint).Port)
-                frm.txtProxyUser.Text = "user"
-                frm.txtProxyPassword.Text = "pw"
-            End If
+            If blnProxy Then objProxy = srv.TypeProxy(frm, queRequests)
             frm.btnStart.PerformClick()
             frm.Close()
             Pump(500)
@@ -70,7 +48,7 @@ Public Class StartTests
                     IO.File.Delete(IO.Path.Combine(Application.StartupPath, strFile))
                 Next
                 IO.Directory.Delete(IO.Path.Combine(Application.StartupPath, "str6141"))
-                objProxy.Stop()
+                If objProxy IsNot Nothing Then objProxy.Stop()
             End Try
         End Using
     End Sub
