@@ -20,12 +20,12 @@ Public Class Ini
                     LINE.Trim()
 
                     If LINE.ToUpper.Trim.Contains("SERVER_URL=") Then
-                        SERVER_URL = Replace(LINE, "SERVER_URL=", "").Trim()
+                        SERVER_URL = Replace(LINE, "SERVER_URL=", "", 1, -1, CompareMethod.Text).Trim()
                     ElseIf LINE.ToUpper.Trim.Replace(".", "").Contains("AUTO_AUTH=") OrElse LINE.ToUpper.Trim.Replace(".", "").Contains("AUTO-AUTH=") Then
-                        AUTO_AUTH = True
+                        AUTO_AUTH = Not LINE.ToUpper.Trim.EndsWith("=FALSE")
                     ElseIf LINE.ToUpper.Trim.Replace(".", "").Contains("AUDIO_SYNC_ADJUSTMENT=") Then
-                        If IsNumeric(LINE.ToUpper.Trim.Replace(".", "").Replace("AUDIO_SYNC_ADJUSTMENT=", "")) Then
-                            AUDIO_SYNC_ADJUSTMENT = LINE.ToUpper.Trim.Replace(".", "").Replace("AUDIO_SYNC_ADJUSTMENT=", "")
+                        If IsNumeric(LINE.ToUpper.Trim.Replace("AUDIO_SYNC_ADJUSTMENT=", "")) Then
+                            AUDIO_SYNC_ADJUSTMENT = LINE.ToUpper.Trim.Replace("AUDIO_SYNC_ADJUSTMENT=", "")
 
                         End If
                     ElseIf LINE.ToUpper.Trim.Replace(".", "").Contains("WORKING_FOLDER".ToUpper) Then
@@ -51,7 +51,6 @@ Public Class Ini
                                 WORKING_FOLDER = WORKING_FOLDER & "1"
                             End If
                         End If
-                        WORKING_FOLDER = ""
 
                     End If
 

@@ -91,7 +91,7 @@ Public Class Registry64
             Try
                 ' An empty subkey reopens the base key itself, giving a separate handle that the
                 ' Finally block closes.
-                Dim result__2 As UInteger = RegOpenKeyEx(BaseKey, String.Empty, 0, 0, hKey)
+                Dim result__2 As UInteger = RegOpenKeyEx(BaseKey, String.Empty, 0, REGSAM.AllAccess, hKey)
                 If (result__2 <> 0) Then
                     ' The Finally block still runs on this return.
                     Return False
@@ -119,14 +119,14 @@ Public Class Registry64
         If (UIntPtr.Zero = BaseKey) Then Console.WriteLine("BaseKey cannot be null")
         Dim returnvalue As Boolean = False
         Dim hResult As UInteger = Registry64.RegDeleteKeyEx(BaseKey, subkey, Registry64.REGSAM.Write, IntPtr.Zero)
-        If (hResult <> 0) Then returnvalue = False
+        If (hResult = 0) Then returnvalue = True
         Return returnvalue
     End Function
     Public Function RegDeleteValue(ByVal value As String) As Boolean
         If (UIntPtr.Zero = BaseKey) Then Console.WriteLine("BaseKey cannot be null")
         Dim result As Boolean = False
         Dim hResult As UInteger = Registry64.RegDeleteValue(BaseKey, value)
-        If (hResult <> 0) Then result = False
+        If (hResult = 0) Then result = True
         Return result
     End Function
     Public Function GetRegkeyValue(ByVal name As String) As String
@@ -154,9 +154,9 @@ Public Class Registry64
                 Dim empty As String = String.Empty
                 Return empty
             End If
-            ' Only ExpandString and DWord produce text; every other kind returns an empty string.
+            ' Only String, ExpandString and DWord produce text; every other kind returns an empty string.
             Dim regkeyType As RegistryValueKind = CType(CInt(valueType), RegistryValueKind)
-            If (regkeyType = RegistryValueKind.ExpandString) Then
+            If (regkeyType = RegistryValueKind.String OrElse regkeyType = RegistryValueKind.ExpandString) Then
                 value_ = Marshal.PtrToStringUni(pData)
             ElseIf (regkeyType = RegistryValueKind.DWord) Then
                 Dim num As Integer = Marshal.ReadInt32(pData)
@@ -258,5 +258,6 @@ Public Class Registry64
         Close()
     End Sub
     Public Sub Dispose1() Implements IDisposable.Dispose
+        Close()
     End Sub
 End Class

@@ -529,7 +529,7 @@ Partial Public Class Utils
     End Function
 
     Public Shared Function funcSortArray(ByVal arrX As String()) As String()
-        funcSortArray = " ".Split(Chr(1))
+        funcSortArray = arrX
         Try
             If arrX.Length > 1 Then Dim ar As ArrayList = New ArrayList(arrX) : ar.Sort() : Return CType(ar.ToArray(GetType(String)), String())
         Catch ex As Exception

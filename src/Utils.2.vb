@@ -106,6 +106,7 @@ Partial Public Class Utils
                     Dim intReturn As Integer = TerminateProcess(hProcess, intExitCode)
                 Catch ex As Exception
                 End Try
+                CloseHandle(hProcess)
             End If
 
 
@@ -144,6 +145,7 @@ Partial Public Class Utils
                         Dim intReturn As Integer = TerminateProcess(hProcess, intExitCode)
                     Catch ex As Exception
                     End Try
+                    CloseHandle(hProcess)
                     ' Logged whenever a handle was obtained, whatever TerminateProcess returned.
                     Debug.Print("Terminated process : " & strProcessName & " (" & myProcess.Id & ")")
                 End If
@@ -309,7 +311,7 @@ Partial Public Class Utils
         Dim intWidth As Integer = bmpSource.Width
 
         If boolStretchToFit = False Then
-            If intWidth <= intMaxWidth And intHeight <= intMaxHeight Then
+            If intWidth <= intMaxWidth And intHeight <= intMaxHeight And Not boolSizeToMaxAndCentreImage Then
                 ' The source itself is returned here, not a copy, so a caller must not dispose the
                 ' source while still using the result. Otherwise a new bitmap is returned and the
                 ' source is left undisposed.
@@ -367,12 +369,13 @@ Partial Public Class Utils
 
             Dim intAddLeft As Integer = 0
             Dim intAddTop As Integer = 0
-            ' After scaling, one side already equals its maximum, so only one axis needs an
-            ' offset. For 500x167 in 500x500, top = 333 / 2 = 166.5, which CInt rounds to even,
-            ' giving 166.
+            ' After scaling one side equals its maximum; an image already within both limits
+            ' gets an offset on each axis. For 500x167 in 500x500, top = 333 / 2 = 166.5, which
+            ' CInt rounds to even, giving 166.
             If intWidth < intMaxWidth Then
                 intAddLeft = CInt(((intMaxWidth - intWidth)) / 2)
-            ElseIf intHeight < intMaxHeight Then
+            End If
+            If intHeight < intMaxHeight Then
                 intAddTop = CInt(((intMaxHeight - intHeight)) / 2)
             End If
 
@@ -589,7 +592,7 @@ Partial Public Class Utils
             Dim myRegKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
 
             Dim acmfilters As Microsoft.Win32.RegistryKey = myRegKey.OpenSubKey("Software\Microsoft\Windows NT\CurrentVersion\drivers.desc")
-            If acmfilters IsNot Nothing Then
+            If acmfilters IsNot Nothing AndAlso acmfilters.GetValueNames().Any(Function(strName) LCase(CStr(acmfilters.GetValue(strName))).Contains("mainconcept")) Then
                 funcIsMainconceptAC3EncoderInstalled = True
             End If
 
@@ -687,12 +690,12 @@ Partial Public Class Utils
             If strString <> "" Then
                 If boolCaseSensitive = False Then
                     If LCase(strString).StartsWith(LCase(strTrim)) Then
-                        Return Replace("" & strString, "" & strTrim, "")
+                        Return strString.Substring(Len(strTrim))
                     End If
                 End If
                 If boolCaseSensitive Then
                     If strString.StartsWith(strTrim) Then
-                        Return funcReplaceString("" & strString, "" & strTrim, "")
+                        Return strString.Substring(Len(strTrim))
                     End If
                 End If
             End If
@@ -730,14 +733,13 @@ Partial Public Class Utils
 
         If Not funcFileExists(strFnP) Then Return ""
         Dim myBytes() As Byte
-        ReDim myBytes(0)
 
         Dim myFile As New FileStream(strFnP, FileMode.Open, FileAccess.Read, FileShare.Read)
-        Dim myLen As Integer = myFile.Read(myBytes, 0, 1)
+        myBytes = New MD5CryptoServiceProvider().ComputeHash(myFile)
         myFile.Close()
         ' Str puts a leading space before a positive number, hence the Trim. The result is Base64
         ' text with "/" removed, followed directly by the decimal file length, e.g. "...==1234".
-        Return funcReplaceString(Convert.ToBase64String(New MD5CryptoServiceProvider().ComputeHash(myBytes)), "/", String.Empty) & Trim(Str(FileLen(strFnP)))
+        Return funcReplaceString(Convert.ToBase64String(myBytes), "/", String.Empty) & Trim(Str(FileLen(strFnP)))
 
     End Function
 

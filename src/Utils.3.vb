@@ -21,8 +21,8 @@ Partial Public Class Utils
 		Dim strResult As String = ""
 		Try
 
-			' Addresses containing "monitor.txt" are never logged.
-			If Not strURL.Contains("monitor.txt") Then
+			' Addresses containing "monitor.txt" are never logged, nor any when boolLogTheURL is False.
+			If boolLogTheURL AndAlso Not strURL.Contains("monitor.txt") Then
 				subLog(strURL)
 			End If
 
@@ -213,8 +213,8 @@ Partial Public Class Utils
 
             'Open a file stream for the source file and one for the destination file:
             Dim intChunk As Integer = 4096
-            Dim sourceStream As System.IO.FileStream = New System.IO.FileStream(strSourceFnP, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-			Dim destinationStream As System.IO.FileStream = New System.IO.FileStream(strDestinationFnP, System.IO.FileMode.Create, System.IO.FileAccess.Write)
+            Using sourceStream As System.IO.FileStream = New System.IO.FileStream(strSourceFnP, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+			Using destinationStream As System.IO.FileStream = New System.IO.FileStream(strDestinationFnP, System.IO.FileMode.Create, System.IO.FileAccess.Write)
 
 			Dim buffer As Byte() = New [Byte](intChunk) {}
             Dim dtmUIUpdateProgress As DateTime = Date.Now
@@ -244,6 +244,8 @@ Partial Public Class Utils
             ' blocked by this process's own handle.
             destinationStream.Close()
 			sourceStream.Close()
+			End Using
+			End Using
 
 			If globBoolCancelCopy Then
 				' We first close destinationStream
@@ -364,9 +366,9 @@ Partial Public Class Utils
 		Dim arrResult As ArrayList = New ArrayList()
 		Try
             'For each file in A, see if it exists in B:
-			For Each strFileName As String In Directory.GetDirectories(strDirFrom)
-				' Only files in the immediate subfolders of strDirFrom are checked; its top-level
-				' files and deeper levels are not.
+			For Each strFileName As String In New String() {strDirFrom}.Concat(Directory.GetDirectories(strDirFrom))
+				' The files of strDirFrom and of its immediate subfolders are checked; deeper levels
+				' are not.
 				For Each strX As String In Directory.GetFiles(strFileName)
                     Dim strYifExists As String = strX.Replace(strDirFrom, strDirTo)
                     If File.Exists(strYifExists) Then
@@ -439,10 +441,11 @@ Partial Public Class Utils
 		End If
 		Return strResult
 	End Function
+    Private Shared ReadOnly _lstConvertJobIDs As New ArrayList()
     Public Shared ReadOnly Property propConvertJobIDsIdentifiedAcrossAllThreads() As ArrayList
 		Get
-			' A new empty list is built on every read, so items added to it are not kept.
-			Return New ArrayList()
+			' The one shared list, so items added to it are kept.
+			Return _lstConvertJobIDs
 		End Get
 	End Property
 	Public Shared Function funcMakeValidFilename(ByVal strFn As String)
@@ -506,9 +509,11 @@ lblLiteralOrSomethingElse:
         Dim result As Bitmap = Nothing
         Try
             Using fs As FileStream = New FileStream(strFnP, FileMode.Open, FileAccess.Read)
-                ' Returns Nothing when the file is missing or unreadable, or when the image is not
-                ' a Bitmap.
-                result = CType(Image.FromStream(fs), Bitmap)
+                ' Returns Nothing when the file is missing or unreadable. The copy keeps no hold on
+                ' the stream, which is closed here.
+                Using img As Image = Image.FromStream(fs)
+                    result = New Bitmap(img)
+                End Using
             End Using
         Catch ex As Exception
         End Try
@@ -550,14 +555,14 @@ lblLiteralOrSomethingElse:
 
 			If bytFile(0) = 239 AndAlso bytFile(1) = 187 AndAlso bytFile(2) = 191 Then
 				Return Encoding.UTF8
-			ElseIf bytFile(0) = 254 AndAlso bytFile(1) = 237 AndAlso bytFile(2) = 186 Then
+			ElseIf bytFile(0) = 255 AndAlso bytFile(1) = 254 AndAlso bytFile(2) = 0 AndAlso bytFile(3) = 0 Then
 				Return Encoding.UTF32
 			ElseIf bytFile(0) = 255 AndAlso bytFile(1) = 254 Then
 				Return Encoding.Unicode
 			ElseIf bytFile(0) = 254 AndAlso bytFile(1) = 255 Then
 				Return Encoding.BigEndianUnicode
 			ElseIf bytFile(0) = 0 AndAlso bytFile(1) = 0 AndAlso bytFile(2) = 254 AndAlso bytFile(3) = 255 Then
-				Return Encoding.UTF32
+				Return New UTF32Encoding(True, True)
 			Else
 				GoTo lblReturnASCII
 			End If
@@ -578,9 +583,9 @@ lblReturnASCII:
 
         If Directory.Exists(strDir) Then
             Try
-                ' A tree with no files anywhere beneath it returns here, so empty folders are left
-                ' in place.
+                ' A tree with no files anywhere beneath it is deleted at once.
                 If Directory.GetFiles(strDir, "*.*", SearchOption.AllDirectories).Length = 0 Then
+                    Directory.Delete(strDir, True)
                     Return
                 End If
                 File.SetAttributes(strDir, FileAttributes.Normal)
@@ -614,7 +619,7 @@ lblReturnASCII:
             For Each strX As String In Directory.GetFiles(strDir, "*", System.IO.SearchOption.AllDirectories)
                 Try
                     File.SetAttributes(strX, FileAttributes.Normal)
-                    Directory.Delete(strX, True)
+                    File.Delete(strX)
                 Catch ex As Exception
                 End Try
 

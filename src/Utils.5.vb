@@ -276,7 +276,7 @@ Partial Public Class Utils
             Dim longStep As Integer = 0
             Using fs As System.IO.FileStream = System.IO.File.Open(strFnP, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.ReadWrite)
                 For intBlockSizeCounter As Integer = 1 To 4 Step +1
-                    Dim intBlockSizeCounter2 As Integer = 0
+                    Dim intBlockSizeCounter2 As Integer = intBlockSizeCounter + 4
                     If (intBlockSizeCounter = 1) Then
                         intBlockSizeCounter2 = 5
                     ElseIf (intBlockSizeCounter = 2) Then

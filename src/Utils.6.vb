@@ -172,9 +172,9 @@ Partial Public Class Utils
             'there's a user variable happening
             Dim strUserName As String = Prop.OwnerName
             If strUserName.Contains("\") Then
-                strUserName = strUserName.Split(CChar("\"))(0)
+                strUserName = strUserName.Split(CChar("\"))(1)
             ElseIf strUserName.Contains("Administrator") Then
-                strUserName = strUserName.Split(CChar("Administrator"))(0)
+                strUserName = strUserName.Split(New String() {"Administrator"}, StringSplitOptions.None)(0)
             End If
 
             ' When no name is found, the placeholder stays in the path.

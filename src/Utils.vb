@@ -196,7 +196,7 @@ Partial Public Class Utils
         strTime = strTime & CDec(ts.Seconds).ToString("00")
 
         If boolIncludeMilliseconds Then
-            Dim strMS As String = CStr(ts.Milliseconds)
+            Dim strMS As String = ts.Milliseconds.ToString("000")
             If Len(strMS) > 3 Then strMS = strMS.Substring(0, 3)
             strTime = strTime & "." & strMS
         End If
@@ -213,7 +213,7 @@ Partial Public Class Utils
         Dim ts As TimeSpan = TimeSpan.FromSeconds(secsX)
 
         If ts.Days > 0 Then strTime = strTime & CDec(ts.Days).ToString("0") & ":"
-        If ts.Hours > 0 Then strTime = strTime & CDec(ts.Hours).ToString("00") & ":"
+        If ts.Hours > 0 Or ts.Days > 0 Then strTime = strTime & CDec(ts.Hours).ToString("00") & ":"
         strTime = strTime & CDec(ts.Minutes).ToString("00") & ":"
         strTime = strTime & CDbl(ts.Seconds).ToString("00")
 
@@ -509,7 +509,7 @@ Partial Public Class Utils
         If intPos = -1 Then
             intPos = 0
         End If
-        Dim arrWords() As String = Split(strWords.Substring(CInt(intPos), CInt(Len(strWords) - intPos - 1)), " ")
+        Dim arrWords() As String = Split(strWords.Substring(CInt(intPos), CInt(Len(strWords) - intPos)), " ")
         If arrWords.Length < 2 Then
             arrWords = Split(strWords, " ")
         End If
@@ -626,9 +626,8 @@ Partial Public Class Utils
                 If boolRemove Then
                     strPart = ""
                 Else
-                    ' Replace removes every occurrence of the marker within the piece, not only
-                    ' the leading one.
-                    strPart = strPart.Replace(strPrependedWith, "")
+                    ' Only the leading marker is removed, whatever its case.
+                    strPart = strPart.Substring(Len(strPrependedWith))
                 End If
             End If
             If strPart <> "" Then strXML = strXML & strPart & "|"

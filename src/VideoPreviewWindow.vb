@@ -79,7 +79,8 @@ Public Class VideoPreviewWindow
     End Sub
 
     Public Sub ShowPausedImage_NLR()
-        ' Image.FromFile keeps the file locked while the image is in use.
+        ' Image.FromFile keeps the file locked while the image is in use; the one shown before is released.
+        If pnlAddControlsToHere.BackgroundImage IsNot Nothing Then pnlAddControlsToHere.BackgroundImage.Dispose()
         pnlAddControlsToHere.BackgroundImage = Bitmap.FromFile(funcPathCombine(cPathPlayerAssets, cFileClipboardPaused, "", "", "", "", ""))
         pnlAddControlsToHere.BackgroundImageLayout = ImageLayout.Zoom
     End Sub
@@ -465,6 +466,7 @@ Public Class VideoPreviewWindow
             e.Graphics.DrawRectangle(penHandle, btn_Resizer.Width - intHandleSize - 1, 1, intHandleSize, intHandleSize)
             e.Graphics.DrawRectangle(penHandle, btn_Resizer.Width - intHandleSize - 1, CInt(Int(btn_Resizer.Height / 2)) - intHalfHandle, intHandleSize, intHandleSize)
             e.Graphics.DrawRectangle(penHandle, btn_Resizer.Width - intHandleSize - 1, btn_Resizer.Height - intHandleSize - 1, intHandleSize, intHandleSize)
+            penHandle.Dispose()
         Catch ex As Exception
         End Try
     End Sub

@@ -131,9 +131,9 @@ Partial Public Class frmMain
                     ToolTip1.SetToolTip(cboAllowedAdditions, "Re-recording only")
 
                 Case AppAddPermission.Active.AllAdditions_Allowed_and_ACs
-                    Dim intSelected As Integer = 0
+                    Dim intSelected As Integer = 1
                     ' The previous selection has to be read before Clear, which discards it; an
-                    ' empty list leaves it at 0.
+                    ' empty list leaves it at 1.
                     If cboAllowedAdditions.Items.Count > 0 Then
                         intSelected = CInt(Utilities.GetComboValue(cboAllowedAdditions, ""))
                     End If
@@ -141,7 +141,7 @@ Partial Public Class frmMain
                     cboAllowedAdditions.Items.Add(New ComboboxItem("Re-recording only", CStr(1), Nothing, Nothing))
                     cboAllowedAdditions.Items.Add(New ComboboxItem("No additions allowed", CStr(0), Nothing, Nothing))
                     cboAllowedAdditions.SelectedIndex = 0
-                    If intSelected = CInt("1") Then
+                    If intSelected = CInt("0") Then
                         cboAllowedAdditions.SelectedIndex = 1
                     End If
                     cboAllowedAdditions.Enabled = True
@@ -168,7 +168,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' lngT holds the step that failed: 1 no parts, 2 parts list not written, 3 join failed, 4 egv
-    ''' failed; 0 means every step succeeded.
+    ''' failed, 5 output missing or unverified; 0 means every step succeeded.
     ''' </summary>
     Private Sub RunEncodeJob()
         'This sub joins the recorded parts, if possible, and then performs the PostFlatten.
@@ -197,7 +197,11 @@ Partial Public Class frmMain
                 ' Base_3.mp4, only the first two are joined.
                 Do
                     If iPart = 0 Then
-                        arrFlattenface(iCount).Add(Utilities.PathCombine(FileNames.IncompleteFilesFolder, globActiveRecording.BaseFileName & If(iCount = 1, "_B", "") & ".mp4", "", "", "", "", ""))
+                        Dim strFnParamBase As String = Utilities.PathCombine(FileNames.IncompleteFilesFolder, globActiveRecording.BaseFileName & If(iCount = 1, "_B", "") & ".mp4", "", "", "", "", "")
+                        If Not File.Exists(strFnParamBase) Then
+                            Exit Do
+                        End If
+                        arrFlattenface(iCount).Add(strFnParamBase)
                     Else
                         Dim strRawFolder As String = FileNames.IncompleteFilesFolder
                         Dim strFnParamPostFull As String = Utilities.PathCombine(strRawFolder, globActiveRecording.BaseFileName & If(iCount = 1, "_B", "") & "_" & iPart.ToString & ".mp4", "", "", "", "", "")
@@ -273,6 +277,7 @@ Partial Public Class frmMain
             If lngT = 0 Then
                 'If there's no video, write in a blank screen until the video duration is reached.
                 For iCount As Integer = 0 To 1
+                    If globActiveRecording.IsDualEncode = False And iCount = 1 Then Exit For
                     If Not globActiveRecording.HasVideo Then
                         LogInfo("There's no video file, so we can't use reroll to video technique.")
                         If RunFfmpeg(FileNames.FfmpegPath, "Adding blank video", "Adding a blank picture to the recording.", "-f lavfi -i color=c=black", globActiveRecording.FnP_PostFlatten(iCount), globActiveRecording.FnP_PostFlatten(iCount), 0) Then
@@ -297,15 +302,17 @@ Partial Public Class frmMain
                 'Check if there is a PostFlatten file
                 For iCount As Integer = 0 To 1
                     If globActiveRecording.IsDualEncode = False And iCount = 1 Then Exit For
-                    ' A missing or unverified output is only logged (and breaks into an attached
-                    ' debugger); lngT is left unchanged, so processing goes on.
+                    ' A missing or unverified output is logged (and breaks into an attached
+                    ' debugger) and sets lngT to 5, so the parts are kept.
                     If Not File.Exists(globActiveRecording.FnP_PostFlatten(iCount)) Then
                         LogInfo("There was no PostFlatten file for " & globActiveRecording.FnP_PostFlatten(iCount))
+                        lngT = 5
                         If Debugger.IsAttached Then
                             Debugger.Break()
                         End If
                     ElseIf Not RunFfmpeg(FileNames.FfprobePath, "Checking", "Checking the output file for source " & CStr(iCount), "-v error -show_format", globActiveRecording.FnP_PostFlatten(iCount), globActiveRecording.FnP_PostFlatten(iCount), Utilities.GetMediaDuration(globActiveRecording.FnP_PostFlatten(iCount))) Then
                         LogInfo("The PostFlatten file could not be verified: " & globActiveRecording.FnP_PostFlatten(iCount))
+                        lngT = 5
                         If Debugger.IsAttached Then
                             Debugger.Break()
                         End If

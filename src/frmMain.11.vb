@@ -112,9 +112,10 @@ Partial Public Class frmMain
                     Dim FreadMp4 As Stream = File.Open(Prop.CurrentQueueItem.MP4FnP(subNewQuality), FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     Dim longOverallRead As Long = 0
                     Dim dtStart As DateTime = Date.Now  'For upload rate
+                    Using FreadMp4
                     Do
-                        longOverallRead += intDataLen 'For Debug statistics only
                         intDataLen = FreadMp4.Read(subNewByte, 0, CInt(longChunkSize))
+                        longOverallRead += intDataLen
                         ' An empty file sends no request at all, so no quality upload happens
                         ' for it.
                         If intDataLen = 0 Then Exit Do
@@ -189,6 +190,7 @@ Partial Public Class frmMain
                     Loop
                     FreadMp4.Close()
                     FreadMp4.Dispose()
+                    End Using
                     If boolFileError Then
                         LogInternal(String.Concat(StringResolver.drc(82080), CStr(Date.Now.Subtract(dtStart).TotalMilliseconds), StringResolver.drc(82141), CStr(subNewQuality)))
                         Exit For
@@ -254,7 +256,7 @@ Partial Public Class frmMain
                 Exit Try
             End If
 
-            If strFileName.ToLower <> IO.Path.GetFileName(strCurrentDataEvneren) Then
+            If strFileName.ToLower <> IO.Path.GetFileName(strCurrentDataEvneren).ToLower Then
                 strErrorMsg = StringResolver.drc(82502)
                 Exit Try
             End If

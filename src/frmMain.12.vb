@@ -605,7 +605,8 @@ Partial Public Class frmMain
 
                     Catch ex As Exception
                         ' A failure loading the event dates is shown only through the progress
-                        ' light and is not logged.
+                        ' light and is not logged; the list is drawn again.
+                        Me.cboSubEventDates.EndUpdate()
                         subRecordableInfoProgressLight(Me.grpProgressLight, False, False)
                     End Try
 

@@ -50,11 +50,11 @@ Partial Public Class frmMain
 				' The recognised prefix is stripped from the server URL and turned into a
 				' selection in cblLivestreamIN.
 				If LCase(Ini.SERVER_URL).StartsWith(StringResolver.GetString(92862)) Then
-					Ini.SERVER_URL = Replace(Ini.SERVER_URL, StringResolver.GetString(92862), "")
+					Ini.SERVER_URL = Mid(Ini.SERVER_URL, Len(StringResolver.GetString(92862)) + 1)
 					cblLivestreamIN.SelectedIndex = IntConstants.GetValue(38620)
 					tbCompanyServerURL.Text = Ini.SERVER_URL
 				ElseIf LCase(Ini.SERVER_URL).StartsWith(StringResolver.GetString(92879)) Then
-					Ini.SERVER_URL = Replace(Ini.SERVER_URL, StringResolver.GetString(92879), "")
+					Ini.SERVER_URL = Mid(Ini.SERVER_URL, Len(StringResolver.GetString(92879)) + 1)
 					cblLivestreamIN.SelectedIndex = IntConstants.GetValue(38624)
 					tbCompanyServerURL.Text = Ini.SERVER_URL
 				End If

@@ -354,9 +354,6 @@ Partial Public Class frmMain
             Dim entryText As String = InstanceHolder2432.GetText(InstanceHolder2753.GetControl(Me))
             Dim firstPart As String = InstanceHolder2432.GetText(ControlAccessor08.GetControl(Me))
             Dim secondPart As String = InstanceHolder2432.GetText(ControlAccessor09.GetControl(Me))
-            Dim previousName As String = CStr(ComboDisplayReader.GetDisplay(targetCombo))
-            Dim previousText As String = CStr(ComboTextReader.ReadValue(targetCombo, ""))
-            Dim previousValue As String = CStr(InstanceHolder2732.GetItemValue(targetCombo))
             If sender Is InstanceHolder271.GetControl(Me) Then
                 targetCombo = InstanceHolder0643.GetControl(Me)
                 entryName = InstanceHolder2432.GetText(InstanceHolder167.GetControl(Me))
@@ -364,6 +361,9 @@ Partial Public Class frmMain
                 firstPart = InstanceHolder2432.GetText(Singleton007.GetControl(Me))
                 secondPart = InstanceHolder2432.GetText(InstanceHolder115.GetControl(Me))
             End If
+            Dim previousName As String = CStr(ComboDisplayReader.GetDisplay(targetCombo))
+            Dim previousText As String = CStr(ComboTextReader.ReadValue(targetCombo, ""))
+            Dim previousValue As String = CStr(InstanceHolder2732.GetItemValue(targetCombo))
 
             If App.Instances.StringComparer.Compare(entryName, "", IntConstants.GetValue(39308) <> 0) = 0 Then
                 Dim nameAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(93621), CType(IntConstants.GetValue(39312), MessageBoxButtons), CType(IntConstants.GetValue(39316), MessageBoxIcon), IntConstants.GetValue(39320) <> 0)

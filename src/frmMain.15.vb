@@ -149,7 +149,7 @@ Partial Public Class frmMain
                 ' row in the grid without an id or hour.
                 SaveSettings(IntConstants.GetValue(40972) <> 0)
                 Try
-                    SingletonHolder156.Execute(Singleton403.ResolvePath(EncoderPathSource.Folder), SingletonHolder080.CombinePath(SingletonHolder132.GetBaseFolder(), StringResolver.GetString(99154), decLocaCaptureId.ToString() & StringResolver.GetString(7722) & txtPlanDiffHour.Text & StringResolver.GetString(99171), "", "", "", ""), SingletonHolder413.Slice(InstanceHolder2923.Convert(EncodingSource.GetCurrent()), IntConstants.GetValue(40976)), IntConstants.GetValue(40980) <> 0, OptionSource.GetOptions())
+                    SingletonHolder156.Execute(Singleton403.ResolvePath(EncoderPathSource.Folder), SingletonHolder080.CombinePath(SingletonHolder132.GetBaseFolder(), StringResolver.GetString(99154), decLocaCaptureId.ToString() & StringResolver.GetString(7722) & gridLine.Cells(colScheduleDiffHour.Index).Value & StringResolver.GetString(99171), "", "", "", ""), SingletonHolder413.Slice(InstanceHolder2923.Convert(EncodingSource.GetCurrent()), IntConstants.GetValue(40976)), IntConstants.GetValue(40980) <> 0, OptionSource.GetOptions())
                 Catch ex As Exception
                     SingletonHolder374.LogError(ex, "")
                     MessageBox.Show(StringResolver.GetString(99180) & SingletonHolder184.GetMessage(ex))

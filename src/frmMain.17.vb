@@ -332,6 +332,7 @@ Partial Public Class frmMain
             ' The script runs in every document the view creates from now on.
             Await WebView21.CoreWebView2.AddScriptToExecuteOnDocumentCreatedAsync(strScript)
         Catch ex As Exception
+            subLogError(ex, "")
         End Try
     End Sub
 

@@ -91,12 +91,18 @@ Partial Public Class frmMain
 
             Try
                 ' Reading any setting loads the user config file. If that file cannot be parsed,
-                ' the read throws, and the catch resets the settings, saves defaults and restarts
-                ' the application.
+                ' the read throws, and the catch asks whether to go on: going on resets the
+                ' settings, saves defaults and restarts the application.
                 Dim strSettingsVersion As String = My.Settings.SettingsVersion
             Catch ex As Exception
                 prExceptionHandler(ex, "")
                 Dim resultSettings As DialogResult = ShowMessageBox("The selected network printer is currently unavailable. A screenshot will be saved in your profile directory instead." & vbCrLf & vbCrLf & "Do you wish to continue?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, True)
+                If resultSettings = DialogResult.No Then
+                    ' Not going on: the program ends with its settings file left as it is.
+                    globBoolClearSettingsAndExit = True
+                    Application.Exit()
+                    Return
+                End If
                 My.Settings.Reset()
                 prSetSettingsDefaults(My.Settings, False)
                 My.Settings.Save()
@@ -143,7 +149,7 @@ Partial Public Class frmMain
 
             If globIntEncodeTestFrequencySecs > 0 Then
                 Dim resultEncodeTest As DialogResult = ShowMessageBox("Run the Increase Encoding Speed test again?", MessageBoxButtons.YesNo, MessageBoxIcon.Information, True)
-                cbIncreaseEncodeVUSpeed.Checked = True
+                If resultEncodeTest = DialogResult.Yes Then cbIncreaseEncodeVUSpeed.Checked = True
             End If
 
             If isRegistered() AndAlso globIntImposedRecordingLimitMins > 0 Then

@@ -289,7 +289,8 @@ Partial Public Class frmMain
                     Dim minimumSeconds As Double
                     Do
                         SingletonHolder031.gjd()
-                        currentTime = DateTimeProvider.ngw()
+                        ' The start time is in UTC, so the clock is read in UTC too.
+                        currentTime = DateTimeProvider.ngw().ToUniversalTime()
                         elapsed = SingletonHolder349.jgj(currentTime, globActiveRecording.StartTime(IntConstants.dqv(29592)))
                         elapsedSeconds = djv.nsz(elapsed)
                         minimumSeconds = IntConstants.dqy(29596)
@@ -582,9 +583,9 @@ Partial Public Class frmMain
                                     messageParts(IntConstants.dqv(29948)) = StringResolver.drc(62090)
                                     Dim messageText As String = SingletonHolder090.gxb(messageParts)
                                     If CInt(InstanceHolder150.hrm(messageText, StringResolver.drc(62266), CType(IntConstants.dqv(29952), MessageBoxButtons))) = IntConstants.dqv(29956) Then
-                                        ' This answer cancels the start. Exit Sub returns before
-                                        ' the last line, so the state set at the top is not
-                                        ' reversed.
+                                        ' This answer cancels the start; the button disabled at
+                                        ' the top is enabled again, as on the last line.
+                                        InstanceHolder2402.kcp(InstanceHolder329.imm(Me), IntConstants.dqv(29972) <> 0)
                                         Exit Sub
                                     End If
                                     SingletonHolder225.ida(StringConcatOp.oar(StringResolver.drc(62323), messageText))

@@ -42,6 +42,8 @@ Partial Public Class frmMain
 
                     If djv.nsz(SingletonHolder349.jgj(DateTimeProvider.ngw(), dtStart)) >= IntConstants.dqy(29976) Then
                         SingletonHolder225.ida(StringResolver.drc(62564) & SingletonHolder231.iek(fz.fid(cs.fcb(IntConstants.dqv(29984) <> 0)), StringResolver.drc(11814), IntConstants.dqv(29988) <> 0))
+                        SingletonHolder414.jvj(Me, SingletonHolder180.hsm())
+                        SingletonHolder105.hap(Singleton367.fjv(Me), InstanceHolder0672.jij(Me))
                         Return
                     End If
 
@@ -54,6 +56,8 @@ Partial Public Class frmMain
             ' A pending error aborts before any control on screen is changed.
             If strError <> "" Then
                 Dim eventDialogResult As DialogResult = ShowMessageBox(strError, CType(IntConstants.dqv(29996), MessageBoxButtons), CType(IntConstants.dqv(30000), MessageBoxIcon), IntConstants.dqv(30004) <> 0)
+                SingletonHolder414.jvj(Me, SingletonHolder180.hsm())
+                SingletonHolder105.hap(Singleton367.fjv(Me), InstanceHolder0672.jij(Me))
                 Return
             End If
 

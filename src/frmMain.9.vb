@@ -47,7 +47,7 @@ Partial Public Class frmMain
                 ' elapsed display current.
                 tmrEncode.Interval = 1000
                 If Not IsNothing(btnRecordStop) Then
-                    If DateTime.Now.Subtract(globActiveRecording.StartTime(0)).TotalSeconds >= 86400 AndAlso Not globActiveRecording.IsPaused Then
+                    If DateTime.UtcNow.Subtract(globActiveRecording.StartTime(0)).TotalSeconds >= 1 AndAlso Not globActiveRecording.IsPaused Then
                         btnRecordStop.Enabled = True
                     End If
                 End If
@@ -234,7 +234,7 @@ Partial Public Class frmMain
 
             ' The rounded minutes since the last pause must equal the setting exactly. The
             ' sequence pauses, waits, restarts encoding when not recording, then resumes.
-            If Math.Round(DateTime.Now.Subtract(globActiveRecording.LastPausedAt).TotalMinutes) = globIntPauseAndResumeAfterXMinutes Then
+            If Math.Round(DateTime.UtcNow.Subtract(globActiveRecording.LastPausedAt).TotalMinutes) = globIntPauseAndResumeAfterXMinutes Then
                 subLog("" & CStr(globIntPauseAndResumeAfterXMinutes) & "")
                 TogglePause(Nothing, Nothing)
                 subWait(2)

@@ -92,11 +92,11 @@ Public Class frmSelectRegion
         End If
 
         If Me.Height > rectScreen.Height Then
-            Me.Top = 0
+            Me.Top = rectScreen.Y
             Me.Height = rectScreen.Height
         End If
         If Me.Width > rectScreen.Width Then
-            Me.Left = 0
+            Me.Left = rectScreen.X
             Me.Width = rectScreen.Width
         End If
     End Sub
@@ -121,6 +121,7 @@ Public Class frmSelectRegion
                 lbl_Instructions.Left = intLabelLeft
 
                 Application.DoEvents()
+                boolMouseDownResize = False
                 ' Stops the same release from also moving the form.
                 Exit Sub
             End If
@@ -131,6 +132,7 @@ Public Class frmSelectRegion
             ' at (10,10), release at (50,30) gives (140,120).
             Dim ptNewLocation As New Point(CType(Me.Location + CType(e.Location - CType(ptDragStart, Size), Size), Size))
             Me.Location = ptNewLocation
+            boolMouseDown = False
         End If
     End Sub
 

@@ -149,6 +149,22 @@ Public Class EntriesSchedulerTests
             Assert.Equal(1, cboEdit.Items.Count)
             Assert.Empty(frm.cb_VideoSource1_Network_AddressList.Items)
             Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
+
+            ' An entry added and then changed in the second output's editor is changed in both lists, and its
+            ' remove link removes it from that editor and both lists.
+            frm.cb_VideoSource2_Network_EditPresets_AddressList.SelectedIndex = 0
+            frm.txt_VideoSource2_Network_EditPresets_DeviceName.Text = "Cam B"
+            frm.txt_VideoSource2_Network_EditPresets_DeviceURL.Text = "rtsp:str64740camb/live"
+            Click(frm.btn_VideoSource2_Network_EditPresets_Device_SaveDevice)
+            frm.txt_VideoSource2_Network_EditPresets_DeviceName.Text = "Cam C"
+            Click(frm.btn_VideoSource2_Network_EditPresets_Device_SaveDevice)
+            For Each cboX As ComboBox In {frm.cb_VideoSource1_Network_AddressList, frm.cb_VideoSource2_Network_AddressList}
+                Assert.Equal("Cam C", cboX.Items.Cast(Of ComboboxItem)().Single().Text)
+            Next
+            ClickRemoveLink(frm.ll_VideoSource2_Network_EditPresets_RemovePreset, frm.cb_VideoSource2_Network_EditPresets_AddressList)
+            Assert.Equal(1, frm.cb_VideoSource2_Network_EditPresets_AddressList.Items.Count)
+            Assert.Empty(frm.cb_VideoSource1_Network_AddressList.Items)
+            Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
         Finally
             tmrX.Stop()
             frm.Close()

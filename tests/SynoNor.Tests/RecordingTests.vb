@@ -41,8 +41,17 @@ Public Class RecordingTests
         End Using
     End Function
 
+    ''' <summary>The machine's time zone, as a user sets it (Nothing: the system's own).</summary>
+    Private Shared Sub SetZone(ByVal strZone As String)
+        Environment.SetEnvironmentVariable("TZ", strZone)
+        TimeZoneInfo.ClearCachedData()
+    End Sub
+
     <Fact>
     Public Sub RecordingWritesItsFileCountsPausesAndIsJoinedAtStop()
+        ' On a clock west of UTC (the recording keeps its start time in UTC).
+        Dim strZone As String = Environment.GetEnvironmentVariable("TZ")
+        SetZone("America/New_York")
         Dim frm As frmMain = ReadyForm("t1")
         Try
             frm.chkRecordMeeting.Checked = True
@@ -73,7 +82,14 @@ Public Class RecordingTests
             Assert.Equal(1, objRec.PartNo(0))
             Pump(1500)
 
-            Click(frm.btnStartRecording)
+            ' The stop does not wait on the clock: the zone is set back only if it still waits after a minute.
+            Dim dtStop As Date = Date.UtcNow
+            Using tmrZone As New Timer With {.Interval = 60000}
+                AddHandler tmrZone.Tick, Sub() SetZone(strZone)
+                tmrZone.Start()
+                Click(frm.btnStartRecording)
+            End Using
+            Assert.True(Date.UtcNow.Subtract(dtStop).TotalSeconds < 60)
             ' Job 9: the two parts are joined into one file, whose blank picture ends with the sound; the parts are removed.
             Assert.True(IO.File.Exists(objRec.FnP_PostFlatten(0)))
             Assert.InRange(Seconds(objRec.FnP_PostFlatten(0)), 3.0, 12.0)
@@ -81,6 +97,7 @@ Public Class RecordingTests
             Assert.False(IO.File.Exists(objRec.FnP(0)))
             Assert.Equal("str26400", frm.btnStartRecording.Text)
         Finally
+            SetZone(strZone)
             CloseForm(frm)
         End Try
     End Sub
@@ -155,16 +172,34 @@ Public Class RecordingTests
         Process.Start("mount", "-t tmpfs -o size=16m tmpfs " & strSmallDrive).WaitForExit()
         Dim objOut As IO.TextWriter = Console.Out
         Dim objLog As New IO.StringWriter()
+        ' Started before the form, this timer answers No before FormRunner's closer reaches the question.
+        Dim blnNo As Boolean = False
+        Dim tmrNo As New Timer With {.Interval = 1}
+        AddHandler tmrNo.Tick, Sub()
+                                   For Each frmX As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) blnNo AndAlso f.Modal).ToList()
+                                       blnNo = False
+                                       frmX.DialogResult = DialogResult.No
+                                   Next
+                               End Sub
+        tmrNo.Start()
         Dim frm As frmMain = ReadyForm("t7")
         Try
             Prop.BaseMP4Path = strSmallDrive & "/"
             frm.mi_EnableDiskSpaceChecking.PerformClick()
+            ' Answered No, the question cancels the start and the record button is enabled again.
+            blnNo = True
+            Click(frm.btnStartRecording)
+            Pump(500)
+            Assert.False(blnNo)
+            Assert.Null(Rec(frm))
+            Assert.True(frm.btnStartRecording.Enabled)
             Console.SetOut(objLog)
             ' The question is closed unanswered, so the recording goes on and logs the question.
             Click(frm.btnStartRecording)
             Pump(1000)
             Assert.Contains("str62323str61970" & strSmallDrive, objLog.ToString())
         Finally
+            tmrNo.Dispose()
             Console.SetOut(objOut)
             CloseForm(frm)
             Prop.BaseMP4Path = ""

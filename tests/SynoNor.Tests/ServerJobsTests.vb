@@ -151,6 +151,19 @@ Public Class ServerJobsTests
                 Assert.Equal(dgv.Columns.Count, dgv.Rows(0).Cells.Count)
                 Assert.Equal({"str82993", "str83061", "str28479", "str83084"}, {frm.colStatus, frm.colView, frm.colDelete, frm.colInfo}.Select(Function(c) dgv.Rows(0).Cells(c.Index).Value))
                 Assert.IsType(Of DataGridViewTextBoxCell)(dgv.Rows(0).Cells(frm.colInfo.Index))
+                ' A recording changed after it was made, its length kept, fails its checksum when the tab lists it again.
+                Dim strChanged As String = RowFile(frm, 1)
+                Dim bytKept As Byte() = File.ReadAllBytes(strChanged)
+                Dim bytChanged As Byte() = CType(bytKept.Clone(), Byte())
+                bytChanged(bytChanged.Length \ 2) = CByte(bytChanged(bytChanged.Length \ 2) Xor 255)
+                For Each bytX As Byte() In {bytChanged, bytKept}
+                    File.WriteAllBytes(strChanged, bytX)
+                    frm.tabMain.SelectedTab = frm.tp_Details
+                    frm.tabMain.SelectedTab = frm.tp_Publish
+                    Pump(300)
+                    Dim drgrChanged As DataGridViewRow = dgv.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(frm.colMP4File.Index).Value) = strChanged)
+                    Assert.Equal(If(bytX Is bytChanged, "str83008str82780", "str82993"), drgrChanged.Cells(frm.colStatus.Index).Value)
+                Next
                 Dim strWaiting As String = RowFile(frm, 1)
                 ClickCell(dgv, 1, frm.colToEncodeItem.Index)
                 ClickPublish(frm)

@@ -169,8 +169,8 @@ Public Class SourcesTests
         End Try
     End Sub
 
-    Private Shared Sub RaiseMouse(ByVal ctl As Control, ByVal strEvent As String, ByVal x As Integer, ByVal y As Integer)
-        GetType(Control).GetMethod(strEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    Private Shared Sub RaiseMouse(ByVal ctl As Control, ByVal strEvent As String, ByVal x As Integer, ByVal y As Integer, Optional ByVal btn As MouseButtons = MouseButtons.Left)
+        GetType(Control).GetMethod(strEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {New MouseEventArgs(btn, 1, x, y, 0)})
     End Sub
 
     <Fact>
@@ -188,6 +188,13 @@ Public Class SourcesTests
             RaiseMouse(frmRegion.pb_Resize, "OnMouseUp", 45, 25)
             Assert.Equal(New Size(szBefore.Width + 40, szBefore.Height + 20), frmRegion.Size)
             Assert.Equal(New Point(140, 120), frmRegion.Location)
+            ' A right-button click on the grip or the label then neither resizes nor moves the window.
+            Dim rectBefore As Rectangle = frmRegion.Bounds
+            RaiseMouse(frmRegion.pb_Resize, "OnMouseDown", 5, 5, MouseButtons.Right)
+            RaiseMouse(frmRegion.pb_Resize, "OnMouseUp", 25, 15, MouseButtons.Right)
+            RaiseMouse(frmRegion.lbl_Instructions, "OnMouseDown", 30, 30, MouseButtons.Right)
+            RaiseMouse(frmRegion.lbl_Instructions, "OnMouseUp", 60, 40, MouseButtons.Right)
+            Assert.Equal(rectBefore, frmRegion.Bounds)
             Dim rectExpected As New Rectangle(frmRegion.Location, frmRegion.Size)
             frmRegion.btn_OK.PerformClick()
             Assert.True(frmRegion.globBoolRegionSelectedOK)

@@ -52,4 +52,29 @@ Public Class StartTests
             End Try
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Ini.txt beside the program, in the form Ini.subParseIni reads: auto sign-in set to false stays off, a
+    ''' decimal audio adjustment keeps its point, and the working folder it names is made.
+    ''' </summary>
+    <Fact>
+    Public Sub IniSettingsAreAppliedWithTheirValues()
+        Dim strIni As String = IO.Path.Combine(Application.StartupPath, "Ini.txt")
+        Dim strFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "synonor-wf-" & Guid.NewGuid().ToString("N"))
+        IO.File.WriteAllLines(strIni, {"AUTO_AUTH=false", "AUDIO_SYNC_ADJUSTMENT=1.5", "WORKING_FOLDER=<" & strFolder & "[<"})
+        Dim frm As frmMain = StartMainForm()
+        Try
+            Assert.False(frm.chkAutoLogin.Checked)
+            Assert.Equal("1.5", frm.tbAudioSyncAdjustment.Text)
+            Assert.True(IO.Directory.Exists(strFolder & "[1"))
+        Finally
+            frm.Close()
+            Pump(500)
+            frm.Dispose()
+            IO.File.Delete(strIni)
+            Ini.AUDIO_SYNC_ADJUSTMENT = ""
+            Ini.WORKING_FOLDER = ""
+            If IO.Directory.Exists(strFolder & "[1") Then IO.Directory.Delete(strFolder & "[1")
+        End Try
+    End Sub
 End Class
