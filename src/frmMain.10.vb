@@ -167,8 +167,8 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' lngT holds the step that failed: 1 no parts, 2 parts list not written, 3 join failed, 4 egv
-    ''' failed, 5 output missing or unverified; 0 means every step succeeded.
+    ''' lngT holds the step that failed: 1 no parts, 2 parts list not written, 3 join failed, 4 the finished
+    ''' file not queued for publishing, 5 output missing or unverified; 0 means every step succeeded.
     ''' </summary>
     Private Sub RunEncodeJob()
         'This sub joins the recorded parts, if possible, and then performs the PostFlatten.
@@ -177,7 +177,7 @@ Partial Public Class frmMain
 
             If globActiveRecording.IsDualEncode Then
                 ' The offset is stored before any parts are gathered.
-                globActiveRecording.DualEncodeOffsetSecs = eqk()
+                globActiveRecording.DualEncodeOffsetSecs = globIntDualEncodeGlobalOffset
             End If
 
             Dim lngT As Integer = 0
@@ -228,9 +228,9 @@ Partial Public Class frmMain
 
                     For iCount2 As Integer = 0 To arrFlattenface(iCount).Count - 1
                         Dim strFlattenface As String = CStr(arrFlattenface(iCount).Item(iCount2))
-                        ' Each part path is replaced by what efg returns, and the join list and
+                        ' Each part path is replaced by its full path, and the join list and
                         ' the clean-up below use the replaced paths.
-                        arrFlattenface(iCount).Item(iCount2) = Me.efg(strFlattenface)
+                        arrFlattenface(iCount).Item(iCount2) = Path.GetFullPath(strFlattenface)
                     Next
                 Next
 
@@ -320,9 +320,9 @@ Partial Public Class frmMain
                 Next
             End If
 
-            ' egv runs even after an earlier failure, and its failure replaces any earlier step
+            ' CopyToPublishingQueue runs even after an earlier failure, and its failure replaces any earlier step
             ' number with 4.
-            If Not egv(True) Then
+            If Not CopyToPublishingQueue(True) Then
                 lngT = 4
                 LogInfo("The finished file could not be prepared.")
             End If
@@ -372,8 +372,8 @@ Partial Public Class frmMain
 
                 ' The scheduled-task tidy-up in this method happens only on the failure path.
                 If globBoolScheduleActive Then
-                    eqg("Tidying up after scheduled task.")
-                    eqf()
+                    SetScheduledItemState("Tidying up after scheduled task.")
+                    UpdatePendingRows()
                 End If
                 ' A failure returns here, so the closing check and the tidy-up below are never
                 ' reached.
@@ -384,7 +384,7 @@ Partial Public Class frmMain
                 Exit Sub
             End If
             SetOutputFile("Completely tidy up after file rebuild.")
-            eij(globActiveRecording.FnP_PostFlatten(0))
+            subStatus(globActiveRecording.FnP_PostFlatten(0))
         Catch ex As Exception
             LogIssue(ex, "")
         End Try
@@ -392,8 +392,8 @@ Partial Public Class frmMain
 
     Private Sub ClearStatus(sender As Object, e As EventArgs)
         Try
-            ' An empty string is passed to eij to clear the status.
-            eij("")
+            ' An empty string is passed to subStatus to clear the status.
+            subStatus("")
         Catch ex As Exception
             LogIssue(ex, "")
         End Try
@@ -433,24 +433,9 @@ Partial Public Class frmMain
         subLog("Schedule: " & strText)
     End Sub
 
-    Private Function eqk() As Integer
-        Return globIntDualEncodeGlobalOffset
-    End Function
-
-    ''' <summary>
-    ''' A part's full path, as the concat list needs it.
-    ''' </summary>
-    Friend Function efg(ByVal strPart As String) As String
-        Return Path.GetFullPath(strPart)
-    End Function
-
     Private Sub subStatus(ByVal strText As String)
         subLog(strText)
         tsslStatus.Text = strText
-    End Sub
-
-    Private Sub eij(ByVal strFnP As String)
-        subStatus(strFnP)
     End Sub
 
     ''' <summary>
@@ -491,14 +476,14 @@ Partial Public Class frmMain
     ''' Puts the finished file in the publishing folder for the queue: a copy named by its stream id
     ''' plus the video extension key, and beside it the data file PrepareUploadFile checks.
     ''' </summary>
-    Private Function egv(ByVal blnForPublishing As Boolean) As Boolean
+    Private Function CopyToPublishingQueue(ByVal blnForPublishing As Boolean) As Boolean
         Try
             If Not blnForPublishing OrElse Not File.Exists(globActiveRecording.FnP_PostFlatten(0)) Then Return False
             Directory.CreateDirectory(FileNames.PublishFolder)
             Dim strData As String = Path.Combine(FileNames.PublishFolder, CStr(CInt(Date.Now.Subtract(#1/1/2020#).TotalSeconds)))
             File.Copy(globActiveRecording.FnP_PostFlatten(0), strData & App.Instances.StringResolver.drc(6820), True)
             Dim strJson As String = "{""" & App.Instances.StringResolver.drc(82446) & """:""" & Path.GetFileName(strData) & """,""" & App.Instances.StringResolver.drc(82614) & """:""" & indBasics.getBase64string(strData & App.Instances.StringResolver.drc(6820)) & """,""" & App.Instances.StringResolver.drc(82877) & """:""" & globStrAuthToken & """,""" & App.Instances.StringResolver.drc(82888) & """:" & CStr(Date.Now.AddDays(7).Ticks) & "}"
-            File.WriteAllText(strData, strJson, App.Instances.ProcessArgsProvider.lar())
+            File.WriteAllText(strData, strJson, System.Text.Encoding.UTF8)
             Return True
         Catch ex As Exception
             LogIssue(ex, "")

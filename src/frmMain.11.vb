@@ -70,7 +70,7 @@ Partial Public Class frmMain
                 If indBasics.funcFileExists(Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio)) Then
                     boolAudio = False
                 Else
-                    LogInternal(SingletonHolder296.itv(String.Concat(StringResolver.drc(81457), Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio), StringResolver.drc(81601), Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio))), "")
+                    LogInternal(New Exception(String.Concat(StringResolver.drc(81457), Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio), StringResolver.drc(81601), Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio))), "")
                 End If
             End If
 
@@ -230,7 +230,7 @@ Partial Public Class frmMain
             ' A read failure does not leave the function here. strData stays empty, so the
             ' check below ends it with its own message.
             Try
-                strData = InstanceHolder304.ijo(Singleton403.fsg(EncoderPathSource.ofj), strCurrentDataEvneren, ProcessArgsProvider.lar())
+                strData = My.Computer.FileSystem.ReadAllText(strCurrentDataEvneren, System.Text.Encoding.UTF8)
             Catch exCh As Exception
                 strErrorMsg = String.Concat(StringResolver.drc(82313), indBasics.ExtractExceptionMessage(exCh))
             End Try
@@ -250,7 +250,7 @@ Partial Public Class frmMain
                 Exit Try
             End If
 
-            Dim strFileName As String = CStr(JsonValueReader.grr(strData, StringResolver.drc(82446)))
+            Dim strFileName As String = CStr(JsonValueReader.GetValue(strData, StringResolver.drc(82446)))
             If strFileName = "" Then
                 strErrorMsg = StringResolver.drc(82459)
                 Exit Try
@@ -267,18 +267,18 @@ Partial Public Class frmMain
                 Exit Try
             End If
 
-            Dim strMP4Hash As String = CStr(JsonValueReader.grr(strData, StringResolver.drc(82614)))
+            Dim strMP4Hash As String = CStr(JsonValueReader.GetValue(strData, StringResolver.drc(82614)))
             If strMP4Hash = "" Then
                 strErrorMsg = StringResolver.drc(82629)
                 Exit Try
             End If
 
-            Dim strSubtitleHash As String = CStr(JsonValueReader.grr(strData, StringResolver.drc(82672)))
+            Dim strSubtitleHash As String = CStr(JsonValueReader.GetValue(strData, StringResolver.drc(82672)))
             Dim strSubtitleFile As String = ""
             If strSubtitleHash <> "" Then
                 strSubtitleFile = String.Concat(strCurrentDataEvneren, StringResolver.drc(82687))
                 If Not indBasics.funcFileExists(strSubtitleFile) Then
-                    LogInternal(SingletonHolder296.itv(String.Concat(StringResolver.drc(82702), IO.Path.GetFileName(strMP4File), StringResolver.drc(82751))), "")
+                    LogInternal(New Exception(String.Concat(StringResolver.drc(82702), IO.Path.GetFileName(strMP4File), StringResolver.drc(82751))), "")
                     strSubtitleFile = ""
                 End If
             End If
@@ -303,9 +303,9 @@ Partial Public Class frmMain
 
             ' The ByRef token is set before the expiry check, so it keeps a value even when an
             ' error is returned.
-            strAccessToken = CStr(SingletonHolder100.gzl(Trim(CStr(JsonValueReader.grr(strData, StringResolver.drc(82877)))), StringResolver.drc(62760), IntConstants.dqv(35200)))
+            strAccessToken = TextRemover.RemoveAll(Trim(CStr(JsonValueReader.GetValue(strData, StringResolver.drc(82877)))), StringResolver.drc(62760), IntConstants.dqv(35200))
             ' IsNumeric also accepts decimal text, which CLng then rounds to whole ticks.
-            If Not IsNumeric(JsonValueReader.grr(strData, StringResolver.drc(82888)).ToString) Then
+            If Not IsNumeric(JsonValueReader.GetValue(strData, StringResolver.drc(82888)).ToString) Then
                 strErrorMsg = StringResolver.drc(82903)
                 Exit Try
             End If
@@ -313,7 +313,7 @@ Partial Public Class frmMain
             ' New Date(Long) reads the value as ticks of 100 ns since 0001-01-01; for example,
             ' 621355968000000000 gives 1970-01-01 00:00. A value that does not fit a Long
             ' makes CLng throw, which the Catch below turns into an error result.
-            dtTokenExpires = New Date(CLng(JsonValueReader.grr(strData, StringResolver.drc(82888)).ToString))
+            dtTokenExpires = New Date(CLng(JsonValueReader.GetValue(strData, StringResolver.drc(82888)).ToString))
             ' The success text is set only after every check has passed.
             strErrorMsg = StringResolver.drc(24186)
             strNextStatus = String.Concat(strNextStatus, StringResolver.drc(82946), Date.Now.Subtract(dtStart).TotalMilliseconds.ToString(StringResolver.drc(7771)))
@@ -430,12 +430,12 @@ Partial Public Class frmMain
             ' If several rows match, the last matching row's message wins. An error message
             ' takes the place of the info message.
             For Each objRow As DataGridViewRow In lstRows
-                If SingletonHolder419.jwo(SingletonHolder100.gzl(objRow.Cells(colStatus.Index).Value.ToString, "", IntConstants.dqv(35340))).ToLower.Contains(StringResolver.drc(80508)) Then
+                If TextRemover.RemoveAll(objRow.Cells(colStatus.Index).Value.ToString, "", IntConstants.dqv(35340)).ToLower.Contains(StringResolver.drc(80508)) Then
                     If globBoolScheduleActive Then
                         subScheduleLog(StringResolver.drc(83508))
                     End If
                     strMsgError = StringResolver.drc(83579)
-                ElseIf SingletonHolder419.jwo(SingletonHolder100.gzl(objRow.Cells(colStatus.Index).Value.ToString, "", IntConstants.dqv(35344))).ToLower.StartsWith(StringResolver.drc(83747)) Then
+                ElseIf TextRemover.RemoveAll(objRow.Cells(colStatus.Index).Value.ToString, "", IntConstants.dqv(35344)).ToLower.StartsWith(StringResolver.drc(83747)) Then
                     strMsgInfo = StringResolver.drc(83764)
                 End If
             Next
@@ -459,7 +459,7 @@ Partial Public Class frmMain
         btnPublish.Enabled = IntConstants.dqv(35388) <> 0
         dgvListView.Enabled = IntConstants.dqv(35392) <> 0
         If boolAutoPublishing Then
-            InstanceHolder026.hcs(ParentWindow, IntConstants.dqv(35396) <> 0)
+            ParentWindow.Visible = IntConstants.dqv(35396) <> 0
         End If
     End Sub
 

@@ -388,7 +388,7 @@ Partial Public Class frmMain
                 Prop.lstErrors.Clear()
                 Exit Sub
             End If
-            If Prop.lstErrors.Count = 0 OrElse Not File.Exists(Path.GetFullPath(EncoderPathSource.EncoderPath)) Then
+            If Prop.lstErrors.Count = 0 OrElse Not File.Exists(Path.GetFullPath(Application.ExecutablePath)) Then
                 Exit Sub
             End If
             Dim thrdErrorReport As New Thread(AddressOf OnDataMessageReceived)

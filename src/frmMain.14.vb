@@ -13,73 +13,73 @@ Partial Public Class frmMain
             Dim sourceCombo As ComboBox = CType(sender, ComboBox)
 
             ' Only a real selection is handled
-            If TextComparer.AreEqual(Singleton320.GetSelection(sourceCombo), StringResolver.GetString(596), IntConstants.GetValue(38904) <> 0) OrElse App.Instances.StringComparer.Compare(SingletonHolder082.ToText(ComboTextReader.ReadValue(sourceCombo, "")), StringResolver.GetString(92978), IntConstants.GetValue(38908) <> 0) = 0 Then
+            If TextComparer.AreEqual(sourceCombo.Text, StringResolver.GetString(596), IntConstants.GetValue(38904) <> 0) OrElse String.Compare(CStr(funcGetComboboxSelectedValue(sourceCombo, "")), StringResolver.GetString(92978), IntConstants.GetValue(38908) <> 0) = 0 Then
                 Exit Sub
             End If
 
-            Dim recordLink As LinkLabel = InstanceHolder197.GetControl(Me)
-            Dim deviceText As TextBox = InstanceHolder353.GetControl(Me)
-            Dim videoCombo As ComboBox = InstanceHolder3222.GetControl(Me)
-            Dim audioCombo As ComboBox = InstanceHolder249.GetControl(Me)
-            Dim waveOutCombo As ComboBox = InstanceHolder1662.GetControl(Me)
-            Dim useOutputCheck As CheckBox = InstanceHolder4213.GetControl(Me)
+            Dim recordLink As LinkLabel = ll_VideoSource1_Quality_RemovePreset
+            Dim deviceText As TextBox = txt_VideoSource1_Quality_PresetName
+            Dim videoCombo As ComboBox = cb_VideoSource1_Preset_Framerate
+            Dim audioCombo As ComboBox = cb_VideoSource1_Preset_Bitrate
+            Dim waveOutCombo As ComboBox = cb_VideoSource1_Preset_OutputWidth
+            Dim useOutputCheck As CheckBox = cb_VideoSource1_Preset_ConstantBitrate
 
             ' Second output
-            If StringMatcher.Matches(LabelAccessor.GetName(CType(sender, Control)), StringResolver.GetString(87859)) Then
+            If CType(sender, Control).Name.Contains(StringResolver.GetString(87859)) Then
                 ' All six controls are swapped together. Swapping only some would let one
                 ' output's entry write into the other output's fields.
-                recordLink = InstanceHolder101.GetControl(Me)
-                deviceText = InstanceHolder153.GetControl(Me)
-                videoCombo = ControlAccessor02.GetControl(Me)
-                audioCombo = InstanceHolder205.GetControl(Me)
-                waveOutCombo = ControlAccessor03.GetControl(Me)
-                useOutputCheck = ControlAccessor04.GetControl(Me)
+                recordLink = ll_VideoSource2_Quality_RemovePreset
+                deviceText = txt_VideoSource2_Quality_PresetName
+                videoCombo = cb_VideoSource2_Preset_Framerate
+                audioCombo = cb_VideoSource2_Preset_Bitrate
+                waveOutCombo = cb_VideoSource2_Preset_OutputWidth
+                useOutputCheck = cb_VideoSource2_Preset_ConstantBitrate
             End If
 
-            InstanceHolder2402.SetEnabled(recordLink, sourceCombo.SelectedIndex > IntConstants.GetValue(38912))
-            InstanceHolder3113.SetChecked(useOutputCheck, IntConstants.GetValue(38916) <> 0)
+            recordLink.Enabled = sourceCombo.SelectedIndex > IntConstants.GetValue(38912)
+            useOutputCheck.Checked = IntConstants.GetValue(38916) <> 0
 
             ' Index 0 is the slot for a new entry, not a stored one. ValidateAndAddEntry
             ' appends a new item whenever index 0 is selected, so there is nothing to load
             ' here.
             If sourceCombo.SelectedIndex = 0 Then
-                Singleton283.SetText(deviceText, "")
-                ComboSelector.SelectItem(videoCombo, StringResolver.GetString(92985))
-                ComboSelector.SelectItem(audioCombo, StringResolver.GetString(92992))
-                ComboSelector.SelectItem(waveOutCombo, StringResolver.GetString(92999))
+                deviceText.Text = ""
+                subSelectComboboxItemByValue(videoCombo, StringResolver.GetString(92985))
+                subSelectComboboxItemByValue(audioCombo, StringResolver.GetString(92992))
+                subSelectComboboxItemByValue(waveOutCombo, StringResolver.GetString(92999))
             Else
-                Singleton283.SetText(deviceText, CStr(ComboDisplayReader.GetDisplay(sourceCombo)))
+                deviceText.Text = CStr(funcGetComboboxSelectedText(sourceCombo))
 
                 ' Select the matching video input, audio input and audio output
-                Dim videoLookup As Object = CallByName(ComboTextReader.ReadValue(sourceCombo, ""), StringResolver.GetString(93004), CallType.Get, StringResolver.GetString(58313))
-                ComboSelector.SelectItem(videoCombo, CStr(videoLookup(IntConstants.GetValue(38936))))
-                Dim audioLookup As Object = CallByName(ComboTextReader.ReadValue(sourceCombo, ""), StringResolver.GetString(93004), CallType.Get, StringResolver.GetString(58313))
-                ComboSelector.SelectItem(audioCombo, CStr(audioLookup(IntConstants.GetValue(38956))))
-                Dim waveOutLookup As Object = CallByName(ComboTextReader.ReadValue(sourceCombo, ""), StringResolver.GetString(93004), CallType.Get, StringResolver.GetString(58313))
-                ComboSelector.SelectItem(waveOutCombo, CStr(waveOutLookup(IntConstants.GetValue(38976))))
+                Dim videoLookup As Object = CallByName(funcGetComboboxSelectedValue(sourceCombo, ""), StringResolver.GetString(93004), CallType.Get, StringResolver.GetString(58313))
+                subSelectComboboxItemByValue(videoCombo, CStr(videoLookup(IntConstants.GetValue(38936))))
+                Dim audioLookup As Object = CallByName(funcGetComboboxSelectedValue(sourceCombo, ""), StringResolver.GetString(93004), CallType.Get, StringResolver.GetString(58313))
+                subSelectComboboxItemByValue(audioCombo, CStr(audioLookup(IntConstants.GetValue(38956))))
+                Dim waveOutLookup As Object = CallByName(funcGetComboboxSelectedValue(sourceCombo, ""), StringResolver.GetString(93004), CallType.Get, StringResolver.GetString(58313))
+                subSelectComboboxItemByValue(waveOutCombo, CStr(waveOutLookup(IntConstants.GetValue(38976))))
 
                 ' Use output device flag
-                Dim lineText As String = SingletonHolder419.ToText(ComboTextReader.ReadValue(sourceCombo, ""))
+                Dim lineText As String = CStr(funcGetComboboxSelectedValue(sourceCombo, ""))
                 ' The flag is read only when the stored text has more parts than the count
                 ' checked here. Otherwise the check state set before the branch stays. This
                 ' lets a shorter stored line load without reading the flag.
                 If lineText.Split(ChrW(IntConstants.GetValue(38988))).Length > IntConstants.GetValue(38992) Then
-                    Dim flagLookup As Object = CallByName(ComboTextReader.ReadValue(sourceCombo, ""), StringResolver.GetString(93004), CallType.Get, StringResolver.GetString(58313))
-                    InstanceHolder3113.SetChecked(useOutputCheck, TextComparer.AreEqual(flagLookup(IntConstants.GetValue(39012)), StringResolver.GetString(13151), IntConstants.GetValue(39016) <> 0))
+                    Dim flagLookup As Object = CallByName(funcGetComboboxSelectedValue(sourceCombo, ""), StringResolver.GetString(93004), CallType.Get, StringResolver.GetString(58313))
+                    useOutputCheck.Checked = TextComparer.AreEqual(flagLookup(IntConstants.GetValue(39012)), StringResolver.GetString(13151), IntConstants.GetValue(39016) <> 0)
                 End If
             End If
         Catch ex As Exception
             ' Errors go to the shared handler instead of leaving the event. Work done before
             ' the failure stays applied.
-            SingletonHolder374.HandleError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
     Private Sub RefreshControlEnabledState(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            InstanceHolder2402.SetEnabled(ControlAccessor12.GetControl(Me), InstanceHolder0643.GetControl(Me).SelectedIndex > IntConstants.GetValue(39020))
+            ll_VideoSource2_Network_EditPresets_RemovePreset.Enabled = cb_VideoSource2_Network_EditPresets_AddressList.SelectedIndex > IntConstants.GetValue(39020)
         Catch ex As Exception
-            SingletonHolder374.HandleError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -90,18 +90,18 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub RebuildComboSelections(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Dim sourceCombo As ComboBox = InstanceHolder145.GetControl(Me)
-            Dim firstTarget As ComboBox = InstanceHolder0183.GetControl(Me)
-            Dim secondTarget As ComboBox = InstanceHolder2782.GetControl(Me)
-            If sender Is ControlAccessor05.GetControl(Me) Then
-                sourceCombo = InstanceHolder4293.GetControl(Me)
-                firstTarget = InstanceHolder2782.GetControl(Me)
-                secondTarget = InstanceHolder0183.GetControl(Me)
+            Dim sourceCombo As ComboBox = cb_VideoSource1_Quality_PresetEditor
+            Dim firstTarget As ComboBox = cboVideoQuality1
+            Dim secondTarget As ComboBox = cboVideoQuality2
+            If sender Is btn_VideoSource2_Quality_AddPreset_Close Then
+                sourceCombo = cb_VideoSource2_Quality_PresetEditor
+                firstTarget = cboVideoQuality2
+                secondTarget = cboVideoQuality1
             End If
 
             ' Read before the lists are cleared, because Clear drops the selection and its
             ' value.
-            Dim selectedValue As String = CStr(InstanceHolder2732.GetItemValue(secondTarget))
+            Dim selectedValue As String = CStr(SelectedItemReader.GetDescription(secondTarget))
 
             ' Fallback chain for the index to select: first the source's selection offset by a
             ' constant. If that is too low, the first target's current selection. If still too
@@ -125,16 +125,16 @@ Partial Public Class frmMain
             Dim item As ComboboxItem
             For index As Integer = IntConstants.GetValue(39052) To sourceCombo.Items.Count - IntConstants.GetValue(39048) Step IntConstants.GetValue(39056)
                 item = TryCast(sourceCombo.Items(index), ComboboxItem)
-                firstTarget.Items.Add(InstanceHolder052.CreateItem(ItemNameReader.GetName(item), CStr(ItemTextReader.GetText(item)), Singleton363.GetValue(item), Nothing))
-                secondTarget.Items.Add(InstanceHolder052.CreateItem(ItemNameReader.GetName(item), CStr(ItemTextReader.GetText(item)), Singleton363.GetValue(item), Nothing))
+                firstTarget.Items.Add(New ComboboxItem(item.Text, item.Value, item.Description, Nothing))
+                secondTarget.Items.Add(New ComboboxItem(item.Text, item.Value, item.Description, Nothing))
             Next index
 
             ' Search the previous selection again
             Dim isFound As Boolean = IntConstants.GetValue(39060) <> 0
             For Each entry As ComboboxItem In secondTarget.Items
-                If TextComparer.AreEqual(Singleton363.GetValue(entry), selectedValue, IntConstants.GetValue(39064) <> 0) Then
+                If TextComparer.AreEqual(entry.Description, selectedValue, IntConstants.GetValue(39064) <> 0) Then
                     isFound = IntConstants.GetValue(39068) <> 0
-                    InstanceHolder1252.SelectItem(secondTarget, entry)
+                    secondTarget.SelectedItem = entry
                     Exit For
                 End If
             Next entry
@@ -154,15 +154,15 @@ Partial Public Class frmMain
                 firstTarget.SelectedIndex = startIndex
             End If
 
-            If sender Is InstanceHolder1142.GetControl(Me) Then
-                InstanceHolder026.SetState(InstanceHolder3532.GetControl(Me), IntConstants.GetValue(39084) <> 0)
+            If sender Is btn_VideoSource2_Quality_AddPreset_Close Then
+                pnl_TPVideoQuality2_PresetEditor.Visible = IntConstants.GetValue(39084) <> 0
             Else
-                InstanceHolder026.SetState(InstanceHolder072.GetControl(Me), IntConstants.GetValue(39088) <> 0)
+                pnl_TPVideoQuality1_PresetEditor.Visible = IntConstants.GetValue(39088) <> 0
             End If
 
             RefreshStreamingState()
         Catch ex As Exception
-            SingletonHolder374.HandleError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -172,23 +172,23 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub ValidateAndAddEntry(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Dim targetCombo As CustomComboBox = InstanceHolder145.GetControl(Me)
-            Dim entryName As String = InstanceHolder2432.GetText(InstanceHolder353.GetControl(Me))
-            Dim videoValue As String = CStr(ComboTextReader.ReadValue(InstanceHolder3222.GetControl(Me), ""))
-            Dim audioValue As String = CStr(ComboTextReader.ReadValue(InstanceHolder249.GetControl(Me), ""))
-            Dim waveOutValue As String = CStr(ComboTextReader.ReadValue(InstanceHolder1662.GetControl(Me), ""))
-            Dim useOutputCheck As CheckBox = InstanceHolder4213.GetControl(Me)
-            If sender Is ControlAccessor01.GetControl(Me) Then
-                targetCombo = InstanceHolder4293.GetControl(Me)
-                entryName = InstanceHolder2432.GetText(InstanceHolder153.GetControl(Me))
-                videoValue = CStr(ComboTextReader.ReadValue(ControlAccessor02.GetControl(Me), ""))
-                audioValue = CStr(ComboTextReader.ReadValue(InstanceHolder205.GetControl(Me), ""))
-                waveOutValue = CStr(ComboTextReader.ReadValue(ControlAccessor03.GetControl(Me), ""))
-                useOutputCheck = ControlAccessor04.GetControl(Me)
+            Dim targetCombo As CustomComboBox = cb_VideoSource1_Quality_PresetEditor
+            Dim entryName As String = txt_VideoSource1_Quality_PresetName.Text
+            Dim videoValue As String = CStr(funcGetComboboxSelectedValue(cb_VideoSource1_Preset_Framerate, ""))
+            Dim audioValue As String = CStr(funcGetComboboxSelectedValue(cb_VideoSource1_Preset_Bitrate, ""))
+            Dim waveOutValue As String = CStr(funcGetComboboxSelectedValue(cb_VideoSource1_Preset_OutputWidth, ""))
+            Dim useOutputCheck As CheckBox = cb_VideoSource1_Preset_ConstantBitrate
+            If sender Is btn_VideoSource2_Quality_AddPreset_Save Then
+                targetCombo = cb_VideoSource2_Quality_PresetEditor
+                entryName = txt_VideoSource2_Quality_PresetName.Text
+                videoValue = CStr(funcGetComboboxSelectedValue(cb_VideoSource2_Preset_Framerate, ""))
+                audioValue = CStr(funcGetComboboxSelectedValue(cb_VideoSource2_Preset_Bitrate, ""))
+                waveOutValue = CStr(funcGetComboboxSelectedValue(cb_VideoSource2_Preset_OutputWidth, ""))
+                useOutputCheck = cb_VideoSource2_Preset_ConstantBitrate
             End If
 
             ' An empty name stops here, before any item is added or changed.
-            If App.Instances.StringComparer.Compare(entryName, "", IntConstants.GetValue(39092) <> 0) = 0 Then
+            If String.Compare(entryName, "", IntConstants.GetValue(39092) <> 0) = 0 Then
                 Dim nameAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(93015), CType(IntConstants.GetValue(39096), MessageBoxButtons), CType(IntConstants.GetValue(39100), MessageBoxIcon), IntConstants.GetValue(39104) <> 0)
                 Exit Sub
             End If
@@ -197,7 +197,7 @@ Partial Public Class frmMain
             For index As Integer = IntConstants.GetValue(39112) To targetCombo.Items.Count - IntConstants.GetValue(39108) Step IntConstants.GetValue(39132)
                 Dim item As ComboboxItem = TryCast(targetCombo.Items(index), ComboboxItem)
                 If index <> targetCombo.SelectedIndex Then
-                    If App.Instances.StringComparer.Compare(TextNormalizer.Normalize(SingletonHolder082.ToText(ItemNameReader.GetName(item))), TextNormalizer.Normalize(SingletonHolder082.ToText(entryName)), IntConstants.GetValue(39116) <> 0) = 0 Then
+                    If String.Compare(Trim(item.Text).ToLower(), Trim(entryName).ToLower(), IntConstants.GetValue(39116) <> 0) = 0 Then
                         Dim duplicateAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(93086), CType(IntConstants.GetValue(39120), MessageBoxButtons), CType(IntConstants.GetValue(39124), MessageBoxIcon), IntConstants.GetValue(39128) <> 0)
                         Exit Sub
                     End If
@@ -208,21 +208,21 @@ Partial Public Class frmMain
             ' converted as its value, and selects it. The lines below then overwrite its name
             ' and text, so the new and edit paths share one update.
             If targetCombo.SelectedIndex = 0 Then
-                Dim createdAt As DateTime = DateTimeProvider.GetNow()
-                targetCombo.Items.Add(InstanceHolder052.CreateItem(StringResolver.GetString(93268), "", FileTimeConverter.Convert(createdAt), Nothing))
+                Dim createdAt As DateTime = DateTime.Now
+                targetCombo.Items.Add(New ComboboxItem(StringResolver.GetString(93268), "", createdAt.ToFileTime(), Nothing))
                 targetCombo.SelectedIndex = targetCombo.Items.Count - IntConstants.GetValue(39136)
             End If
 
             ' Update the selected entry
-            InstanceHolder1212.SetName(CType(targetCombo.SelectedItem, ComboboxItem), entryName)
+            CType(targetCombo.SelectedItem, ComboboxItem).Text = entryName
             Dim selectedEntry As ComboboxItem = CType(targetCombo.SelectedItem, ComboboxItem)
             ' Fields are joined in a fixed order that OnSourceComboChanged reads back by
             ' position. Adding or reordering fields here must be mirrored there.
-            ItemTextWriter.SetText(selectedEntry, videoValue & StringResolver.GetString(58313) & audioValue & StringResolver.GetString(58313) & waveOutValue & StringResolver.GetString(58313) & Singleton196.Format(CheckBoxCheckedReader.IsChecked(useOutputCheck)))
+            selectedEntry.Value = videoValue & StringResolver.GetString(58313) & audioValue & StringResolver.GetString(58313) & waveOutValue & StringResolver.GetString(58313) & If(useOutputCheck.Checked, "1", "0")
             ' Refresh so the list shows the changed name.
             ComboRefresher.Refresh(targetCombo)
         Catch ex As Exception
-            SingletonHolder374.HandleError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -232,12 +232,12 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub RemoveSelectedEntry(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Try
-            Dim targetCombo As ComboBox = InstanceHolder145.GetControl(Me)
-            Dim otherCombo As ComboBox = InstanceHolder2782.GetControl(Me)
+            Dim targetCombo As ComboBox = cb_VideoSource1_Quality_PresetEditor
+            Dim otherCombo As ComboBox = cboVideoQuality2
             Dim outputNumber As Integer = IntConstants.GetValue(39168)
-            If sender Is InstanceHolder101.GetControl(Me) Then
-                targetCombo = InstanceHolder4293.GetControl(Me)
-                otherCombo = InstanceHolder0183.GetControl(Me)
+            If sender Is ll_VideoSource2_Quality_RemovePreset Then
+                targetCombo = cb_VideoSource2_Quality_PresetEditor
+                otherCombo = cboVideoQuality1
                 outputNumber = IntConstants.GetValue(39172)
             End If
 
@@ -247,14 +247,14 @@ Partial Public Class frmMain
                 Exit Sub
             End If
 
-            Dim targetValue As String = CStr(InstanceHolder2732.GetItemValue(targetCombo))
-            Dim otherValue As String = CStr(InstanceHolder2732.GetItemValue(otherCombo))
+            Dim targetValue As String = CStr(SelectedItemReader.GetDescription(targetCombo))
+            Dim otherValue As String = CStr(SelectedItemReader.GetDescription(otherCombo))
 
             ' While the form state reads true, an entry whose value equals the one selected in
             ' the other list is refused instead of removed.
-            If ConditionChecker.IsTrue(FormStateReader.Read(Me)) Then
-                If App.Instances.StringComparer.Compare(targetValue, otherValue, IntConstants.GetValue(39192) <> 0) = 0 Then
-                    Dim conflictAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(93275) & SingletonHolder262.Format(outputNumber) & StringResolver.GetString(93417) & SingletonHolder262.Format(outputNumber) & StringResolver.GetString(93528), CType(IntConstants.GetValue(39220), MessageBoxButtons), CType(IntConstants.GetValue(39224), MessageBoxIcon), IntConstants.GetValue(39228) <> 0)
+            If rbDualSource.Checked Then
+                If String.Compare(targetValue, otherValue, IntConstants.GetValue(39192) <> 0) = 0 Then
+                    Dim conflictAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(93275) & CStr(outputNumber) & StringResolver.GetString(93417) & CStr(outputNumber) & StringResolver.GetString(93528), CType(IntConstants.GetValue(39220), MessageBoxButtons), CType(IntConstants.GetValue(39224), MessageBoxIcon), IntConstants.GetValue(39228) <> 0)
                     Exit Sub
                 End If
             End If
@@ -270,7 +270,7 @@ Partial Public Class frmMain
             ' Only a user's choice raises SelectionChangeCommitted: the new-entry slot's fields are set here.
             OnSourceComboChanged(targetCombo, EventArgs.Empty)
         Catch ex As Exception
-            SingletonHolder374.HandleError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -283,18 +283,18 @@ Partial Public Class frmMain
         Try
             Dim valueText As String = ""
             If outputIndex = 0 Then
-                BuildDisplayText = CStr(ComboTextReader.ReadValue(ControlAccessor06.GetControl(Me), ""))
-                valueText = CStr(InstanceHolder2732.GetItemValue(ControlAccessor06.GetControl(Me)))
+                BuildDisplayText = CStr(funcGetComboboxSelectedValue(cb_VideoSource1_Network_AddressList, ""))
+                valueText = CStr(SelectedItemReader.GetDescription(cb_VideoSource1_Network_AddressList))
             Else
-                BuildDisplayText = CStr(ComboTextReader.ReadValue(Singleton308.GetControl(Me), ""))
-                valueText = CStr(InstanceHolder2732.GetItemValue(Singleton308.GetControl(Me)))
+                BuildDisplayText = CStr(funcGetComboboxSelectedValue(cb_VideoSource2_Network_AddressList, ""))
+                valueText = CStr(SelectedItemReader.GetDescription(cb_VideoSource2_Network_AddressList))
             End If
 
-            If App.Instances.StringComparer.Compare(valueText, "", IntConstants.GetValue(39252) <> 0) <> 0 Then
+            If String.Compare(valueText, "", IntConstants.GetValue(39252) <> 0) <> 0 Then
                 ' The transformed value is used only when it is not empty. Otherwise the plain
                 ' combo text is returned.
-                valueText = TextTransformer.Apply(valueText, IntConstants.GetValue(39256))
-                If App.Instances.StringComparer.Compare(valueText, "", IntConstants.GetValue(39260) <> 0) <> 0 Then
+                valueText = funcDecrypt2(valueText, IntConstants.GetValue(39256))
+                If String.Compare(valueText, "", IntConstants.GetValue(39260) <> 0) <> 0 Then
                     ' Keeps the text up to the first separator, the same string
                     ' SaveEntryChanges requires in entry text. The two parts taken from the
                     ' value are inserted after it, followed by the rest of the original text.
@@ -304,7 +304,7 @@ Partial Public Class frmMain
                 End If
             End If
         Catch ex As Exception
-            SingletonHolder374.HandleError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Function
 
@@ -315,31 +315,31 @@ Partial Public Class frmMain
     Private Sub ApplySelectionChange(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             Dim sourceCombo As ComboBox = TryCast(sender, ComboBox)
-            Dim deviceLabel As Label = ControlAccessor07.GetControl(Me)
-            Dim displayText As TextBox = InstanceHolder169.GetControl(Me)
-            If sourceCombo Is Singleton308.GetControl(Me) Then
-                deviceLabel = InstanceHolder3273.GetControl(Me)
-                displayText = InstanceHolder3433.GetControl(Me)
+            Dim deviceLabel As Label = lbl_VideoSource1_Network_Device_NoDevicesPresent
+            Dim displayText As TextBox = txt_VideoSource1_Network_SelectedDBIDorURL
+            If sourceCombo Is cb_VideoSource2_Network_AddressList Then
+                deviceLabel = lbl_VideoSource2_Network_Device_NoDevicesPresent
+                displayText = txt_VideoSource2_Network_SelectedDBIDorURL
             End If
 
-            LabelStateWriter.SetState(deviceLabel, sourceCombo.Items.Count = IntConstants.GetValue(39304))
+            deviceLabel.Visible = (sourceCombo.Items.Count = IntConstants.GetValue(39304))
 
             If Not globBoolAuthenticatedOK Then
                 Exit Sub
             End If
 
-            Singleton283.SetText(displayText, "")
+            displayText.Text = ""
             ' With no selection the display stays empty. Otherwise it shows the prefixed
             ' selected value when the check passes, or the combo text when it does not.
             If sourceCombo.SelectedItem IsNot Nothing Then
-                If ValueChecker.Check(InstanceHolder412.GetSelectedValue(sourceCombo)) Then
-                    Singleton283.SetText(displayText, CStr(StringResolver.GetString(49620) & InstanceHolder412.GetSelectedValue(sourceCombo)))
+                If IsNumeric(SelectedItemReader.GetId(sourceCombo)) Then
+                    displayText.Text = CStr(StringResolver.GetString(49620) & SelectedItemReader.GetId(sourceCombo))
                 Else
-                    Singleton283.SetText(displayText, CStr(ComboTextReader.ReadValue(sourceCombo, "")))
+                    displayText.Text = CStr(funcGetComboboxSelectedValue(sourceCombo, ""))
                 End If
             End If
         Catch ex As Exception
-            SingletonHolder374.HandleError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -349,36 +349,36 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub SaveEntryChanges(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Dim targetCombo As CustomComboBox = InstanceHolder0862.GetControl(Me)
-            Dim entryName As String = InstanceHolder2432.GetText(InstanceHolder0163.GetControl(Me))
-            Dim entryText As String = InstanceHolder2432.GetText(InstanceHolder2753.GetControl(Me))
-            Dim firstPart As String = InstanceHolder2432.GetText(ControlAccessor08.GetControl(Me))
-            Dim secondPart As String = InstanceHolder2432.GetText(ControlAccessor09.GetControl(Me))
-            If sender Is InstanceHolder271.GetControl(Me) Then
-                targetCombo = InstanceHolder0643.GetControl(Me)
-                entryName = InstanceHolder2432.GetText(InstanceHolder167.GetControl(Me))
-                entryText = InstanceHolder2432.GetText(InstanceHolder2922.GetControl(Me))
-                firstPart = InstanceHolder2432.GetText(Singleton007.GetControl(Me))
-                secondPart = InstanceHolder2432.GetText(InstanceHolder115.GetControl(Me))
+            Dim targetCombo As CustomComboBox = cb_VideoSource1_Network_EditPresets_AddressList
+            Dim entryName As String = txt_VideoSource1_Network_EditPresets_DeviceName.Text
+            Dim entryText As String = txt_VideoSource1_Network_EditPresets_DeviceURL.Text
+            Dim firstPart As String = txt_VideoSource1_Network_EditPresets_DeviceUsername.Text
+            Dim secondPart As String = txt_VideoSource1_Network_EditPresets_DevicePassword.Text
+            If sender Is btn_VideoSource2_Network_EditPresets_Device_SaveDevice Then
+                targetCombo = cb_VideoSource2_Network_EditPresets_AddressList
+                entryName = txt_VideoSource2_Network_EditPresets_DeviceName.Text
+                entryText = txt_VideoSource2_Network_EditPresets_DeviceURL.Text
+                firstPart = txt_VideoSource2_Network_EditPresets_DeviceUsername.Text
+                secondPart = txt_VideoSource2_Network_EditPresets_DevicePassword.Text
             End If
-            Dim previousName As String = CStr(ComboDisplayReader.GetDisplay(targetCombo))
-            Dim previousText As String = CStr(ComboTextReader.ReadValue(targetCombo, ""))
-            Dim previousValue As String = CStr(InstanceHolder2732.GetItemValue(targetCombo))
+            Dim previousName As String = CStr(funcGetComboboxSelectedText(targetCombo))
+            Dim previousText As String = CStr(funcGetComboboxSelectedValue(targetCombo, ""))
+            Dim previousValue As String = CStr(SelectedItemReader.GetDescription(targetCombo))
 
-            If App.Instances.StringComparer.Compare(entryName, "", IntConstants.GetValue(39308) <> 0) = 0 Then
+            If String.Compare(entryName, "", IntConstants.GetValue(39308) <> 0) = 0 Then
                 Dim nameAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(93621), CType(IntConstants.GetValue(39312), MessageBoxButtons), CType(IntConstants.GetValue(39316), MessageBoxIcon), IntConstants.GetValue(39320) <> 0)
                 Exit Sub
             End If
 
             ' Entry text must contain this separator. BuildDisplayText splits on it to place
             ' the two parts.
-            If Not StringMatcher.Matches(entryText, StringResolver.GetString(64740)) Then
+            If Not entryText.Contains(StringResolver.GetString(64740)) Then
                 Dim textAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(93708), CType(IntConstants.GetValue(39324), MessageBoxButtons), CType(IntConstants.GetValue(39328), MessageBoxIcon), IntConstants.GetValue(39332) <> 0)
                 Exit Sub
             End If
 
             ' Both parts are given or neither
-            If App.Instances.StringComparer.Compare(firstPart, "", IntConstants.GetValue(39336) <> 0) = IntConstants.GetValue(39340) Xor App.Instances.StringComparer.Compare(secondPart, "", IntConstants.GetValue(39344) <> 0) = IntConstants.GetValue(39348) Then
+            If String.Compare(firstPart, "", IntConstants.GetValue(39336) <> 0) = IntConstants.GetValue(39340) Xor String.Compare(secondPart, "", IntConstants.GetValue(39344) <> 0) = IntConstants.GetValue(39348) Then
                 Dim partsAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(93956), CType(IntConstants.GetValue(39352), MessageBoxButtons), CType(IntConstants.GetValue(39356), MessageBoxIcon), IntConstants.GetValue(39360) <> 0)
                 Exit Sub
             End If
@@ -389,7 +389,7 @@ Partial Public Class frmMain
             ' Verify the name is unique
             For index As Integer = IntConstants.GetValue(39368) To targetCombo.Items.Count - IntConstants.GetValue(39364) Step IntConstants.GetValue(39388)
                 If index <> targetCombo.SelectedIndex Then
-                    If App.Instances.StringComparer.Compare(TextNormalizer.Normalize(SingletonHolder082.ToText(ItemNameReader.GetName(CType(targetCombo.Items(index), ComboboxItem)))), TextNormalizer.Normalize(SingletonHolder082.ToText(entryName)), IntConstants.GetValue(39372) <> 0) = 0 Then
+                    If String.Compare(Trim(CStr(CType(targetCombo.Items(index), ComboboxItem).Text)).ToLower(), Trim(entryName).ToLower(), IntConstants.GetValue(39372) <> 0) = 0 Then
                         Dim duplicateAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(93086), CType(IntConstants.GetValue(39376), MessageBoxButtons), CType(IntConstants.GetValue(39380), MessageBoxIcon), IntConstants.GetValue(39384) <> 0)
                         Exit Sub
                     End If
@@ -399,8 +399,8 @@ Partial Public Class frmMain
             entryValue = ""
             ' With no parts the stored value stays empty. Otherwise the parts are joined with
             ' the same separator BuildDisplayText splits on.
-            If App.Instances.StringComparer.Compare(firstPart, "", IntConstants.GetValue(39392) <> 0) <> 0 Then
-                entryValue = SingletonHolder413.Extract(SingletonHolder366.Combine(firstPart, StringResolver.GetString(93614), secondPart), IntConstants.GetValue(39396))
+            If String.Compare(firstPart, "", IntConstants.GetValue(39392) <> 0) <> 0 Then
+                entryValue = funcEncrypt2(firstPart & StringResolver.GetString(93614) & secondPart, IntConstants.GetValue(39396))
             End If
 
             isNew = IntConstants.GetValue(39400) <> 0
@@ -408,55 +408,55 @@ Partial Public Class frmMain
             ' isNew routes the change to an add instead of an update in the lists below.
             If targetCombo.SelectedIndex = 0 Then
                 isNew = IntConstants.GetValue(39404) <> 0
-                targetCombo.Items.Add(InstanceHolder052.CreateItem(StringResolver.GetString(93268), "", "", Nothing))
+                targetCombo.Items.Add(New ComboboxItem(StringResolver.GetString(93268), "", "", Nothing))
                 targetCombo.SelectedIndex = targetCombo.Items.Count - IntConstants.GetValue(39408)
             End If
 
-            InstanceHolder1212.SetName(CType(targetCombo.SelectedItem, ComboboxItem), entryName)
-            ItemTextWriter.SetText(CType(targetCombo.SelectedItem, ComboboxItem), entryText)
-            ItemValueWriter.SetValue(CType(targetCombo.SelectedItem, ComboboxItem), entryValue)
+            CType(targetCombo.SelectedItem, ComboboxItem).Text = entryName
+            CType(targetCombo.SelectedItem, ComboboxItem).Value = entryText
+            CType(targetCombo.SelectedItem, ComboboxItem).Description = entryValue
             ComboRefresher.Refresh(targetCombo)
 
             If isNew Then
                 ' Add the entry to both lists
-                Dim listCombo As ComboBox = ControlAccessor06.GetControl(Me)
+                Dim listCombo As ComboBox = cb_VideoSource1_Network_AddressList
                 ' Two passes: the first uses the first list combo and the second switches to
                 ' the other, so both receive the same item.
                 For pass As Integer = IntConstants.GetValue(39412) To IntConstants.GetValue(39424) Step IntConstants.GetValue(39420)
                     If pass = IntConstants.GetValue(39416) Then
-                        listCombo = Singleton308.GetControl(Me)
+                        listCombo = cb_VideoSource2_Network_AddressList
                     End If
-                    listCombo.Items.Add(InstanceHolder052.CreateItem(entryName, entryText, entryValue, Nothing))
+                    listCombo.Items.Add(New ComboboxItem(entryName, entryText, entryValue, Nothing))
                 Next pass
             Else
                 ' Update the entry in both lists
                 Dim previousKey As String = previousName & StringResolver.GetString(7719) & previousText & StringResolver.GetString(7719) & previousValue
-                Dim listCombo As ComboBox = ControlAccessor06.GetControl(Me)
+                Dim listCombo As ComboBox = cb_VideoSource1_Network_AddressList
                 For pass As Integer = IntConstants.GetValue(39452) To IntConstants.GetValue(39512) Step IntConstants.GetValue(39508)
                     If pass = IntConstants.GetValue(39456) Then
-                        listCombo = Singleton308.GetControl(Me)
+                        listCombo = cb_VideoSource2_Network_AddressList
                     End If
                     Dim isUpdated As Boolean = IntConstants.GetValue(39460) <> 0
                     ' Searches from the last item. Only the first match from the end is
                     ' updated.
                     For index As Integer = listCombo.Items.Count - IntConstants.GetValue(39464) To IntConstants.GetValue(39480) Step IntConstants.GetValue(39476)
                         Dim item As ComboboxItem = TryCast(listCombo.Items(index), ComboboxItem)
-                        If TextComparer.AreEqual(previousKey, ItemNameReader.GetName(item) & StringResolver.GetString(7719) & ItemTextReader.GetText(item) & StringResolver.GetString(7719) & Singleton363.GetValue(item), IntConstants.GetValue(39468) <> 0) Then
+                        If TextComparer.AreEqual(previousKey, item.Text & StringResolver.GetString(7719) & item.Value & StringResolver.GetString(7719) & item.Description, IntConstants.GetValue(39468) <> 0) Then
                             isUpdated = IntConstants.GetValue(39472) <> 0
-                            InstanceHolder1212.SetName(item, entryName)
-                            ItemTextWriter.SetText(item, entryText)
-                            ItemValueWriter.SetValue(item, entryValue)
+                            item.Text = entryName
+                            item.Value = entryText
+                            item.Description = entryValue
                             Exit For
                         End If
                     Next index
                     ' A missing match is reported, not raised, and the other pass still runs.
                     If Not isUpdated Then
-                        SingletonHolder225.Report(StringResolver.GetString(94045) & previousKey & StringResolver.GetString(94134) & NameFormatter.Format(LabelAccessor.GetName(listCombo)) & StringResolver.GetString(94187))
+                        subLog(StringResolver.GetString(94045) & previousKey & StringResolver.GetString(94134) & listCombo.Name & StringResolver.GetString(94187))
                     End If
                 Next pass
             End If
         Catch ex As Exception
-            SingletonHolder374.HandleError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -466,30 +466,30 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub ApplyEntryToTarget(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Try
-            Dim sourceCombo As ComboBox = InstanceHolder0862.GetControl(Me)
-            Dim otherCombo As ComboBox = Singleton308.GetControl(Me)
-            Dim lockOption As RadioButton = ControlAccessor10.GetControl(Me)
+            Dim sourceCombo As ComboBox = cb_VideoSource1_Network_EditPresets_AddressList
+            Dim otherCombo As ComboBox = cb_VideoSource2_Network_AddressList
+            Dim lockOption As RadioButton = rb_VideoSource2_UseNetwork
             Dim outputNumber As Integer = IntConstants.GetValue(39516)
-            If sender Is ControlAccessor12.GetControl(Me) Then
-                sourceCombo = InstanceHolder0643.GetControl(Me)
-                otherCombo = ControlAccessor06.GetControl(Me)
-                lockOption = ControlAccessor11.GetControl(Me)
+            If sender Is ll_VideoSource2_Network_EditPresets_RemovePreset Then
+                sourceCombo = cb_VideoSource2_Network_EditPresets_AddressList
+                otherCombo = cb_VideoSource1_Network_AddressList
+                lockOption = rb_VideoSource1_UseNetwork
                 outputNumber = IntConstants.GetValue(39520)
             End If
 
             ' The key is built before removal, because RemoveAt changes the selection the key
             ' is read from.
-            Dim entryKey As String = CStr(ComboDisplayReader.GetDisplay(sourceCombo) & StringResolver.GetString(7719) & ComboTextReader.ReadValue(sourceCombo, "") & StringResolver.GetString(7719) & InstanceHolder2732.GetItemValue(sourceCombo))
+            Dim entryKey As String = CStr(funcGetComboboxSelectedText(sourceCombo) & StringResolver.GetString(7719) & funcGetComboboxSelectedValue(sourceCombo, "") & StringResolver.GetString(7719) & SelectedItemReader.GetDescription(sourceCombo))
 
             ' The conflict check applies only when all of these hold: the selection is past
             ' the threshold, the form state is true, the lock option is checked, and the other
             ' list has a selection. It refuses removal when both selections have the same key.
             If sourceCombo.SelectedIndex > IntConstants.GetValue(39524) Then
-                If ConditionChecker.IsTrue(FormStateReader.Read(Me)) Then
-                    If InstanceHolder290.IsChecked(lockOption) Then
+                If rbDualSource.Checked Then
+                    If lockOption.Checked Then
                         If otherCombo.SelectedItem IsNot Nothing Then
-                            If TextComparer.AreEqual(ComboDisplayReader.GetDisplay(otherCombo) & StringResolver.GetString(7719) & ComboTextReader.ReadValue(otherCombo, "") & StringResolver.GetString(7719) & InstanceHolder2732.GetItemValue(otherCombo), entryKey, IntConstants.GetValue(39528) <> 0) Then
-                                Dim conflictAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(94238) & SingletonHolder262.Format(outputNumber) & StringResolver.GetString(94396) & SingletonHolder262.Format(outputNumber) & StringResolver.GetString(93528), CType(IntConstants.GetValue(39556), MessageBoxButtons), CType(IntConstants.GetValue(39560), MessageBoxIcon), IntConstants.GetValue(39564) <> 0)
+                            If TextComparer.AreEqual(funcGetComboboxSelectedText(otherCombo) & StringResolver.GetString(7719) & funcGetComboboxSelectedValue(otherCombo, "") & StringResolver.GetString(7719) & SelectedItemReader.GetDescription(otherCombo), entryKey, IntConstants.GetValue(39528) <> 0) Then
+                                Dim conflictAnswer As DialogResult = ShowMessageBox(StringResolver.GetString(94238) & CStr(outputNumber) & StringResolver.GetString(94396) & CStr(outputNumber) & StringResolver.GetString(93528), CType(IntConstants.GetValue(39556), MessageBoxButtons), CType(IntConstants.GetValue(39560), MessageBoxIcon), IntConstants.GetValue(39564) <> 0)
                                 Exit Sub
                             End If
                         End If
@@ -509,17 +509,17 @@ Partial Public Class frmMain
             End If
 
             ' Remove the entry from both lists
-            Dim listCombo As ComboBox = ControlAccessor06.GetControl(Me)
+            Dim listCombo As ComboBox = cb_VideoSource1_Network_AddressList
             For pass As Integer = IntConstants.GetValue(39592) To IntConstants.GetValue(39664) Step IntConstants.GetValue(39660)
                 If pass = IntConstants.GetValue(39596) Then
-                    listCombo = Singleton308.GetControl(Me)
+                    listCombo = cb_VideoSource2_Network_AddressList
                 End If
                 Dim isRemoved As Boolean = IntConstants.GetValue(39600) <> 0
                 ' Searches from the last item and stops after the first removal, so only one
                 ' matching copy is removed per list.
                 For index As Integer = listCombo.Items.Count - IntConstants.GetValue(39604) To IntConstants.GetValue(39632) Step IntConstants.GetValue(39628)
                     Dim item As ComboboxItem = TryCast(listCombo.Items(index), ComboboxItem)
-                    If TextComparer.AreEqual(ItemNameReader.GetName(item) & StringResolver.GetString(7719) & ItemTextReader.GetText(item) & StringResolver.GetString(7719) & Singleton363.GetValue(item), entryKey, IntConstants.GetValue(39608) <> 0) Then
+                    If TextComparer.AreEqual(item.Text & StringResolver.GetString(7719) & item.Value & StringResolver.GetString(7719) & item.Description, entryKey, IntConstants.GetValue(39608) <> 0) Then
                         isRemoved = IntConstants.GetValue(39612) <> 0
                         listCombo.Items.Remove(item)
                         ' An existing valid selection is kept. Otherwise a fixed index is
@@ -538,11 +538,11 @@ Partial Public Class frmMain
                 Next index
                 ' A key not found in a list is reported, and the next pass still runs.
                 If Not isRemoved Then
-                    SingletonHolder225.Report(StringResolver.GetString(94568) & entryKey & StringResolver.GetString(94645) & NameFormatter.Format(LabelAccessor.GetName(listCombo)) & StringResolver.GetString(94187))
+                    subLog(StringResolver.GetString(94568) & entryKey & StringResolver.GetString(94645) & listCombo.Name & StringResolver.GetString(94187))
                 End If
             Next pass
         Catch ex As Exception
-            SingletonHolder374.HandleError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 

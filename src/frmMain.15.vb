@@ -7,24 +7,24 @@ Partial Public Class frmMain
 
     Private Sub OnStartClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim startDate As Date = InstanceHolder3032.GetStart(monMainCalendar.SelectionRange)
+            Dim startDate As Date = monMainCalendar.SelectionRange.Start
             ' The date is built from the calendar's three date parts and the hour and minute combos.
-            startDate = New Date(DatePartReader.ReadPart(startDate), SingletonHolder401.ReadPart(startDate), SingletonHolder219.ReadPart(startDate), CInt(ComboSelectionReader.GetSelection(cboPlanHour)), CInt(ComboSelectionReader.GetSelection(cboPlanMinute)), 0)
+            startDate = New Date(startDate.Year, startDate.Month, startDate.Day, CInt(cboPlanHour.Text), CInt(cboPlanMinute.Text), 0)
 
-            Dim nowDate As Date = ClockSource.GetTime()
+            Dim nowDate As Date = Date.Now
             Dim elapsed As TimeSpan = nowDate.Subtract(startDate)
             ' A slot whose start lies at least this far in the past is refused.
-            If SingletonHolder271.ReadTotal(elapsed) >= IntConstants.GetDouble(40876) Then
+            If elapsed.TotalSeconds >= IntConstants.GetDouble(40876) Then
                 ShowMessageBox(StringResolver.GetString(98441), IntConstants.GetValue(40884), IntConstants.GetValue(40888), IntConstants.GetValue(40892) <> 0)
                 Exit Sub
             End If
 
-            Dim endDate As Date = DateShifter.Shift(startDate, CDbl(txtPlanDiffHour.Text))
+            Dim endDate As Date = startDate.AddHours(CDbl(txtPlanDiffHour.Text))
             If IsNumeric(txtEditedRowIndex.Text) Then
-                If InstanceHolder1363.ToInteger(txtEditedRowIndex.Text) >= IntConstants.GetValue(40896) Then
+                If CInt(txtEditedRowIndex.Text) >= IntConstants.GetValue(40896) Then
                     ' When editing, the end time uses the duration stored in the row, not the text
                     ' box.
-                    endDate = DateShifter.Shift(startDate, CDbl(monScheduleGrid.Rows(InstanceHolder1363.ToInteger(txtEditedRowIndex.Text)).Cells(colScheduleDiffHour.Index).Value))
+                    endDate = startDate.AddHours(CDbl(monScheduleGrid.Rows(CInt(txtEditedRowIndex.Text)).Cells(colScheduleDiffHour.Index).Value))
                 End If
             End If
 
@@ -43,8 +43,8 @@ Partial Public Class frmMain
                 ' A row's start is read back from its id. Rows without a numeric id are never
                 ' checked for overlap.
                 If IsNumeric(strSchedule) Then
-                    Dim dtItemFromDate As Date = InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(strSchedule)))
-                    Dim dtItemToDate As Date = DateShifter.Shift(dtItemFromDate, CDbl(rowSchedule.Cells(colScheduleDiffHour.Index).Value))
+                    Dim dtItemFromDate As Date = funcTicksToDateTime(CLng(CDec(strSchedule)))
+                    Dim dtItemToDate As Date = dtItemFromDate.AddHours(CDbl(rowSchedule.Cells(colScheduleDiffHour.Index).Value))
 
                     Dim hdsItemCollision As Boolean = IntConstants.GetValue(40912) <> 0
 
@@ -80,9 +80,9 @@ Partial Public Class frmMain
             ' Passing 0 as the id makes UpdateRecordingRow derive the id from the start date's
             ' ticks.
             UpdateRecordingRow(startDate, IntConstants.GetValue(40952), 0D)
-            InstanceHolder026.SetState(grpPlanEditor, IntConstants.GetValue(40956) <> 0)
+            grpPlanEditor.Visible = IntConstants.GetValue(40956) <> 0
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -90,29 +90,29 @@ Partial Public Class frmMain
         Try
             lblPlanEditorTitle.Text = StringResolver.GetString(99033) & duration & StringResolver.GetString(99112)
             ' A date before the calendar's current date resets the calendar to today instead.
-            If DateOnlyReader.GetDate(selectedDate) < CalendarDateReader.GetDate(monMainCalendar) Then
-                If ProcessFlagChecker.IsActive() Then
-                    ProcessKiller.Execute()
+            If selectedDate.Date < monMainCalendar.TodayDate Then
+                If EncoderProcessChecker.IsRunning() Then
+                    EncoderProcessKiller.KillAll()
                 End If
-                InstanceHolder126.SetDate(monMainCalendar, DateOnlyReader.GetDate(ClockSource.GetTime()))
-                InstanceHolder1472.SetDate(monMainCalendar.SelectionRange, DateOnlyReader.GetDate(ClockSource.GetTime()))
+                monMainCalendar.SetDate(Date.Now.Date)
+                monMainCalendar.SelectionRange.Start = Date.Now.Date
             Else
-                InstanceHolder126.SetDate(monMainCalendar, DateOnlyReader.GetDate(selectedDate))
-                InstanceHolder1472.SetDate(monMainCalendar.SelectionRange, DateOnlyReader.GetDate(selectedDate))
+                monMainCalendar.SetDate(selectedDate.Date)
+                monMainCalendar.SelectionRange.Start = selectedDate.Date
             End If
             ' The combo indexes are set straight from the hour and minute read from the date.
-            SingletonHolder101.SetSelectedIndex(cboPlanHour, Singleton377.ReadHour(selectedDate))
-            SingletonHolder101.SetSelectedIndex(cboPlanMinute, SingletonHolder297.ReadMinute(selectedDate))
+            cboPlanHour.SelectedIndex = selectedDate.Hour
+            cboPlanMinute.SelectedIndex = selectedDate.Minute
             UpdateTimeRemaining()
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
     Private Sub UpdateRecordingRow(ByVal dtSelectedDate As Date, Optional ByVal intDuration As Integer = -1, Optional ByVal decCaptureId As Decimal = 0D)
         Try
             Dim gridLine As DataGridViewRow = Nothing
-            Dim decLocaCaptureId As Decimal = CaptureIdConverter.ToCaptureId(InstanceHolder4023.GetTicks(dtSelectedDate))
+            Dim decLocaCaptureId As Decimal = CDec(dtSelectedDate.Ticks)
 
             ' A non-numeric value or the reset string set by OnApplyClick and ImportRecordingFiles
             ' means a new row is added. Any other number means the row at that index is edited.
@@ -127,11 +127,11 @@ Partial Public Class frmMain
                         ' Deletion builds the same name and ImportRecordingFiles parses it back,
                         ' so all three must change together. The rename reuses the row's stored
                         ' duration for both names, so an edit moves only the id part.
-                        Singleton351.MoveFile(SingletonHolder080.CombinePath(SingletonHolder132.GetBaseFolder(), StringResolver.GetString(99154), CStr(decOldCaptureId.ToString() & StringResolver.GetString(7722) & gridLine.Cells(colScheduleDiffHour.Index).Value & StringResolver.GetString(99171)), "", "", "", ""), SingletonHolder080.CombinePath(SingletonHolder132.GetBaseFolder(), StringResolver.GetString(99154), CStr(decLocaCaptureId.ToString() & StringResolver.GetString(7722) & gridLine.Cells(colScheduleDiffHour.Index).Value & StringResolver.GetString(99171)), "", "", "", ""))
+                        FileIO.FileSystem.MoveFile(funcCombinePath(Prop.BaseMP4Path, StringResolver.GetString(99154), CStr(decOldCaptureId.ToString() & StringResolver.GetString(7722) & gridLine.Cells(colScheduleDiffHour.Index).Value & StringResolver.GetString(99171)), "", "", "", ""), funcCombinePath(Prop.BaseMP4Path, StringResolver.GetString(99154), CStr(decLocaCaptureId.ToString() & StringResolver.GetString(7722) & gridLine.Cells(colScheduleDiffHour.Index).Value & StringResolver.GetString(99171)), "", "", "", ""))
                     Catch ex As Exception
                         ' A failed rename is only logged, and the row is still updated with the
                         ' new id and hour.
-                        SingletonHolder374.LogError(SingletonHolder296.CreateException(StringResolver.GetString(99277) & Singleton317.Describe(ex)), "")
+                        subLogErr(New Exception(StringResolver.GetString(99277) & ex.Message), "")
                     End Try
                 End If
             Else
@@ -149,10 +149,10 @@ Partial Public Class frmMain
                 ' row in the grid without an id or hour.
                 SaveSettings(IntConstants.GetValue(40972) <> 0)
                 Try
-                    SingletonHolder156.Execute(Singleton403.ResolvePath(EncoderPathSource.Folder), SingletonHolder080.CombinePath(SingletonHolder132.GetBaseFolder(), StringResolver.GetString(99154), decLocaCaptureId.ToString() & StringResolver.GetString(7722) & gridLine.Cells(colScheduleDiffHour.Index).Value & StringResolver.GetString(99171), "", "", "", ""), SingletonHolder413.Slice(InstanceHolder2923.Convert(EncodingSource.GetCurrent()), IntConstants.GetValue(40976)), IntConstants.GetValue(40980) <> 0, OptionSource.GetOptions())
+                    TextFileWriter.Write(My.Computer.FileSystem, funcCombinePath(Prop.BaseMP4Path, StringResolver.GetString(99154), decLocaCaptureId.ToString() & StringResolver.GetString(7722) & gridLine.Cells(colScheduleDiffHour.Index).Value & StringResolver.GetString(99171), "", "", "", ""), Strings.Left(My.Settings.LastInterface, IntConstants.GetValue(40976)), IntConstants.GetValue(40980) <> 0, System.Text.Encoding.UTF8)
                 Catch ex As Exception
-                    SingletonHolder374.LogError(ex, "")
-                    MessageBox.Show(StringResolver.GetString(99180) & SingletonHolder184.GetMessage(ex))
+                    subLogErr(ex, "")
+                    MessageBox.Show(StringResolver.GetString(99180) & ex.Message)
                     Exit Sub
                 End Try
             End If
@@ -171,13 +171,13 @@ Partial Public Class frmMain
             ' Recounting also rewrites every row's state cell.
             UpdatePendingRows(intPendingRows)
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
     Private Sub OnApplyClick(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            InstanceHolder3113.SetState(pnlPlanDetails, IntConstants.GetValue(41004) <> 0)
+            pnlPlanDetails.Enabled = IntConstants.GetValue(41004) <> 0
             Dim strValidation As String = ValidatePlanInput()
             If strValidation <> "" Then
                 ShowMessageBox(StringResolver.GetString(99348) & strValidation, IntConstants.GetValue(41012), IntConstants.GetValue(41016), IntConstants.GetValue(41020) <> 0)
@@ -185,10 +185,10 @@ Partial Public Class frmMain
             End If
             txtEditedRowIndex.Text = StringResolver.GetString(99149)
             ' After a valid apply, the editor goes back to the current time.
-            SetSelectedDate(DateTimeProvider.GetNow(), txtPlanDiffHour.Text)
+            SetSelectedDate(DateTime.Now, txtPlanDiffHour.Text)
             SetEditorState(grpPlanEditor, IntConstants.GetValue(41024) <> 0, IntConstants.GetValue(41028) <> 0)
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -209,9 +209,9 @@ Partial Public Class frmMain
                 If IsNumeric(gridLine.Cells(colScheduleId.Index).Value) Then
                     Dim decLocaCaptureId As Decimal = CDec(gridLine.Cells(colScheduleId.Index).Value)
                     Try
-                        SingletonHolder038.DeleteFile(SingletonHolder080.CombinePath(SingletonHolder132.GetBaseFolder(), StringResolver.GetString(99154), CStr(decLocaCaptureId.ToString() & StringResolver.GetString(7722) & gridLine.Cells(colScheduleDiffHour.Index).Value & StringResolver.GetString(99171)), "", "", "", ""))
+                        System.IO.File.Delete(funcCombinePath(Prop.BaseMP4Path, StringResolver.GetString(99154), CStr(decLocaCaptureId.ToString() & StringResolver.GetString(7722) & gridLine.Cells(colScheduleDiffHour.Index).Value & StringResolver.GetString(99171)), "", "", "", ""))
                     Catch ex As Exception
-                        SingletonHolder374.LogError(SingletonHolder296.CreateException(StringResolver.GetString(99538) & Singleton317.Describe(ex)), "")
+                        subLogErr(New Exception(StringResolver.GetString(99538) & ex.Message), "")
                     End Try
                 End If
 
@@ -223,11 +223,11 @@ Partial Public Class frmMain
                 ' UpdateRecordingRow. Any row removal or sort before the edit is saved shifts
                 ' which row this index points to.
                 txtEditedRowIndex.Text = CStr(gridLine.Index)
-                SetSelectedDate(InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(gridLine.Cells(colScheduleId.Index).Value))), CStr(gridLine.Cells(colScheduleDiffHour.Index).Value))
+                SetSelectedDate(funcTicksToDateTime(CLng(CDec(gridLine.Cells(colScheduleId.Index).Value))), CStr(gridLine.Cells(colScheduleDiffHour.Index).Value))
                 SetEditorState(grpPlanEditor, IntConstants.GetValue(41040) <> 0, IntConstants.GetValue(41044) <> 0)
             End If
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -235,18 +235,18 @@ Partial Public Class frmMain
         Try
             ' The action depends only on the button caption. One caption is ignored, the active
             ' caption turns schedule mode off, and any other caption turns it on.
-            If StringMatcher.Matches(SingletonHolder082.ToText(ButtonCaptionReader.GetCaption(btnScheduleToggle)), StringNormalizer.Normalize(StringResolver.GetString(99609))) Then
+            If btnScheduleToggle.Text.Contains(LCase(Trim(StringResolver.GetString(99609)))) Then
                 Exit Sub
             End If
 
-            If StringMatcher.Matches(SingletonHolder082.ToText(ButtonCaptionReader.GetCaption(btnScheduleToggle)), StringNormalizer.Normalize(StringResolver.GetString(99634))) Then
+            If btnScheduleToggle.Text.Contains(LCase(Trim(StringResolver.GetString(99634)))) Then
                 ' Each branch exits unless the flag agrees with the caption.
                 If Not globBoolScheduleActive Then
                     Exit Sub
                 End If
-                SingletonHolder379.SetCaption(btnScheduleToggle, StringResolver.GetString(99673))
-                ControlRefresher.Apply(btnScheduleToggle)
-                SingletonHolder225.WriteLog(StringResolver.GetString(99702))
+                btnScheduleToggle.Text = StringResolver.GetString(99673)
+                btnScheduleToggle.Refresh()
+                subLog(StringResolver.GetString(99702))
                 ' With no sender, the confirmations and the notice are skipped.
                 If sender IsNot Nothing Then
                     If globActiveRecording IsNot Nothing AndAlso Not globActiveRecording.IsPreview AndAlso Not globActiveRecording.Stopping Then
@@ -260,30 +260,30 @@ Partial Public Class frmMain
                     End If
                     ShowMessageBox(StringResolver.GetString(99967), IntConstants.GetValue(41064), IntConstants.GetValue(41068), IntConstants.GetValue(41072) <> 0)
                 End If
-                ParentSetter.Apply(pnlPlanning, pnlScheduleHost)
+                pnlPlanning.Parent = pnlScheduleHost
                 colBtnEdit.Visible = IntConstants.GetValue(41076) <> 0
                 colBtnDelete.Visible = IntConstants.GetValue(41080) <> 0
                 pnlScheduleList.Anchor = IntConstants.GetValue(41084)
-                ParentSetter.Apply(pnlScheduleList, InstanceHolder438.GetParent(pnlPlanEditorFrame))
-                DimensionSetter.Apply(pnlScheduleList, IntConstants.GetValue(41088))
-                ValueSetter.Apply(pnlScheduleList, IntConstants.GetValue(41092))
-                ControlRefresher.Apply(pnlScheduleList)
-                ControlToggle.SetState(pnlPreview, IntConstants.GetValue(41096) <> 0)
-                ControlToggle.SetState(pnlRecording, IntConstants.GetValue(41100) <> 0)
-                ControlToggle.SetState(pnlOptions, IntConstants.GetValue(41104) <> 0)
-                SingletonHolder379.SetCaption(btnScheduleToggle, StringResolver.GetString(52862))
-                InstanceHolder2402.SetState(btnStartRecording, IntConstants.GetValue(41108) <> 0)
-                InstanceHolder2402.SetState(btnStartPreview, IntConstants.GetValue(41112) <> 0)
-                InstanceHolder2402.SetState(btnSettings, IntConstants.GetValue(41116) <> 0)
-                InstanceHolder2402.SetState(btnSources, IntConstants.GetValue(41120) <> 0)
-                ControlToggle.SetState(lblScheduleActive, IntConstants.GetValue(41124) <> 0)
+                pnlScheduleList.Parent = pnlPlanEditorFrame.Parent
+                pnlScheduleList.Width = IntConstants.GetValue(41088)
+                pnlScheduleList.Height = IntConstants.GetValue(41092)
+                pnlScheduleList.Refresh()
+                pnlPreview.Visible = IntConstants.GetValue(41096) <> 0
+                pnlRecording.Visible = IntConstants.GetValue(41100) <> 0
+                pnlOptions.Visible = IntConstants.GetValue(41104) <> 0
+                btnScheduleToggle.Text = StringResolver.GetString(52862)
+                btnStartRecording.Enabled = IntConstants.GetValue(41108) <> 0
+                btnStartPreview.Enabled = IntConstants.GetValue(41112) <> 0
+                btnSettings.Enabled = IntConstants.GetValue(41116) <> 0
+                btnSources.Enabled = IntConstants.GetValue(41120) <> 0
+                lblScheduleActive.Visible = IntConstants.GetValue(41124) <> 0
                 globBoolScheduleActive = IntConstants.GetValue(41128) <> 0
                 SaveSettings(IntConstants.GetValue(41132) <> 0)
             Else
                 If globBoolScheduleActive Then
                     Exit Sub
                 End If
-                SingletonHolder225.WriteLog(StringResolver.GetString(100008))
+                subLog(StringResolver.GetString(100008))
                 Dim intPendingRows As Integer = IntConstants.GetValue(41136)
                 UpdatePendingRows(intPendingRows)
                 ' Activation is refused when the grid is empty or every row already lies in the
@@ -298,36 +298,36 @@ Partial Public Class frmMain
                         Exit Sub
                     End If
                 End If
-                InstanceHolder026.SetState(pnlPlanEditorFrame, IntConstants.GetValue(41172) <> 0)
+                pnlPlanEditorFrame.Visible = IntConstants.GetValue(41172) <> 0
                 colBtnEdit.Visible = IntConstants.GetValue(41176) <> 0
                 colBtnDelete.Visible = IntConstants.GetValue(41180) <> 0
-                InstanceHolder173.Apply(tabMain, InstanceHolder074.Read(tabMain))
-                ParentSetter.Apply(pnlPlanning, pnlMainHost)
+                tabMain.SelectedTab = tabMain.TabPages(0)
+                pnlPlanning.Parent = pnlMainHost
                 ' The list position comes from the host's size before the list is moved into that
                 ' host.
-                ValueSetter.Apply(pnlScheduleList, SingletonHolder324.Read(pnlScheduleHost) - IntConstants.GetValue(41184))
+                pnlScheduleList.Height = pnlScheduleHost.Height - IntConstants.GetValue(41184)
                 pnlScheduleList.Anchor = IntConstants.GetValue(41188)
-                ParentSetter.Apply(pnlScheduleList, pnlScheduleHost)
-                DimensionSetter.Apply(pnlScheduleList, pnlScheduleHost.Width)
-                ControlRefresher.Apply(pnlScheduleList)
+                pnlScheduleList.Parent = pnlScheduleHost
+                pnlScheduleList.Width = pnlScheduleHost.Width
+                pnlScheduleList.Refresh()
                 ' The recording panel takes the preview panel's parent, anchor and location.
-                ParentSetter.Apply(pnlRecording, SingletonHolder249.GetParent(pnlPreview))
+                pnlRecording.Parent = pnlPreview.Parent
                 pnlRecording.Anchor = pnlPreview.Anchor
-                SingletonHolder269.Apply(pnlRecording, SingletonHolder327.Read(pnlPreview))
-                ControlToggle.SetState(pnlPreview, IntConstants.GetValue(41192) <> 0)
-                ControlToggle.SetState(pnlRecording, IntConstants.GetValue(41196) <> 0)
-                ControlToggle.SetState(pnlOptions, IntConstants.GetValue(41200) <> 0)
-                SingletonHolder379.SetCaption(btnScheduleToggle, StringResolver.GetString(99634))
-                InstanceHolder2402.SetState(btnStartRecording, IntConstants.GetValue(41204) <> 0)
-                InstanceHolder2402.SetState(btnStartPreview, IntConstants.GetValue(41208) <> 0)
-                InstanceHolder2402.SetState(btnSettings, IntConstants.GetValue(41212) <> 0)
-                InstanceHolder2402.SetState(btnSources, IntConstants.GetValue(41216) <> 0)
+                pnlRecording.Location = pnlPreview.Location
+                pnlPreview.Visible = IntConstants.GetValue(41192) <> 0
+                pnlRecording.Visible = IntConstants.GetValue(41196) <> 0
+                pnlOptions.Visible = IntConstants.GetValue(41200) <> 0
+                btnScheduleToggle.Text = StringResolver.GetString(99634)
+                btnStartRecording.Enabled = IntConstants.GetValue(41204) <> 0
+                btnStartPreview.Enabled = IntConstants.GetValue(41208) <> 0
+                btnSettings.Enabled = IntConstants.GetValue(41212) <> 0
+                btnSources.Enabled = IntConstants.GetValue(41216) <> 0
                 globBoolScheduleActive = IntConstants.GetValue(41220) <> 0
-                ControlToggle.SetState(lblScheduleActive, IntConstants.GetValue(41224) <> 0)
+                lblScheduleActive.Visible = IntConstants.GetValue(41224) <> 0
                 RefreshScheduleLayout()
             End If
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -346,26 +346,26 @@ Partial Public Class frmMain
     Private Sub UpdateTimeRemaining()
         Try
             ' Nothing is shown until both an hour and a minute are selected.
-            If monMainCalendar.SelectionRange Is Nothing OrElse InstanceHolder410.GetSelectedIndex(cboPlanHour) = IntConstants.GetValue(41228) OrElse InstanceHolder410.GetSelectedIndex(cboPlanMinute) = IntConstants.GetValue(41232) Then
+            If monMainCalendar.SelectionRange Is Nothing OrElse cboPlanHour.SelectedIndex = IntConstants.GetValue(41228) OrElse cboPlanMinute.SelectedIndex = IntConstants.GetValue(41232) Then
                 Exit Sub
             End If
 
-            Dim dtSelected As Date = InstanceHolder3032.GetStart(monMainCalendar.SelectionRange)
-            dtSelected = New Date(DatePartReader.ReadPart(dtSelected), SingletonHolder401.ReadPart(dtSelected), SingletonHolder219.ReadPart(dtSelected), CInt(ComboSelectionReader.GetSelection(cboPlanHour)), CInt(ComboSelectionReader.GetSelection(cboPlanMinute)), 0)
+            Dim dtSelected As Date = monMainCalendar.SelectionRange.Start
+            dtSelected = New Date(dtSelected.Year, dtSelected.Month, dtSelected.Day, CInt(cboPlanHour.Text), CInt(cboPlanMinute.Text), 0)
 
             Dim remaining As TimeSpan
             ' A past slot shows the time elapsed since it, a future slot the time left until it,
             ' each with its own label text.
-            If dtSelected <= ClockSource.GetTime() Then
-                Dim dtNow As Date = DateTimeProvider.GetNow()
+            If dtSelected <= Date.Now Then
+                Dim dtNow As Date = DateTime.Now
                 remaining = dtNow.Subtract(dtSelected)
-                lblViewSelectedDateHour.Text = StringResolver.GetString(100385) & DurationFormatter.Format(CLng(SingletonHolder141.Round(TimeSpanReader.ReadTotal(remaining))), IntConstants.GetValue(41268) <> 0, IntConstants.GetValue(41272) <> 0, IntConstants.GetValue(41276) <> 0) & StringResolver.GetString(100424)
+                lblViewSelectedDateHour.Text = StringResolver.GetString(100385) & funcSecsToLongTimeString_New(CLng(Math.Round(remaining.TotalSeconds)), IntConstants.GetValue(41268) <> 0, IntConstants.GetValue(41272) <> 0, IntConstants.GetValue(41276) <> 0) & StringResolver.GetString(100424)
             Else
-                remaining = dtSelected.Subtract(DateTimeProvider.GetNow())
-                lblViewSelectedDateHour.Text = StringResolver.GetString(100385) & DurationFormatter.Format(CLng(SingletonHolder141.Round(TimeSpanReader.ReadTotal(remaining))), IntConstants.GetValue(41280) <> 0, IntConstants.GetValue(41284) <> 0, IntConstants.GetValue(41288) <> 0) & StringResolver.GetString(100435)
+                remaining = dtSelected.Subtract(DateTime.Now)
+                lblViewSelectedDateHour.Text = StringResolver.GetString(100385) & funcSecsToLongTimeString_New(CLng(Math.Round(remaining.TotalSeconds)), IntConstants.GetValue(41280) <> 0, IntConstants.GetValue(41284) <> 0, IntConstants.GetValue(41288) <> 0) & StringResolver.GetString(100435)
             End If
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -379,7 +379,7 @@ Partial Public Class frmMain
             For Each gridLine As DataGridViewRow In monScheduleGrid.Rows
                 Dim strSchedule As String = CStr(gridLine.Cells(colScheduleId.Index).Value)
                 If IsNumeric(strSchedule) Then
-                    If InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(strSchedule))) < DateTimeProvider.GetNow() Then
+                    If funcTicksToDateTime(CLng(CDec(strSchedule))) < DateTime.Now Then
                         ' The count is added to the caller's value, so the caller must start it at
                         ' the right base.
                         intPendingRows = intPendingRows + IntConstants.GetValue(41296)
@@ -390,20 +390,20 @@ Partial Public Class frmMain
                 gridLine.Cells(colScheduleState.Index).Value = StringResolver.GetString(82993)
             Next
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
     Private Sub ImportRecordingFiles()
         Try
-            If Not SingletonHolder044.Exists(SingletonHolder080.CombinePath(SingletonHolder132.GetBaseFolder(), StringResolver.GetString(99154), "", "", "", "", "")) Then
+            If Not IO.Directory.Exists(funcCombinePath(Prop.BaseMP4Path, StringResolver.GetString(99154), "", "", "", "", "")) Then
                 Exit Sub
             End If
             ' Reset the edit index so each imported file adds a new row instead of editing one.
             txtEditedRowIndex.Text = StringResolver.GetString(99149)
-            Dim arrFiles As String() = InstanceHolder418.GetFiles(SingletonHolder080.CombinePath(SingletonHolder132.GetBaseFolder(), StringResolver.GetString(99154), "", "", "", "", ""), StringResolver.GetString(100471))
+            Dim arrFiles As String() = System.IO.Directory.GetFiles(funcCombinePath(Prop.BaseMP4Path, StringResolver.GetString(99154), "", "", "", "", ""), StringResolver.GetString(100471))
             For Each strFile As String In arrFiles
-                Dim strName As String = SourceNameReader.GetName(strFile)
+                Dim strName As String = IO.Path.GetFileNameWithoutExtension(strFile)
                 ' Only names that split into the expected number of parts and are numeric once
                 ' separators are removed are imported.
                 If strName.Split(ChrW(IntConstants.GetValue(41312))).Length = IntConstants.GetValue(41316) Then
@@ -411,21 +411,21 @@ Partial Public Class frmMain
                         ' The first part is the capture id, converted back to a date. The second
                         ' part is the duration. A conversion failure stops the whole import,
                         ' because one Try surrounds the loop.
-                        Dim dtRecording As Date = InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(strName.Split(ChrW(IntConstants.GetValue(41328)))(IntConstants.GetValue(41332)))))
+                        Dim dtRecording As Date = funcTicksToDateTime(CLng(CDec(strName.Split(ChrW(IntConstants.GetValue(41328)))(IntConstants.GetValue(41332)))))
                         Dim strDuration As String = CStr(CInt(strName.Split(ChrW(IntConstants.GetValue(41344)))(IntConstants.GetValue(41348))))
-                        Dim dtNow As Date = ClockSource.GetTime()
+                        Dim dtNow As Date = Date.Now
                         Dim age As TimeSpan = dtNow.Subtract(dtRecording)
                         ' Files older than this age are skipped.
-                        If Not (TimeSpanReader.ReadTotal(age) > IntConstants.GetDouble(41352)) Then
+                        If Not (age.TotalSeconds > IntConstants.GetDouble(41352)) Then
                             ' The file's own id is passed on, so the row keeps the id found in the
                             ' file name.
-                            UpdateRecordingRow(dtRecording, Singleton411.ToInteger(strDuration), CDec(strName.Split(ChrW(IntConstants.GetValue(41368)))(IntConstants.GetValue(41372))))
+                            UpdateRecordingRow(dtRecording, CInt(strDuration), CDec(strName.Split(ChrW(IntConstants.GetValue(41368)))(IntConstants.GetValue(41372))))
                         End If
                     End If
                 End If
             Next
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -448,7 +448,7 @@ Partial Public Class frmMain
             ' error is logged, and the width stays as it was.
             colScheduleName.Width = monScheduleGrid.Width - intUsedWidth - IntConstants.GetValue(41384)
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
     Private Sub SetEditorState(ByVal ctlEditor As Control, ByVal blnVisible As Boolean, ByVal blnEnabled As Boolean)
@@ -484,8 +484,8 @@ Partial Public Class frmMain
             Dim blnRecording As Boolean = globActiveRecording IsNot Nothing AndAlso Not globActiveRecording.IsPreview AndAlso Not globActiveRecording.Stopping
             For Each rowSchedule As DataGridViewRow In monScheduleGrid.Rows
                 If Not IsNumeric(rowSchedule.Cells(colScheduleId.Index).Value) Then Continue For
-                Dim dtFrom As Date = InstanceHolder3552.ToDate(InstanceHolder0912.Convert(CDec(rowSchedule.Cells(colScheduleId.Index).Value)))
-                Dim dtTo As Date = DateShifter.Shift(dtFrom, CDbl(rowSchedule.Cells(colScheduleDiffHour.Index).Value))
+                Dim dtFrom As Date = funcTicksToDateTime(CLng(CDec(rowSchedule.Cells(colScheduleId.Index).Value)))
+                Dim dtTo As Date = dtFrom.AddHours(CDbl(rowSchedule.Cells(colScheduleDiffHour.Index).Value))
                 If blnRecording Then
                     If rowSchedule.Index = globIntIndexOfRecordingScheduledItem AndAlso Date.Now >= dtTo Then
                         rowSchedule.Cells(colScheduleState.Index).Value = ScheduledItemStatus.Complete.ToString()
@@ -500,32 +500,9 @@ Partial Public Class frmMain
                 End If
             Next
         Catch ex As Exception
-            SingletonHolder374.LogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
-
-    ''' <summary>
-    ''' The file system the plan files are written with, and the path the error report checks for.
-    ''' </summary>
-    Private NotInheritable Class EncoderPathSource
-        Public Shared ReadOnly Property Folder As Microsoft.VisualBasic.Devices.Computer
-            Get
-                Return My.Computer
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property ofj As Microsoft.VisualBasic.Devices.Computer
-            Get
-                Return Folder
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property EncoderPath As String
-            Get
-                Return Application.ExecutablePath
-            End Get
-        End Property
-    End Class
 #End Region
 
 End Class

@@ -49,24 +49,24 @@ Partial Public Class frmMain
     Private Sub OnFormLoad(sender As Object, e As EventArgs)
 
         Try
-            InstanceHolder030.SetValue(Me, StringResolver.GetString(57034))
-            SingletonHolder440.SetValue(InstanceHolder433.GetValue(Me), IntConstants.GetValue(28880) <> 0)
-            ValueAssigner.SetValue(SingletonHolder280.GetValue(Me), SingletonHolder228.GetValue(Me))
-            ValueAssigner.SetValue(SingletonHolder091.GetValue(Me), SingletonHolder424.GetValue(Me))
+            Text = StringResolver.GetString(57034)
+            lblSectionStatus.Enabled = IntConstants.GetValue(28880) <> 0
+            lblOwner.Text = SystemInformation.UserName
+            lblHeader.Text = ProductName
 
             ' Controls are prepared and the device lists filled before the stored values are
             ' applied further down.
             InitializeControls()
-            FormInvoker.Invoke(Me)
+            Refresh()
             PrepareForm()
             RefreshVideoDevices()
             BuildDeviceList()
 
-            FlagAssigner.SetValue(InstanceHolder3982.GetValue(Me), IntConstants.GetValue(28884) <> 0)
-            FlagAssigner.SetValue(InstanceHolder3962.GetValue(Me), IntConstants.GetValue(28888) <> 0)
-            ValueAssigner.SetValue(ControlAccessor.GetValue(Me), ValueAccessor.GetValue(Me))
+            chkUseProxy.Checked = IntConstants.GetValue(28884) <> 0
+            chkUseSystemProxy.Checked = IntConstants.GetValue(28888) <> 0
+            tbAudioSyncAdjustment.Text = Ini.AUDIO_SYNC_ADJUSTMENT
 
-            ApplyControlValues(InstanceHolder1483.GetValue(Me))
+            ApplyControlValues(SettingsControls)
             UpdateControlStates(Nothing, Nothing)
             SelectCheckedRadioButtons()
             ApplyProxySettings()
@@ -75,12 +75,12 @@ Partial Public Class frmMain
             If pnlMain.Visible Then ReloadIfConnected(True)
             RefreshStatus()
 
-            Singleton075.SetValue(InstanceHolder339.GetValue(Me), InstanceHolder0153.GetValue())
+            lblVersion.Text = Application.ProductVersion
 
             ' The call below runs only when this control's text is not empty; an empty text skips
             ' it.
-            If App.Instances.StringComparer.Compare(InstanceHolder2432.GetValue(TextControlAccessor.GetValue(Me)), "", IntConstants.GetValue(28892) <> 0) <> 0 Then
-                InstanceHolder3472.Invoke(InstanceHolder2432.GetValue(TextControlAccessor.GetValue(Me)))
+            If String.Compare(txtDirectory0.Text, "", IntConstants.GetValue(28892) <> 0) <> 0 Then
+                IO.Directory.CreateDirectory(txtDirectory0.Text)
             End If
 
             ' This runs last, and only if every step above succeeded.
@@ -89,12 +89,12 @@ Partial Public Class frmMain
         Catch ex As Exception
             ' The error is logged before the message box so it is recorded while the box waits for
             ' the user.
-            ExceptionLogger.Log(ex)
-            SingletonHolder374.Invoke(ex, "")
-            Dim response As DialogResult = ShowMessageBox(StringConcatOp.Concat(StringResolver.GetString(57069), SingletonHolder184.GetValue(ex)), CType(IntConstants.GetValue(28896), MessageBoxButtons), CType(IntConstants.GetValue(28900), MessageBoxIcon), IntConstants.GetValue(28904) <> 0)
+            subLog(ex.ToString)
+            subLogErr(ex, "")
+            Dim response As DialogResult = ShowMessageBox(StringResolver.GetString(57069) & ex.Message, CType(IntConstants.GetValue(28896), MessageBoxButtons), CType(IntConstants.GetValue(28900), MessageBoxIcon), IntConstants.GetValue(28904) <> 0)
             ' Cleanup runs before the exit call so it is not skipped.
             CleanupBeforeExit()
-            ApplicationExiter.Run()
+            Application.Exit()
         End Try
 
     End Sub

@@ -297,7 +297,7 @@ Partial Public Class frmMain
             Dim tempBoolFixError As Boolean = RunEncodeAttempt(50)
 
             If Not globBoolDECheck2 Then
-                If Global.App.Instances.ProcessFlagChecker.mma() Then Global.App.Instances.ProcessKiller.mms()
+                If Global.App.Instances.EncoderProcessChecker.IsRunning() Then Global.App.Instances.EncoderProcessKiller.KillAll()
                 Console.WriteLine("frmMain.vb - formClosed" & vbCrLf & vbCrLf & "[IN PROGRESS 25]")
                 Dim sWatchEncoder As DateTime = Date.Now
 

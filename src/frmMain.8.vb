@@ -17,33 +17,33 @@ Partial Public Class frmMain
 
             ' The same value is applied to the form and then copied to the child from fjv.
             ' SetOutputFile later switches both back together.
-            SingletonHolder414.jvj(Me, abe.gyx())
-            SingletonHolder105.hap(Singleton367.fjv(Me), InstanceHolder0672.jij(Me))
+            Cursor = Cursors.WaitCursor
+            WebView21.Cursor = Cursor
 
             'Record time we start
-            Dim dtStart As DateTime = cda.lep()
+            Dim dtStart As DateTime = DateTime.Now
             Dim strError As String
 
             'If the stop routine is still running then wait for it
             If globBoolInSubRecordStop Then
 
-                SingletonHolder225.ida(StringResolver.drc(62430))
+                subLog(StringResolver.drc(62430))
 
                 ' Runs before the wait, so the wait does not start while that process
                 ' condition still holds.
-                If ProcessFlagChecker.mma() Then
-                    ProcessKiller.mms()
+                If EncoderProcessChecker.IsRunning() Then
+                    EncoderProcessKiller.KillAll()
                 End If
 
                 ' Do...Loop While runs the body once even if the flag clears just after the
                 ' test above. When the timeout is reached, the session is not started at all.
                 Do
-                    SingletonHolder031.gjd()
+                    Application.DoEvents()
 
-                    If djv.nsz(SingletonHolder349.jgj(DateTimeProvider.ngw(), dtStart)) >= IntConstants.dqy(29976) Then
-                        SingletonHolder225.ida(StringResolver.drc(62564) & SingletonHolder231.iek(fz.fid(cs.fcb(IntConstants.dqv(29984) <> 0)), StringResolver.drc(11814), IntConstants.dqv(29988) <> 0))
-                        SingletonHolder414.jvj(Me, SingletonHolder180.hsm())
-                        SingletonHolder105.hap(Singleton367.fjv(Me), InstanceHolder0672.jij(Me))
+                    If DateTime.Now.Subtract(dtStart).TotalSeconds >= IntConstants.dqy(29976) Then
+                        subLog(StringResolver.drc(62564) & LineBreakReplacer.Replace(New StackTrace(IntConstants.dqv(29984) <> 0).ToString(), StringResolver.drc(11814), IntConstants.dqv(29988) <> 0))
+                        Cursor = Cursors.Default
+                        WebView21.Cursor = Cursor
                         Return
                     End If
 
@@ -56,30 +56,30 @@ Partial Public Class frmMain
             ' A pending error aborts before any control on screen is changed.
             If strError <> "" Then
                 Dim eventDialogResult As DialogResult = ShowMessageBox(strError, CType(IntConstants.dqv(29996), MessageBoxButtons), CType(IntConstants.dqv(30000), MessageBoxIcon), IntConstants.dqv(30004) <> 0)
-                SingletonHolder414.jvj(Me, SingletonHolder180.hsm())
-                SingletonHolder105.hap(Singleton367.fjv(Me), InstanceHolder0672.jij(Me))
+                Cursor = Cursors.Default
+                WebView21.Cursor = Cursor
                 Return
             End If
 
-            InstanceHolder2402.kcp(InstanceHolder329.imm(Me), IntConstants.dqv(30008) <> 0)
-            InstanceHolder2402.kcp(hi.fkv(Me), IntConstants.dqv(30012) <> 0)
+            btnStartRecording.Enabled = IntConstants.dqv(30008) <> 0
+            btn_Record_PauseResume.Enabled = IntConstants.dqv(30012) <> 0
 
-            SingletonHolder225.ida(StringResolver.drc(62700))
-            SingletonHolder225.ida(SingletonHolder246.ihy(Singleton358.fht(StringResolver.drc(62725), SingletonHolder100.gzl(InstanceHolder2432.kcx(InstanceHolder253.ido(Me)), StringResolver.drc(62760), IntConstants.dqv(30016)))))
+            subLog(StringResolver.drc(62700))
+            subLog(Trim(StringResolver.drc(62725) & TextRemover.RemoveAll(txt_Details_Title.Text, StringResolver.drc(62760), IntConstants.dqv(30016))))
 
             ' A new recording object is made for every session. ProcessRecordingStream reads
             ' IsPreview and BaseFileName from it straight away, so it must exist first.
-            globActiveRecording = InstanceHolder3272.kmv()
+            globActiveRecording = New clsActiveRecording()
 
             'Start recording
             If ProcessRecordingStream(IntConstants.dqv(30020)) Then
-                SingletonHolder379.jnh(hi.fkv(Me), StringResolver.drc(26456))
-                InstanceHolder2402.kcp(InstanceHolder329.imm(Me), IntConstants.dqv(30024) <> 0)
-                SingletonHolder379.jnh(InstanceHolder329.imm(Me), StringResolver.drc(62785))
+                btn_Record_PauseResume.Text = StringResolver.drc(26456)
+                btnStartRecording.Enabled = IntConstants.dqv(30024) <> 0
+                btnStartRecording.Text = StringResolver.drc(62785)
             End If
 
         Catch eX As Exception
-            SingletonHolder374.jmd(eX, "")
+            subLogErr(eX, "")
         End Try
 
     End Sub
@@ -91,15 +91,15 @@ Partial Public Class frmMain
 
     Private Function RunEncodeAttempt(intCaller As Integer) As Boolean
 
-        SingletonHolder160.hnu(IntConstants.dqv(30028))
+        Threading.Thread.Sleep(IntConstants.dqv(30028))
 
         Dim strRunId As String
         Dim boolResult As Boolean
 
         ' The id comes from the current time, so all log lines from one attempt can be matched
         ' up, including a rerun nested inside a session.
-        strRunId = LongToString.ksl(FileTimeConverter.kgd(DateTimeProvider.ngw()))
-        SingletonHolder225.ida(StringResolver.drc(62794) & strRunId)
+        strRunId = CStr(DateTime.Now.ToFileTime())
+        subLog(StringResolver.drc(62794) & strRunId)
         boolResult = IntConstants.dqv(30032) <> 0
 
         Dim boolReset As Boolean
@@ -109,42 +109,42 @@ Partial Public Class frmMain
 
         Try
 
-            SingletonHolder225.ida(StringResolver.drc(62827) & strRunId & StringResolver.drc(62848) & Singleton395.fqi(cdp.lfu(StringResolver.drc(6716)).Length) & StringResolver.drc(62865) & Singleton395.fqi(intCaller))
+            subLog(StringResolver.drc(62827) & strRunId & StringResolver.drc(62848) & Process.GetProcessesByName(StringResolver.drc(6716)).Length.ToString() & StringResolver.drc(62865) & intCaller.ToString())
 
-            SingletonHolder440.kbp(ou.fzu(Me), IntConstants.dqv(30064) <> 0)
-            SingletonHolder440.kbp(SingletonHolder417.jwb(Me), IntConstants.dqv(30068) <> 0)
-            Singleton107.nhm(Me)
+            tmrEncode.Enabled = IntConstants.dqv(30064) <> 0
+            tmrEncodeTest.Enabled = IntConstants.dqv(30068) <> 0
+            EndEncoderProcesses()
 
             ' Exit Try skips only this block. The failure-reason report and the folder pass
             ' below still run.
             If Not IsEncodeDataReady() Then
-                SingletonHolder225.ida(StringResolver.drc(62827) & strRunId & StringResolver.drc(62904))
+                subLog(StringResolver.drc(62827) & strRunId & StringResolver.drc(62904))
                 Exit Try
             End If
 
             ' With no active recording, ggh is still called for the same key before leaving.
             ' The readiness re-check only adds a log line.
             If globActiveRecording Is Nothing Then
-                SingletonHolder225.ida(StringResolver.drc(62827) & strRunId & StringResolver.drc(62941))
-                SingletonHolder019.ggh(StringResolver.drc(6716))
+                subLog(StringResolver.drc(62827) & strRunId & StringResolver.drc(62941))
+                subTerminateAllProcessesWithName(StringResolver.drc(6716))
                 If IsEncodeDataReady() Then
-                    SingletonHolder225.ida(StringResolver.drc(62827) & strRunId & StringResolver.drc(63050))
+                    subLog(StringResolver.drc(62827) & strRunId & StringResolver.drc(63050))
                 End If
                 Exit Try
             End If
 
             boolReset = IntConstants.dqv(30072) <> 0
 
-            For Each intProfile As Integer In InstanceHolder4263.mtt(se.ggr(), StringResolver.drc(63139))
+            For Each intProfile As Integer In NativeMethods.FindChildWindows(NativeMethods.GetDesktopWindow(), StringResolver.drc(63139))
 
                 intDeviceState = IntConstants.dqv(30076)
-                Dim intStateResult As Integer = InstanceHolder2752.kgt(intProfile, intDeviceState)
+                Dim intStateResult As Integer = NativeMethods.GetWindowThreadProcessId(intProfile, intDeviceState)
 
                 If intDeviceState > IntConstants.dqv(30080) Then
-                    If SingletonHolder082.gvf(InstanceHolder3792.ktb(bro.khh(intDeviceState))) = StringResolver.drc(63152) Then
+                    If Process.GetProcessById(intDeviceState).ProcessName = StringResolver.drc(63152) Then
                         boolReset = IntConstants.dqv(30088) <> 0
                         intOutValue = IntConstants.dqv(30112)
-                        Dim intResetResult As Integer = InstanceHolder0152.jch(intProfile, IntConstants.dqv(30092), IntConstants.dqv(30096), IntConstants.dqv(30100), IntConstants.dqv(30104), IntConstants.dqv(30108), intOutValue)
+                        Dim intResetResult As Integer = NativeMethods.SendMessageTimeout(intProfile, IntConstants.dqv(30092), IntConstants.dqv(30096), IntConstants.dqv(30100), IntConstants.dqv(30104), IntConstants.dqv(30108), intOutValue)
                     End If
                 End If
 
@@ -152,11 +152,11 @@ Partial Public Class frmMain
 
             ' A single pause after all resets, not one per profile.
             If boolReset Then
-                Singleton429.fym(IntConstants.dqy(30116))
+                subWait(IntConstants.dqy(30116))
             End If
 
             If Not IsEncodeDataReady() Then
-                SingletonHolder225.ida(StringResolver.drc(62827) & strRunId & StringResolver.drc(63159))
+                subLog(StringResolver.drc(62827) & strRunId & StringResolver.drc(63159))
                 Exit Try
             End If
 
@@ -164,15 +164,15 @@ Partial Public Class frmMain
 
             For intPass = IntConstants.dqv(30128) To IntConstants.dqv(30172) Step IntConstants.dqv(30168)
 
-                For Each intProfileNumber As Integer In InstanceHolder4263.mtt(se.ggr(), StringResolver.drc(63194))
+                For Each intProfileNumber As Integer In NativeMethods.FindChildWindows(NativeMethods.GetDesktopWindow(), StringResolver.drc(63194))
                     ' Reset before each call so a value from the earlier call is not passed
                     ' on.
                     intOutValue = IntConstants.dqv(30152)
-                    Dim intStartResult As Integer = InstanceHolder0152.jch(intProfileNumber, IntConstants.dqv(30132), IntConstants.dqv(30136), IntConstants.dqv(30140), IntConstants.dqv(30144), IntConstants.dqv(30148), intOutValue)
-                    SingletonHolder031.gjd()
+                    Dim intStartResult As Integer = NativeMethods.SendMessageTimeout(intProfileNumber, IntConstants.dqv(30132), IntConstants.dqv(30136), IntConstants.dqv(30140), IntConstants.dqv(30144), IntConstants.dqv(30148), intOutValue)
+                    Application.DoEvents()
                 Next
 
-                Dim dtWaitStart As DateTime = cda.lep()
+                Dim dtWaitStart As DateTime = DateTime.Now
 
                 Do
                     ' Exit For here leaves the outer pass loop, not the Do, because the inner
@@ -181,38 +181,38 @@ Partial Public Class frmMain
 
                     ' Each pass waits up to the timeout and then sends the start command again
                     ' to every profile.
-                    If djv.nsz(SingletonHolder349.jgj(cda.lep(), dtWaitStart)) >= IntConstants.dqy(30156) Then
+                    If DateTime.Now.Subtract(dtWaitStart).TotalSeconds >= IntConstants.dqy(30156) Then
                         Exit Do
                     End If
 
-                    SingletonHolder160.hnu(IntConstants.dqv(30164))
-                    SingletonHolder031.gjd()
+                    Threading.Thread.Sleep(IntConstants.dqv(30164))
+                    Application.DoEvents()
                 Loop
 
             Next
 
             If Not IsEncodeDataReady() Then
-                SingletonHolder225.ida(StringResolver.drc(62827) & strRunId & StringResolver.drc(63223) & If(intPass = IntConstants.dqv(30176), "", StringResolver.drc(63256) & Singleton395.fqi(intPass) & StringResolver.drc(63273)))
+                subLog(StringResolver.drc(62827) & strRunId & StringResolver.drc(63223) & If(intPass = IntConstants.dqv(30176), "", StringResolver.drc(63256) & intPass.ToString() & StringResolver.drc(63273)))
                 Exit Try
             End If
 
             ' Uses floating division, so a zero count gives no exception in this log line.
-            SingletonHolder225.ida(StringResolver.drc(62827) & strRunId & StringResolver.drc(63288) & ckg.ltc(cdp.lfu(StringResolver.drc(6716)).Length / mc.fui(InstanceHolder4263.mtt(se.ggr(), StringResolver.drc(63194)))))
-            SingletonHolder019.ggh(StringResolver.drc(6716))
+            subLog(StringResolver.drc(62827) & strRunId & StringResolver.drc(63288) & CStr(Process.GetProcessesByName(StringResolver.drc(6716)).Length / NativeMethods.FindChildWindows(NativeMethods.GetDesktopWindow(), StringResolver.drc(63194)).Count))
+            subTerminateAllProcessesWithName(StringResolver.drc(6716))
 
             ' The warning is shown only for authenticated, non-preview sessions meeting the
             ' checkbox condition, and it changes the result.
             If globBoolAuthenticatedOK Then
-                If Not CheckBoxCheckedReader.gkz(InstanceHolder097.hli(Me)) OrElse CheckBoxCheckedReader.gkz(InstanceHolder2222.kan(Me)) Then
+                If Not chkLiveBroadcast.Checked OrElse chkRecordMeeting.Checked Then
                     If Not globActiveRecording.IsPreview Then
-                        Dim eventDialogResult As DialogResult = ShowMessageBox(StringResolver.drc(63345) & Singleton395.fqi(intCaller) & StringResolver.drc(63446), CType(IntConstants.dqv(30180), MessageBoxButtons), CType(IntConstants.dqv(30184), MessageBoxIcon), IntConstants.dqv(30188) <> 0)
+                        Dim eventDialogResult As DialogResult = ShowMessageBox(StringResolver.drc(63345) & intCaller.ToString() & StringResolver.drc(63446), CType(IntConstants.dqv(30180), MessageBoxButtons), CType(IntConstants.dqv(30184), MessageBoxIcon), IntConstants.dqv(30188) <> 0)
                         boolResult = IntConstants.dqv(30192) <> 0
                     End If
                 End If
             End If
 
         Catch eX As Exception
-            SingletonHolder374.jmd(eX, "")
+            subLogErr(eX, "")
         End Try
 
         ' A separate Try so the failure reason is still reported when the block above threw.
@@ -226,29 +226,29 @@ Partial Public Class frmMain
             End If
 
         Catch eX As Exception
-            SingletonHolder374.jmd(eX, "")
+            subLogErr(eX, "")
         End Try
 
         Try
 
-            Dim strFolder As String = ProcessCommandRunner.nqv(InstanceHolder342.inz(), StringResolver.drc(63574), "", "", "", "", "")
+            Dim strFolder As String = funcCombinePath(Prop.OBSSettingsPath, StringResolver.drc(63574), "", "", "", "", "")
 
-            If SingletonHolder044.gmf(strFolder) Then
-                For Each strFile As String In SingletonHolder330.jbx(strFolder)
+            If IO.Directory.Exists(strFolder) Then
+                For Each strFile As String In IO.Directory.GetFiles(strFolder)
                     ' A failure on one file is ignored so the remaining files are still
                     ' handled.
                     Try
-                        Singleton351.fgd(strFile, SingletonHolder080.gut(SingletonHolder132.hhc(), StringResolver.drc(15307), StringResolver.drc(63583), cky.lum(strFile), "", "", ""))
+                        FileIO.FileSystem.MoveFile(strFile, funcCombinePath(Prop.BaseMP4Path, StringResolver.drc(15307), StringResolver.drc(63583), IO.Path.GetFileName(strFile), "", "", ""))
                     Catch eX As Exception
                     End Try
                 Next
             End If
 
         Catch eX As Exception
-            SingletonHolder374.jmd(eX, "")
+            subLogErr(eX, "")
         End Try
 
-        SingletonHolder225.ida(StringResolver.drc(63602) & strRunId)
+        subLog(StringResolver.drc(63602) & strRunId)
         globBoolDECheck2 = IntConstants.dqv(30224) <> 0
 
         Return boolResult
@@ -261,8 +261,8 @@ Partial Public Class frmMain
 
             ' The result depends on both counts, and any exception returns a fixed value
             ' instead of throwing to the caller.
-            If cdp.lfu(StringResolver.drc(6716)).Length <= IntConstants.dqv(30228) Then
-                Return mc.fui(InstanceHolder4263.mtt(se.ggr(), StringResolver.drc(63194))) > IntConstants.dqv(30232)
+            If Process.GetProcessesByName(StringResolver.drc(6716)).Length <= IntConstants.dqv(30228) Then
+                Return NativeMethods.FindChildWindows(NativeMethods.GetDesktopWindow(), StringResolver.drc(63194)).Count > IntConstants.dqv(30232)
             End If
 
             Return IntConstants.dqv(30236) <> 0
@@ -279,7 +279,7 @@ Partial Public Class frmMain
 
         Try
 
-            SingletonHolder225.ida(StringResolver.drc(63631) & If(globActiveRecording.IsPreview, StringResolver.drc(63646), "") & StringResolver.drc(63663) & Singleton395.fqi(intCaller))
+            subLog(StringResolver.drc(63631) & If(globActiveRecording.IsPreview, StringResolver.drc(63646), "") & StringResolver.drc(63663) & intCaller.ToString())
 
             'Store current recording base name in case it changes
             Dim strBaseFileName As String = globActiveRecording.BaseFileName
@@ -296,36 +296,36 @@ Partial Public Class frmMain
             ' value unless something else changed the flag in between.
             If Not globBoolDECheck2 Then
 
-                If ProcessFlagChecker.mma() Then
-                    ProcessKiller.mms()
+                If EncoderProcessChecker.IsRunning() Then
+                    EncoderProcessKiller.KillAll()
                 End If
 
-                SingletonHolder225.ida(StringResolver.drc(63690))
-                dtWaitStart = cda.lep()
+                subLog(StringResolver.drc(63690))
+                dtWaitStart = DateTime.Now
 
                 Do
-                    Singleton429.fym(IntConstants.dqy(30252))
+                    subWait(IntConstants.dqy(30252))
 
                     ' A timeout only logs and leaves the loop; startup carries on without
                     ' globBoolDECheck1. A name change or closing form, by contrast, abandons
                     ' the whole session.
-                    If djv.nsz(SingletonHolder349.jgj(cda.lep(), dtWaitStart)) > IntConstants.dqy(30260) Then
-                        SingletonHolder225.ida(StringResolver.drc(63737))
+                    If DateTime.Now.Subtract(dtWaitStart).TotalSeconds > IntConstants.dqy(30260) Then
+                        subLog(StringResolver.drc(63737))
                         Exit Do
                     End If
 
                     If globActiveRecording.BaseFileName <> strBaseFileName OrElse globBoolClosing Then
-                        SingletonHolder225.ida(StringResolver.drc(63820) & If(globActiveRecording.BaseFileName <> strBaseFileName, StringResolver.drc(63936), StringResolver.drc(63881)))
+                        subLog(StringResolver.drc(63820) & If(globActiveRecording.BaseFileName <> strBaseFileName, StringResolver.drc(63936), StringResolver.drc(63881)))
                         Exit Try
                     End If
 
                 Loop Until globBoolDECheck1
 
-                SingletonHolder225.ida(StringResolver.drc(63997))
+                subLog(StringResolver.drc(63997))
 
             End If
 
-            If Not InstanceHolder4032.kvv(Me) Then
+            If Not IsHandleCreated Then
                 Exit Try
             End If
 
@@ -333,17 +333,17 @@ Partial Public Class frmMain
 
             ' The proxy is checked only for real, non-preview sessions with hli checked.
             If Not globActiveRecording.IsPreview Then
-                If CheckBoxCheckedReader.gkz(InstanceHolder097.hli(Me)) Then
+                If chkLiveBroadcast.Checked Then
                     If Not CheckProxyConnection(strProxyMessage) Then
 
-                        If CheckBoxCheckedReader.gkz(InstanceHolder2222.kan(Me)) Then
+                        If chkRecordMeeting.Checked Then
 
-                            SingletonHolder225.ida(StringResolver.drc(64040) & strProxyMessage & StringResolver.drc(64109))
+                            subLog(StringResolver.drc(64040) & strProxyMessage & StringResolver.drc(64109))
 
                             ' OrElse means no dialog is shown while a schedule is running; the
                             ' session goes on as if the operator had agreed.
                             If globBoolScheduleActive OrElse CInt(ShowMessageBox(StringResolver.drc(64150), CType(IntConstants.dqv(30276), MessageBoxButtons), CType(IntConstants.dqv(30280), MessageBoxIcon), IntConstants.dqv(30284) <> 0)) = IntConstants.dqv(30288) Then
-                                InstanceHolder3113.mgm(InstanceHolder097.hli(Me), IntConstants.dqv(30312) <> 0)
+                                chkLiveBroadcast.Checked = IntConstants.dqv(30312) <> 0
                             Else
                                 StopPreview(IntConstants.dqv(30292))
                                 Exit Try
@@ -351,7 +351,7 @@ Partial Public Class frmMain
 
                         Else
 
-                            SingletonHolder225.ida(StringResolver.drc(64422) & strProxyMessage & StringResolver.drc(64109))
+                            subLog(StringResolver.drc(64422) & strProxyMessage & StringResolver.drc(64109))
 
                             If globBoolScheduleActive Then
                                 subScheduleLog(StringResolver.drc(64483))
@@ -371,29 +371,29 @@ Partial Public Class frmMain
                 End If
             End If
 
-            InstanceHolder278.igk()
+            VUMeter.Reset()
             UpdateVuMeter(VUMeter.LeftMax, IntConstants.dqv(30316) <> 0)
 
-            globActiveRecording.IsDualEncode = oe.fyq(dp.fdr(Me))
+            globActiveRecording.IsDualEncode = mi_DualEncodeMode.Checked
             ' The control state is turned into 1 or 0 so it can be compared with the stored
             ' constant.
-            globActiveRecording.HasVideo = (If(InstanceHolder290.ihw(InstanceHolder2962.kjh(Me)), 1, 0) = IntConstants.dqv(30320))
+            globActiveRecording.HasVideo = (If(rb_VideoSource1_NoVideo.Checked, 1, 0) = IntConstants.dqv(30320))
             globActiveRecording.BroadcastFailed = IntConstants.dqv(30324) <> 0
             globActiveRecording.HasAudio(IntConstants.dqv(30328)) = IntConstants.dqv(30332) <> 0
             globActiveRecording.HasAudio(IntConstants.dqv(30336)) = IntConstants.dqv(30340) <> 0
 
-            If InstanceHolder0392.jfb(ComboTextReader.fmh(InstanceHolder4362.kzv(Me), StringResolver.drc(58406)), StringResolver.drc(58406), IntConstants.dqv(30344) <> 0) Then
-                If Not globActiveRecording.IsDualEncode OrElse InstanceHolder290.ihw(InstanceHolder155.hsc(Me)) Then
+            If String.Compare(funcGetComboboxSelectedValue(cboAudioDevice, StringResolver.drc(58406)), StringResolver.drc(58406), IntConstants.dqv(30344) <> 0) <> 0 Then
+                If Not globActiveRecording.IsDualEncode OrElse rb_AudioSource_EncodeOnVideoStream1.Checked Then
                     globActiveRecording.HasAudio(IntConstants.dqv(30348)) = IntConstants.dqv(30352) <> 0
                 Else
                     globActiveRecording.HasAudio(IntConstants.dqv(30356)) = IntConstants.dqv(30360) <> 0
                 End If
             End If
 
-            If InstanceHolder290.ihw(hf.fkp(Me)) AndAlso CheckBoxCheckedReader.gkz(InstanceHolder221.hzs(Me)) Then
+            If rb_VideoSource1_UseNetwork.Checked AndAlso chk_VideoSource1_Network_Device_CaptureAudioIfAvailable.Checked Then
                 globActiveRecording.HasAudio(IntConstants.dqv(30364)) = IntConstants.dqv(30368) <> 0
                 globActiveRecording.HasAudio(IntConstants.dqv(30372)) = IntConstants.dqv(30376) <> 0
-            ElseIf globActiveRecording.IsDualEncode AndAlso InstanceHolder290.ihw(ee.fep(Me)) AndAlso CheckBoxCheckedReader.gkz(InstanceHolder3553.mlq(Me)) Then
+            ElseIf globActiveRecording.IsDualEncode AndAlso rb_VideoSource2_UseNetwork.Checked AndAlso chk_VideoSource2_Network_Device_CaptureAudioIfAvailable.Checked Then
                 globActiveRecording.HasAudio(IntConstants.dqv(30380)) = IntConstants.dqv(30384) <> 0
                 globActiveRecording.HasAudio(IntConstants.dqv(30388)) = IntConstants.dqv(30392) <> 0
             End If
@@ -402,48 +402,48 @@ Partial Public Class frmMain
 
             ' Both controls are set before the loop. Only a profile whose text holds an
             ' address sets its control again.
-            ddm.ngd(SingletonHolder267.imw(Me), IntConstants.dqv(30396) <> 0)
-            ddm.ngd(cvz.mqu(Me), IntConstants.dqv(30400) <> 0)
+            pnl_PTZ1.Visible = IntConstants.dqv(30396) <> 0
+            pnl_PTZ2.Visible = IntConstants.dqv(30400) <> 0
 
-            For intProfileIndex As Integer = IntConstants.dqv(30404) To SingletonHolder334.jcv(Singleton196.nrr(globActiveRecording.IsDualEncode)) Step IntConstants.dqv(30436)
+            For intProfileIndex As Integer = IntConstants.dqv(30404) To CInt(If(globActiveRecording.IsDualEncode, "1", "0")) Step IntConstants.dqv(30436)
 
                 ' Index 0 is handled only when hf.fkp is shown and kf.fqk is checked. Any
                 ' other index must equal the second profile index and pass both of its own
                 ' checks.
-                If intProfileIndex <> 0 OrElse (Not InstanceHolder290.ihw(hf.fkp(Me)) OrElse Not CheckBoxCheckedReader.gkz(kf.fqk(Me))) Then
+                If intProfileIndex <> 0 OrElse (Not rb_VideoSource1_UseNetwork.Checked OrElse Not chk_VideoSource1_Network_Device_PTZ.Checked) Then
                     If intProfileIndex <> IntConstants.dqv(30408) Then Continue For
-                    If Not InstanceHolder290.ihw(ee.fep(Me)) Then Continue For
-                    If Not CheckBoxCheckedReader.gkz(InstanceHolder3653.mmu(Me)) Then Continue For
+                    If Not rb_VideoSource2_UseNetwork.Checked Then Continue For
+                    If Not chk_VideoSource2_Network_Device_PTZ.Checked Then Continue For
                 End If
 
                 Dim strDisplayText As String = BuildDisplayText(intProfileIndex)
-                Dim intPos As Integer = dnj.oaf(strDisplayText, StringResolver.drc(64740))
+                Dim intPos As Integer = strDisplayText.IndexOf(StringResolver.drc(64740), StringComparison.Ordinal)
 
                 ' Reached only when the marker is found. Otherwise PTZURL for this index is
                 ' left unset.
                 If intPos > IntConstants.dqv(30412) Then
 
-                    intPos = intPos + SingletonHolder212.hzy(StringResolver.drc(64740))
+                    intPos = intPos + StringResolver.drc(64740).Length
 
                     ' When a separator follows the marker, the address starts just after it
                     ' rather than straight after the marker.
-                    Dim intSeparator As Integer = SingletonHolder185.htq(strDisplayText, StringResolver.drc(15801), intPos)
+                    Dim intSeparator As Integer = strDisplayText.IndexOf(StringResolver.drc(15801), intPos, StringComparison.Ordinal)
                     If intSeparator > IntConstants.dqv(30416) Then
                         intPos = intSeparator + IntConstants.dqv(30420)
                     End If
 
-                    Dim intEndPos As Integer = SingletonHolder185.htq(strDisplayText, StringResolver.drc(7821), intPos)
+                    Dim intEndPos As Integer = strDisplayText.IndexOf(StringResolver.drc(7821), intPos, StringComparison.Ordinal)
                     ' With no terminator the address runs to the end of the text.
                     If intEndPos = IntConstants.dqv(30424) Then
-                        intEndPos = SingletonHolder212.hzx(strDisplayText)
+                        intEndPos = strDisplayText.Length
                     End If
 
-                    globActiveRecording.PTZURL(intProfileIndex) = csd.miy(strDisplayText, intPos, intEndPos - intPos)
+                    globActiveRecording.PTZURL(intProfileIndex) = strDisplayText.Substring(intPos, intEndPos - intPos)
 
                     If intProfileIndex = 0 Then
-                        ddm.ngd(SingletonHolder267.imw(Me), IntConstants.dqv(30428) <> 0)
+                        pnl_PTZ1.Visible = IntConstants.dqv(30428) <> 0
                     Else
-                        ddm.ngd(cvz.mqu(Me), IntConstants.dqv(30432) <> 0)
+                        pnl_PTZ2.Visible = IntConstants.dqv(30432) <> 0
                     End If
 
                 End If
@@ -478,27 +478,27 @@ Partial Public Class frmMain
 
                 If intCount = IntConstants.dqv(30480) Then
 
-                    SingletonHolder225.ida(StringResolver.drc(64747))
+                    subLog(StringResolver.drc(64747))
                     ' The timeout, the closing check and the Stopping check all bound this
                     ' wait, so a stop in progress abandons the start.
-                    Dim dtStreamWait As DateTime = cda.lep()
+                    Dim dtStreamWait As DateTime = DateTime.Now
 
                     Do While Not globActiveRecording.NextStreamOKToStart
 
-                        SingletonHolder160.hnu(IntConstants.dqv(30484))
-                        SingletonHolder031.gjd()
+                        Threading.Thread.Sleep(IntConstants.dqv(30484))
+                        Application.DoEvents()
 
-                        If djv.nsz(SingletonHolder349.jgj(DateTimeProvider.ngw(), dtStreamWait)) >= IntConstants.dqy(30488) Then
+                        If DateTime.Now.Subtract(dtStreamWait).TotalSeconds >= IntConstants.dqy(30488) Then
                             Exit Do
                         End If
 
                         If globActiveRecording.BaseFileName <> strBaseFileName OrElse globBoolClosing Then
-                            SingletonHolder225.ida(StringResolver.drc(64830) & If(globActiveRecording.BaseFileName <> strBaseFileName, StringResolver.drc(63936), StringResolver.drc(63881)))
+                            subLog(StringResolver.drc(64830) & If(globActiveRecording.BaseFileName <> strBaseFileName, StringResolver.drc(63936), StringResolver.drc(63881)))
                             Exit Try
                         End If
 
                         If globActiveRecording.Stopping Then
-                            SingletonHolder225.ida(StringResolver.drc(64891))
+                            subLog(StringResolver.drc(64891))
                             Exit Try
                         End If
 
@@ -507,17 +507,17 @@ Partial Public Class frmMain
                     ' A timeout is logged as an exception but does not stop startup; the
                     ' profile is still started.
                     If Not globActiveRecording.NextStreamOKToStart Then
-                        SingletonHolder374.jmd(SingletonHolder296.itv(StringResolver.drc(65004)), "")
+                        subLogErr(New Exception(StringResolver.drc(65004)), "")
                     Else
-                        SingletonHolder225.ida(StringResolver.drc(65131))
+                        subLog(StringResolver.drc(65131))
                     End If
 
                     ' Only the part of the offset not already spent waiting is slept. For
                     ' example, an offset of 5 with 2 already elapsed sleeps for the remaining
                     ' 3, scaled by the factor. Preview sessions never sleep here.
                     If globIntDualEncodeGlobalOffset <> 0 Then
-                        If djv.nsz(SingletonHolder349.jgj(cda.lep(), dtStreamWait)) < SingletonHolder013.gex(globIntDualEncodeGlobalOffset) AndAlso Not globActiveRecording.IsPreview Then
-                            Singleton429.fym(InstanceHolder018.hbr(globIntDualEncodeGlobalOffset - djv.nsz(SingletonHolder349.jgj(cda.lep(), dtStreamWait))) * IntConstants.dqy(30504))
+                        If DateTime.Now.Subtract(dtStreamWait).TotalSeconds < CDbl(globIntDualEncodeGlobalOffset) AndAlso Not globActiveRecording.IsPreview Then
+                            subWait(CLng(globIntDualEncodeGlobalOffset - DateTime.Now.Subtract(dtStreamWait).TotalSeconds) * IntConstants.dqy(30504))
                         End If
                     End If
 
@@ -531,10 +531,10 @@ Partial Public Class frmMain
 
                 If strStartError <> "" Then
 
-                    If StringMatcher.oal(StringNormalizer.nyd(strStartError), StringResolver.drc(65222)) Then
+                    If LCase(Trim(strStartError)).Contains(StringResolver.drc(65222)) Then
                         Dim eventDialogResult As DialogResult = ShowMessageBox(strStartError, CType(IntConstants.dqv(30524), MessageBoxButtons), CType(IntConstants.dqv(30528), MessageBoxIcon), IntConstants.dqv(30532) <> 0)
                     Else
-                        SingletonHolder374.jmd(SingletonHolder296.itv(StringResolver.drc(65239) & strStartError), "")
+                        subLogErr(New Exception(StringResolver.drc(65239) & strStartError), "")
                         Dim eventDialogResult As DialogResult = ShowMessageBox(StringResolver.drc(65322) & strStartError & StringResolver.drc(65431) & If(globActiveRecording.IsPreview, StringResolver.drc(65491), StringResolver.drc(65472)) & StringResolver.drc(7716), CType(IntConstants.dqv(30560), MessageBoxButtons), CType(IntConstants.dqv(30564), MessageBoxIcon), IntConstants.dqv(30568) <> 0)
                     End If
 
@@ -547,7 +547,7 @@ Partial Public Class frmMain
                 ' Checked again after the encoder start, so a recording replaced or a form
                 ' closed meanwhile is not followed up.
                 If globActiveRecording.BaseFileName <> strBaseFileName OrElse globBoolClosing Then
-                    SingletonHolder225.ida(StringResolver.drc(65512) & If(globActiveRecording.BaseFileName <> strBaseFileName, StringResolver.drc(63936), StringResolver.drc(63881)))
+                    subLog(StringResolver.drc(65512) & If(globActiveRecording.BaseFileName <> strBaseFileName, StringResolver.drc(63936), StringResolver.drc(63881)))
                     Exit Try
                 End If
 
@@ -568,7 +568,7 @@ Partial Public Class frmMain
                 If Not globActiveRecording.IsPreview Then
 
                     If intCount = IntConstants.dqv(30604) Then
-                        If Not LabelTextMatcher.nyv(StringNormalizer.nyd(ControlNameReader.gpr(InstanceHolder381.isr(Me))), StringResolver.drc(65719)) Then
+                        If Not LCase(Trim(lbl_Record_Status.Text)).StartsWith(StringResolver.drc(65719)) Then
                             SetOutputFile(StringResolver.drc(65736))
                         End If
                     End If
@@ -577,18 +577,18 @@ Partial Public Class frmMain
                     ' and dual encode is off, or matches the dual-encode value and it is on.
                     ' Every other iteration skips the timer start, so it is stamped and
                     ' enabled once per session.
-                    If intCount <> IntConstants.dqv(30608) OrElse oe.fyq(dp.fdr(Me)) Then
-                        If Not (intCount = IntConstants.dqv(30612) And oe.fyq(dp.fdr(Me))) Then
+                    If intCount <> IntConstants.dqv(30608) OrElse mi_DualEncodeMode.Checked Then
+                        If Not (intCount = IntConstants.dqv(30612) And mi_DualEncodeMode.Checked) Then
                             Continue For
                         End If
                     End If
 
-                    Dim dblBitrateFactor As Double = CInt(Fix(SingletonHolder141.hjg(IntConstants.dqy(30616) / InstanceHolder1363.lpk(globActiveRecording.VideoBitrate(IntConstants.dqv(30624))))))
+                    Dim dblBitrateFactor As Double = CInt(Fix(Math.Round(IntConstants.dqy(30616) / CInt(globActiveRecording.VideoBitrate(IntConstants.dqv(30624))))))
                     Dim dblDelay As Double = IntConstants.dqy(30628)
 
                     ' The time is stamped before the timer is enabled.
-                    globDtTmrEncodingEnabled = cda.lep()
-                    SingletonHolder440.kbp(ou.fzu(Me), IntConstants.dqv(30636) <> 0)
+                    globDtTmrEncodingEnabled = DateTime.Now
+                    tmrEncode.Enabled = IntConstants.dqv(30636) <> 0
 
                 End If
 
@@ -596,20 +596,20 @@ Partial Public Class frmMain
 
             If globActiveRecording.IsPaused Then
 
-                ddm.ngd(SingletonHolder137.hig(Me), IntConstants.dqv(30648) <> 0)
+                panPreviewVideoPaused0.Visible = IntConstants.dqv(30648) <> 0
 
-                If CheckBoxCheckedReader.gkz(InstanceHolder097.hli(Me)) Then
+                If chkLiveBroadcast.Checked Then
 
-                    Dim dtPauseWait As DateTime = cda.lep()
+                    Dim dtPauseWait As DateTime = DateTime.Now
 
                     Do While Not globActiveRecording.NextStreamOKToStart
 
-                        SingletonHolder160.hnu(IntConstants.dqv(30652))
-                        SingletonHolder031.gjd()
+                        Threading.Thread.Sleep(IntConstants.dqv(30652))
+                        Application.DoEvents()
 
                         ' A timeout here is logged and the paused start goes ahead anyway.
-                        If djv.nsz(SingletonHolder349.jgj(DateTimeProvider.ngw(), dtPauseWait)) >= IntConstants.dqy(30656) Then
-                            SingletonHolder374.jmd(SingletonHolder296.itv(StringResolver.drc(65757)), "")
+                        If DateTime.Now.Subtract(dtPauseWait).TotalSeconds >= IntConstants.dqy(30656) Then
+                            subLogErr(New Exception(StringResolver.drc(65757)), "")
                             Exit Do
                         End If
 
@@ -618,13 +618,13 @@ Partial Public Class frmMain
                     Dim strStatus As String = BuildStatusMessage(IntConstants.dqv(30664), IntConstants.dqv(30668) <> 0)
 
                     If strStatus <> "" Then
-                        SingletonHolder374.jmd(SingletonHolder296.itv(StringResolver.drc(65897) & strStatus), "")
+                        subLogErr(New Exception(StringResolver.drc(65897) & strStatus), "")
                         Dim eventDialogResult As DialogResult = ShowMessageBox(StringResolver.drc(66014), CType(IntConstants.dqv(30676), MessageBoxButtons), CType(IntConstants.dqv(30680), MessageBoxIcon), IntConstants.dqv(30684) <> 0)
                         Exit Try
                     End If
 
                     If globActiveRecording.BaseFileName <> strBaseFileName OrElse globBoolClosing Then
-                        SingletonHolder225.ida(StringResolver.drc(66200) & If(globActiveRecording.BaseFileName <> strBaseFileName, StringResolver.drc(63936), StringResolver.drc(63881)))
+                        subLog(StringResolver.drc(66200) & If(globActiveRecording.BaseFileName <> strBaseFileName, StringResolver.drc(63936), StringResolver.drc(63881)))
                         Exit Try
                     End If
 
@@ -646,14 +646,14 @@ Partial Public Class frmMain
             If globBoolShowOBSWindows Then
 
                 Dim intOffset As Integer = IntConstants.dqv(30720)
-                Singleton429.fym(IntConstants.dqy(30724))
+                subWait(IntConstants.dqy(30724))
 
                 ' Each window is placed one fixed step further on than the one before. For
                 ' example, with step s the third window lands at the base plus 2s.
-                For Each intWindow As Integer In InstanceHolder4263.mtt(se.ggr(), StringResolver.drc(63194))
-                    SingletonHolder225.ida(StringResolver.drc(66261) & Singleton395.fqi(intWindow))
-                    Dim intMoveResult As Integer = InstanceHolder0473.lfg(intWindow, IntConstants.dqv(30732) + intOffset, IntConstants.dqv(30736), IntConstants.dqv(30740), IntConstants.dqv(30744), IntConstants.dqv(30748))
-                    SingletonHolder031.gjd()
+                For Each intWindow As Integer In NativeMethods.FindChildWindows(NativeMethods.GetDesktopWindow(), StringResolver.drc(63194))
+                    subLog(StringResolver.drc(66261) & intWindow.ToString())
+                    Dim intMoveResult As Integer = NativeMethods.MoveWindow(intWindow, IntConstants.dqv(30732) + intOffset, IntConstants.dqv(30736), IntConstants.dqv(30740), IntConstants.dqv(30744), IntConstants.dqv(30748))
+                    Application.DoEvents()
                     intOffset = intOffset + IntConstants.dqv(30752)
                 Next
 
@@ -663,10 +663,10 @@ Partial Public Class frmMain
             boolResult = IntConstants.dqv(30756) <> 0
 
         Catch eX As Exception
-            SingletonHolder374.jmd(eX, "")
+            subLogErr(eX, "")
             ' Any unexpected failure is logged and also shown to the operator; the method
             ' returns False.
-            Dim eventDialogResult As DialogResult = ShowMessageBox(StringResolver.drc(66316) & SingletonHolder184.htk(eX), CType(IntConstants.dqv(30760), MessageBoxButtons), CType(IntConstants.dqv(30764), MessageBoxIcon), IntConstants.dqv(30768) <> 0)
+            Dim eventDialogResult As DialogResult = ShowMessageBox(StringResolver.drc(66316) & eX.Message, CType(IntConstants.dqv(30760), MessageBoxButtons), CType(IntConstants.dqv(30764), MessageBoxIcon), IntConstants.dqv(30768) <> 0)
         End Try
 
         Return boolResult
@@ -679,29 +679,29 @@ Partial Public Class frmMain
 
             ' The status is logged unless it matches both the encoding text and the additional
             ' pattern. Two substrings are replaced in the logged copy only.
-            If Not ((StringMatcher.oal(SingletonHolder082.gvf(strStatus), StringResolver.drc(65472)) OrElse StringMatcher.oal(SingletonHolder082.gvf(strStatus), StringResolver.drc(66462))) AndAlso StringMatcher.oal(strStatus, StringResolver.drc(7708))) Then
-                SingletonHolder225.ida(StringResolver.drc(66487) & StringReplacer.nzz(StringReplacer.nzz(strStatus, StringResolver.drc(11814), StringResolver.drc(1509)), StringResolver.drc(66506), StringResolver.drc(1509)))
+            If Not ((strStatus.Contains(StringResolver.drc(65472)) OrElse strStatus.Contains(StringResolver.drc(66462))) AndAlso strStatus.Contains(StringResolver.drc(7708))) Then
+                subLog(StringResolver.drc(66487) & StringReplacer.Replace(StringReplacer.Replace(strStatus, StringResolver.drc(11814), StringResolver.drc(1509)), StringResolver.drc(66506), StringResolver.drc(1509)))
             End If
 
             ' This status is turned into a more specific message depending on video and the
             ' combo box contents before it is shown.
-            If StringNormalizer.nyd(strStatus) = StringResolver.drc(65491) Then
+            If LCase(Trim(strStatus)) = StringResolver.drc(65491) Then
 
-                bb.eyt(SingletonHolder008.gds(Me), IntConstants.dqv(30776) <> 0)
+                pnlVUMeter.Visible = IntConstants.dqv(30776) <> 0
 
-                Dim boolHasVideo As Boolean = InstanceHolder290.ihw(InstanceHolder2962.kjh(Me))
+                Dim boolHasVideo As Boolean = rb_VideoSource1_NoVideo.Checked
 
-                If boolHasVideo AndAlso InstanceHolder410.iwb(InstanceHolder4362.kzv(Me)) = 0 Then
+                If boolHasVideo AndAlso cboAudioDevice.SelectedIndex = 0 Then
                     strStatus = StringResolver.drc(66511)
                 ElseIf boolHasVideo Then
-                    bb.eyt(SingletonHolder008.gds(Me), IntConstants.dqv(30780) <> 0)
+                    pnlVUMeter.Visible = IntConstants.dqv(30780) <> 0
                     strStatus = StringResolver.drc(66614)
-                ElseIf SingletonHolder361.jjd(InstanceHolder4362.kzv(Me)) IsNot Nothing Then
+                ElseIf cboAudioDevice.SelectedItem IsNot Nothing Then
                     ' The audio-only message is used only when neither extra audio source is
                     ' active, for single and dual encode alike.
-                    If InstanceHolder410.iwb(InstanceHolder4362.kzv(Me)) = 0 AndAlso globActiveRecording IsNot Nothing Then
-                        If Not InstanceHolder290.ihw(hf.fkp(Me)) OrElse Not CheckBoxCheckedReader.gkz(InstanceHolder221.hzs(Me)) Then
-                            If Not globActiveRecording.IsDualEncode OrElse (Not InstanceHolder290.ihw(ee.fep(Me)) OrElse Not CheckBoxCheckedReader.gkz(InstanceHolder3553.mlq(Me))) Then
+                    If cboAudioDevice.SelectedIndex = 0 AndAlso globActiveRecording IsNot Nothing Then
+                        If Not rb_VideoSource1_UseNetwork.Checked OrElse Not chk_VideoSource1_Network_Device_CaptureAudioIfAvailable.Checked Then
+                            If Not globActiveRecording.IsDualEncode OrElse (Not rb_VideoSource2_UseNetwork.Checked OrElse Not chk_VideoSource2_Network_Device_CaptureAudioIfAvailable.Checked) Then
                                 strStatus = StringResolver.drc(66713)
                             End If
                         End If
@@ -710,32 +710,32 @@ Partial Public Class frmMain
 
             End If
 
-            SingletonHolder408.jtz(InstanceHolder381.isr(Me), strStatus)
-            cwo.mry(InstanceHolder381.isr(Me))
+            lbl_Record_Status.Text = strStatus
+            lbl_Record_Status.Refresh()
 
             ' While a schedule runs, every status shown is also passed to it.
             If globBoolScheduleActive Then
                 subScheduleLog(strStatus)
             End If
 
-            If LabelTextMatcher.nyv(StringNormalizer.nyd(strStatus), StringResolver.drc(65472)) OrElse LabelTextMatcher.nyv(StringNormalizer.nyd(strStatus), StringResolver.drc(66462)) Then
+            If LCase(Trim(strStatus)).StartsWith(StringResolver.drc(65472)) OrElse LCase(Trim(strStatus)).StartsWith(StringResolver.drc(66462)) Then
                 ' Reassigned only when the form's value differs from the one this status calls
                 ' for.
-                If InstanceHolder0672.jij(Me) IsNot ei.fex() Then
-                    SingletonHolder414.jvj(Me, ei.fex())
-                    SingletonHolder105.hap(Singleton367.fjv(Me), ei.fex())
-                    cwo.mry(Me)
+                If Cursor IsNot Cursors.Default Then
+                    Cursor = Cursors.Default
+                    WebView21.Cursor = Cursors.Default
+                    Refresh()
                 End If
-            ElseIf StringNormalizer.nyd(strStatus) = StringResolver.drc(66812) Then
-                If InstanceHolder0672.jij(Me) IsNot InstanceHolder2803.mcu() Then
-                    SingletonHolder414.jvj(Me, InstanceHolder2803.mcu())
-                    SingletonHolder105.hap(Singleton367.fjv(Me), InstanceHolder2803.mcu())
-                    cwo.mry(Me)
+            ElseIf LCase(Trim(strStatus)) = StringResolver.drc(66812) Then
+                If Cursor IsNot Cursors.AppStarting Then
+                    Cursor = Cursors.AppStarting
+                    WebView21.Cursor = Cursors.AppStarting
+                    Refresh()
                 End If
             End If
 
         Catch eX As Exception
-            SingletonHolder374.jmd(eX, "")
+            subLogErr(eX, "")
         End Try
 
     End Sub
@@ -848,15 +848,15 @@ Partial Public Class frmMain
                 globActiveRecording.HasBeenPaused = True
                 globActiveRecording.DisableTimeElapsedDisplay = True
                 globActiveRecording.LastPausedAt = DateTime.UtcNow
-                ddm.ngd(SingletonHolder137.hig(Me), True)
+                panPreviewVideoPaused0.Visible = True
                 StartProfileEncoder(0)
             Else
                 globActiveRecording.TotalPauseTimeSecs += DateTime.UtcNow.Subtract(globActiveRecording.LastPausedAt).TotalSeconds
                 globActiveRecording.IsPaused = False
                 globActiveRecording.DisableTimeElapsedDisplay = False
-                ddm.ngd(SingletonHolder137.hig(Me), False)
+                panPreviewVideoPaused0.Visible = False
                 ' The new parts get the same start-up grace as the first ones.
-                globDtTmrEncodingEnabled = cda.lep()
+                globDtTmrEncodingEnabled = DateTime.Now
                 For intStream As Integer = 0 To If(globActiveRecording.IsDualEncode, 1, 0)
                     globActiveRecording.PartNo(intStream) += 1
                     Dim strError As String = StartProfileEncoder(intStream)
@@ -928,7 +928,7 @@ Partial Public Class frmMain
     End Function
 
     Private Function fnGetSelectedAudioDeviceId() As String
-        Return CStr(funcGetComboboxSelectedValue(InstanceHolder4362.kzv(Me), ""))
+        Return CStr(funcGetComboboxSelectedValue(cboAudioDevice, ""))
     End Function
 
     Private Sub RefreshDevices(ByVal sender As Object, ByVal e As EventArgs)

@@ -1,7 +1,0 @@
-Namespace Global.App.Instances
-    Friend NotInheritable Class ControlAccessor08
-        Public Shared Function GetControl(ByVal frm As SynoNor.frmMain) As TextBox
-            Return frm.txt_VideoSource1_Network_EditPresets_DeviceUsername
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App.Instances
-    Friend NotInheritable Class InstanceHolder167
-        Public Shared Function GetControl(ByVal frm As SynoNor.frmMain) As TextBox
-            Return frm.txt_VideoSource2_Network_EditPresets_DeviceName
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App.Instances
-    Friend NotInheritable Class InstanceHolder2753
-        Public Shared Function GetControl(ByVal frm As SynoNor.frmMain) As TextBox
-            Return frm.txt_VideoSource1_Network_EditPresets_DeviceURL
-        End Function
-    End Class
-End Namespace

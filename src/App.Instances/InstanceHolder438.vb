@@ -1,7 +1,0 @@
-Namespace Global.App.Instances
-    Friend NotInheritable Class InstanceHolder438
-        Public Shared Function GetParent(ByVal ctlX As Control) As Control
-            Return ctlX.Parent
-        End Function
-    End Class
-End Namespace
