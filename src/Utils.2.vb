@@ -175,7 +175,7 @@ Partial Public Class Utils
 
                         Dim myMac As String = Trim(adapter.Name)
 
-                        If funcReplaceString(myMac, "a", "") <> "" Then
+                        If funcStringReplace(myMac, "a", "") <> "" Then
                             Return myMac
                         End If
                     End If
@@ -228,7 +228,7 @@ Partial Public Class Utils
             ' becoming underscores.
             If boolTrim Then funcAlpha = Trim(funcAlpha)
             If boolReplaceSpacesWithUnderscores Then
-                funcAlpha = funcReplaceString(funcAlpha, " ", "_")
+                funcAlpha = funcStringReplace(funcAlpha, " ", "_")
             End If
         End If
     End Function
@@ -407,7 +407,7 @@ Partial Public Class Utils
     Public Shared Function funcRemoveDoubleLeftSlashes(strFnP As String)
         'Corrects malformed URLs to contain single forward slashes only
 
-        strFnP = funcReplaceString(strFnP, "//", "/")
+        strFnP = funcStringReplace(strFnP, "//", "/")
         If strFnP.StartsWith("/") Then strFnP = "/" & strFnP
 
         Return strFnP
@@ -538,7 +538,7 @@ Partial Public Class Utils
         Try
             ' Inserts strAppend before the file name, e.g. "C:\a\b.txt" with "x_" becomes
             ' "C:\a\x_b.txt".
-            funcAppendToFileName = funcReplaceString(strFnP, Path.GetFileName(strFnP), "") & strAppend & Path.GetFileName(strFnP)
+            funcAppendToFileName = funcStringReplace(strFnP, Path.GetFileName(strFnP), "") & strAppend & Path.GetFileName(strFnP)
 
         Catch ex As Exception
         End Try
@@ -739,7 +739,7 @@ Partial Public Class Utils
         myFile.Close()
         ' Str puts a leading space before a positive number, hence the Trim. The result is Base64
         ' text with "/" removed, followed directly by the decimal file length, e.g. "...==1234".
-        Return funcReplaceString(Convert.ToBase64String(myBytes), "/", String.Empty) & Trim(Str(FileLen(strFnP)))
+        Return funcStringReplace(Convert.ToBase64String(myBytes), "/", String.Empty) & Trim(Str(FileLen(strFnP)))
 
     End Function
 

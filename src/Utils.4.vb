@@ -388,15 +388,15 @@ Partial Public Class Utils
 
     Public Shared Function funcFormatException(ByVal strEx As String) As String
         strEx = funcStringReplace(strEx, "Server stack trace: " & vbCrLf & " ", "")
-        strEx = funcRemoveString(strEx, "Exception rethrown at [0]:", "")
-        strEx = funcRemoveString(strEx, "--- End of stack trace from previous location where exception was thrown ---", "")
-        strEx = funcRemoveString(strEx, "   --- End of stack trace Or previous location where exception was thrown ---", "")
-        strEx = funcRemoveString(strEx, " internally at ", "")
-        strEx = funcRemoveString(strEx, " at ", "")
+        strEx = funcStringReplace(strEx, "Exception rethrown at [0]:", "")
+        strEx = funcStringReplace(strEx, "--- End of stack trace from previous location where exception was thrown ---", "")
+        strEx = funcStringReplace(strEx, "   --- End of stack trace Or previous location where exception was thrown ---", "")
+        strEx = funcStringReplace(strEx, " internally at ", "")
+        strEx = funcStringReplace(strEx, " at ", "")
         Dim strEx0 As String = strEx
         funcFormatException = strEx0
         Try
-            strEx = funcVBReplace(strEx, "[OutOfMemoryException]:", Chr(34))
+            strEx = funcStringReplace(strEx, "[OutOfMemoryException]:", Chr(34))
             strEx = Trim(funcStringReplace(strEx, vbCrLf, Chr(34)))
             Dim lenv As Integer = funcInStr(strEx, "at System.Threading.Monitor.")
             If lenv = -1 Then
@@ -422,7 +422,7 @@ Partial Public Class Utils
                         Dim partsX2() As String = partsX(1).Split("\"c)
                         If partsX2.Length > 0 Then
                             Dim strBody As String = funcStringReplace(funcStringReplace(partsX2(partsX2.Length - 1), ".off.cs", ""), ".on.cs", "")
-                            strBody = funcVBReplace(strBody, " Line ", "")
+                            strBody = funcStringReplace(strBody, " Line ", "")
                             Dim partsZ() As String = partsX(1).Split(":"c)
                             If partsZ.Length > 0 Then
                                 Dim strLineAndColumn As String = funcStringReplace(funcStringReplace(funcStringReplace(funcStringReplace(partsZ(partsZ.Length - 1), ".off.cs:", ""), ".on.cs:", ""), "line", ""), "column", ":")

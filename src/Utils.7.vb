@@ -35,16 +35,6 @@ Partial Public Class Utils
     Public Shared Function funcStringReplace(ByVal strX As String, ByVal strFind As String, ByVal strReplace As String) As String
         Return Replace(strX, strFind, strReplace)
     End Function
-    Public Shared Function funcReplaceString(ByVal strX As String, ByVal strFind As String, ByVal strReplace As String) As String
-        Return funcStringReplace(strX, strFind, strReplace)
-    End Function
-    Public Shared Function funcVBReplace(ByVal strX As String, ByVal strFind As String, ByVal strReplace As String) As String
-        Return funcStringReplace(strX, strFind, strReplace)
-    End Function
-    Public Shared Function funcRemoveString(ByVal strX As String, ByVal strFind As String, ByVal strReplace As String) As String
-        Return funcStringReplace(strX, strFind, strReplace)
-    End Function
-
     ''' <summary>Zero-based position of strFind in strX from intStart, -1 when absent.</summary>
     Public Shared Function funcInstr(ByVal strX As String, ByVal strFind As String, Optional ByVal intStart As Integer = 0) As Integer
         Return strX.IndexOf(strFind, intStart, StringComparison.Ordinal)
@@ -131,27 +121,4 @@ Partial Public Class Utils
             Return ""
         End Try
     End Function
-
-    ' Names the frmMain parts call these helpers by.
-    Public Shared Sub subLogError(ByVal ex As Exception, ByVal strLogInfo As String)
-        subLogErr(ex, strLogInfo)
-    End Sub
-    Public Shared Sub prExceptionHandler(ByVal ex As Exception, ByVal strLogInfo As String)
-        subLogErr(ex, strLogInfo)
-    End Sub
-    Public Shared Sub LogException(ByVal ex As Exception, ByVal strLogInfo As String)
-        subLogErr(ex, strLogInfo)
-    End Sub
-    Public Shared Sub subDebugLog(ByVal strX As String)
-        subLog(strX)
-    End Sub
-    Public Shared Function prCombinePath(ByVal strBase As String, ByVal strNext As String, ByVal str1 As String, ByVal str2 As String, ByVal str3 As String, ByVal str4 As String, ByVal str5 As String) As String
-        Return funcCombinePath(strBase, strNext, str1, str2, str3, str4, str5)
-    End Function
-    Public Shared Function fnCombinePath(ByVal strBase As String, ByVal strNext As String, ByVal str1 As String, ByVal str2 As String, ByVal str3 As String, ByVal str4 As String, ByVal str5 As String) As String
-        Return funcCombinePath(strBase, strNext, str1, str2, str3, str4, str5)
-    End Function
-    Public Shared Sub SelectComboItemByValue(ByVal cbX As ComboBox, ByVal strItemValue As String)
-        subSelectComboboxItemByValue(cbX, strItemValue)
-    End Sub
 End Class

@@ -98,7 +98,7 @@ Partial Public Class frmMain
             End If
         Catch ex As Exception
             returnString = ex.Message
-            LogIssue(ex, "")
+            subLogErr(ex, "")
         End Try
         Return returnString
     End Function
@@ -148,7 +148,7 @@ Partial Public Class frmMain
 
             End Select
         Catch ex As Exception
-            LogIssue(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -162,7 +162,7 @@ Partial Public Class frmMain
             pictureboxBottomCornerLogo.Left = lblBottomCornerLogoName.Width
             pictureboxBottomCornerLogo.Width = lblBottomCornerLogoName.Width - pnlBottomCornerLogoMargin.Width
         Catch ex As Exception
-            LogIssue(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -173,7 +173,7 @@ Partial Public Class frmMain
     Private Sub RunEncodeJob()
         'This sub joins the recorded parts, if possible, and then performs the PostFlatten.
         Try
-            LogInfo("Post-recording processing starting.")
+            subLog("Post-recording processing starting.")
 
             If globActiveRecording.IsDualEncode Then
                 ' The offset is stored before any parts are gathered.
@@ -212,15 +212,15 @@ Partial Public Class frmMain
                     End If
                     'Now add the duration of the source video to the time it'll take to process the flatten for that source.
                     decFlattenTime(iCount) += Utilities.GetMediaDuration(CStr(arrFlattenface(iCount).Item(arrFlattenface(iCount).Count - 1)))
-                    LogInfo(CStr("Added part " & arrFlattenface(iCount).Item(arrFlattenface(iCount).Count - 1) & " (" & Math.Round(Utilities.GetMediaSeconds(CStr(arrFlattenface(iCount).Item(arrFlattenface(iCount).Count - 1)))) & " secs)."))
+                    subLog(CStr("Added part " & arrFlattenface(iCount).Item(arrFlattenface(iCount).Count - 1) & " (" & Math.Round(Utilities.GetMediaSeconds(CStr(arrFlattenface(iCount).Item(arrFlattenface(iCount).Count - 1)))) & " secs)."))
                     iPart += 1
                 Loop
             Next
             If arrFlattenface(0).Count = 0 Then
-                LogInfo("No recorded parts were detected to build from.")
+                subLog("No recorded parts were detected to build from.")
                 lngT = 1
             End If
-            LogInfo("Total flattening time: " & Utilities.ShowTimeFromSecs(decFlattenTime(0) + decFlattenTime(1)))
+            subLog("Total flattening time: " & Utilities.ShowTimeFromSecs(decFlattenTime(0) + decFlattenTime(1)))
 
             If lngT = 0 Then
                 For iCount As Integer = 0 To 1
@@ -257,13 +257,13 @@ Partial Public Class frmMain
                         strWriteError = ex.Message
                     End Try
                     If Not File.Exists(strListFile) Then
-                        LogInfo("The parts list file " & strListFile & " could not be written. " & strWriteError)
+                        subLog("The parts list file " & strListFile & " could not be written. " & strWriteError)
                         lngT = 2
                         Exit For
                     End If
                     ' "-safe 0" lets the concat list contain absolute paths.
                     If Not RunFfmpeg(FileNames.FfmpegPath, "Joining", "Joining " & CStr(arrFlattenface(iCount).Count) & " parts for source " & iCount.ToString, "-f concat -safe 0 -i", strListFile, globActiveRecording.FnP_PostFlatten(iCount), CInt(decFlattenTime(iCount))) Then
-                        LogInfo("Joining the recorded parts failed.")
+                        subLog("Joining the recorded parts failed.")
                         lngT = 3
                         Exit For
                     End If
@@ -279,9 +279,9 @@ Partial Public Class frmMain
                 For iCount As Integer = 0 To 1
                     If globActiveRecording.IsDualEncode = False And iCount = 1 Then Exit For
                     If Not globActiveRecording.HasVideo Then
-                        LogInfo("There's no video file, so we can't use reroll to video technique.")
+                        subLog("There's no video file, so we can't use reroll to video technique.")
                         If RunFfmpeg(FileNames.FfmpegPath, "Adding blank video", "Adding a blank picture to the recording.", "-f lavfi -i color=c=black", globActiveRecording.FnP_PostFlatten(iCount), globActiveRecording.FnP_PostFlatten(iCount), 0) Then
-                            LogInfo("A blank picture was added to the recording.")
+                            subLog("A blank picture was added to the recording.")
                         End If
                     End If
                 Next
@@ -290,9 +290,9 @@ Partial Public Class frmMain
                     If globActiveRecording.IsDualEncode = False And iCount = 1 Then Exit For
                     If Not globActiveRecording.HasAudio(iCount) Then
                         If RunFfmpeg(FileNames.FfmpegPath, "Adding silence", "Adding a silent audio track to source " & CStr(iCount), "-f lavfi -i anullsrc", globActiveRecording.FnP_PostFlatten(iCount), globActiveRecording.FnP_PostFlatten(iCount), 0) Then
-                            LogInfo("Rolled to silence for " & Utilities.ShowTimeFromSecs(Utilities.GetMediaDuration(globActiveRecording.FnP_PostFlatten(iCount))) & ".")
+                            subLog("Rolled to silence for " & Utilities.ShowTimeFromSecs(Utilities.GetMediaDuration(globActiveRecording.FnP_PostFlatten(iCount))) & ".")
                         Else
-                            LogInfo("Not rolling to silence.")
+                            subLog("Not rolling to silence.")
                         End If
                     End If
                 Next
@@ -305,13 +305,13 @@ Partial Public Class frmMain
                     ' A missing or unverified output is logged (and breaks into an attached
                     ' debugger) and sets lngT to 5, so the parts are kept.
                     If Not File.Exists(globActiveRecording.FnP_PostFlatten(iCount)) Then
-                        LogInfo("There was no PostFlatten file for " & globActiveRecording.FnP_PostFlatten(iCount))
+                        subLog("There was no PostFlatten file for " & globActiveRecording.FnP_PostFlatten(iCount))
                         lngT = 5
                         If Debugger.IsAttached Then
                             Debugger.Break()
                         End If
                     ElseIf Not RunFfmpeg(FileNames.FfprobePath, "Checking", "Checking the output file for source " & CStr(iCount), "-v error -show_format", globActiveRecording.FnP_PostFlatten(iCount), globActiveRecording.FnP_PostFlatten(iCount), Utilities.GetMediaDuration(globActiveRecording.FnP_PostFlatten(iCount))) Then
-                        LogInfo("The PostFlatten file could not be verified: " & globActiveRecording.FnP_PostFlatten(iCount))
+                        subLog("The PostFlatten file could not be verified: " & globActiveRecording.FnP_PostFlatten(iCount))
                         lngT = 5
                         If Debugger.IsAttached Then
                             Debugger.Break()
@@ -324,7 +324,7 @@ Partial Public Class frmMain
             ' number with 4.
             If Not CopyToPublishingQueue(True) Then
                 lngT = 4
-                LogInfo("The finished file could not be prepared.")
+                subLog("The finished file could not be prepared.")
             End If
 
             If lngT = 0 Then
@@ -350,7 +350,7 @@ Partial Public Class frmMain
                     Next
                 Next
             Else
-                LogInfo("No PostFlatten file was created for " & globActiveRecording.FnP(0) & If(globActiveRecording.IsDualEncode, " (dual encode)", "") & " due to problems at step " & CStr(lngT))
+                subLog("No PostFlatten file was created for " & globActiveRecording.FnP(0) & If(globActiveRecording.IsDualEncode, " (dual encode)", "") & " due to problems at step " & CStr(lngT))
                 ShowMessageBox("No PostFlatten file was created due to problems at step " & CStr(lngT) & ".",
                                MessageBoxButtons.OK,
                                MessageBoxIcon.Exclamation,
@@ -386,7 +386,7 @@ Partial Public Class frmMain
             SetOutputFile("Completely tidy up after file rebuild.")
             subStatus(globActiveRecording.FnP_PostFlatten(0))
         Catch ex As Exception
-            LogIssue(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -395,7 +395,7 @@ Partial Public Class frmMain
             ' An empty string is passed to subStatus to clear the status.
             subStatus("")
         Catch ex As Exception
-            LogIssue(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -421,14 +421,6 @@ Partial Public Class frmMain
         ShowMessageBox(ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
     End Sub
 
-    Private Sub LogIssue(ByVal ex As Exception, ByVal strInfo As String)
-        subLogErr(ex, strInfo)
-    End Sub
-
-    Private Sub LogInfo(ByVal strText As String)
-        subLog(strText)
-    End Sub
-
     Private Sub subScheduleLog(ByVal strText As String)
         subLog("Schedule: " & strText)
     End Sub
@@ -452,12 +444,12 @@ Partial Public Class frmMain
             If Not blnProbe Then
                 strCmd = "-y " & strCmd & If(strInput = strOutput, " -t " & Utilities.GetMediaSeconds(strInput).ToString(Globalization.CultureInfo.InvariantCulture), " -c copy") & " """ & strTarget & """"
             End If
-            LogInfo(strTitle & ": " & strExe & " " & strCmd)
+            subLog(strTitle & ": " & strExe & " " & strCmd)
             Using p As Process = Process.Start(New ProcessStartInfo(strExe, strCmd) With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardError = True})
                 Dim strErr As String = p.StandardError.ReadToEnd()
                 p.WaitForExit()
                 If p.ExitCode <> 0 Then
-                    LogInfo(strTitle & " failed: " & strErr)
+                    subLog(strTitle & " failed: " & strErr)
                     Return False
                 End If
             End Using
@@ -467,7 +459,7 @@ Partial Public Class frmMain
             End If
             Return blnProbe OrElse File.Exists(strOutput)
         Catch ex As Exception
-            LogIssue(ex, strTitle)
+            subLogErr(ex, strTitle)
             Return False
         End Try
     End Function
@@ -486,7 +478,7 @@ Partial Public Class frmMain
             File.WriteAllText(strData, strJson, System.Text.Encoding.UTF8)
             Return True
         Catch ex As Exception
-            LogIssue(ex, "")
+            subLogErr(ex, "")
             Return False
         End Try
     End Function

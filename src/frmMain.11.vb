@@ -22,7 +22,7 @@ Partial Public Class frmMain
                 globBoolPublishStopClicked = IntConstants.dqv(35284) <> 0
             End If
         Catch ex As Exception
-            LogInternal(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -70,7 +70,7 @@ Partial Public Class frmMain
                 If indBasics.funcFileExists(Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio)) Then
                     boolAudio = False
                 Else
-                    LogInternal(New Exception(String.Concat(StringResolver.drc(81457), Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio), StringResolver.drc(81601), Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio))), "")
+                    subLogErr(New Exception(String.Concat(StringResolver.drc(81457), Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio), StringResolver.drc(81601), Prop.CurrentQueueItem.MP4FnP(Quality.EncodingOnlyAudio))), "")
                 End If
             End If
 
@@ -156,7 +156,7 @@ Partial Public Class frmMain
                             strLastUploadResponse = getStreamReader(objCurrentHttpResponse.GetResponseStream).ReadToEnd()
                             objCurrentHttpResponse.Close()
                             Prop.CurrentQueueItem.Status = strLastUploadResponse
-                            LogInternal(String.Concat(strNewHTTPPostData, StringResolver.drc(15300), CStr(intDataLen), StringResolver.drc(81913), CStr(longOverallRead), StringResolver.drc(7821), CStr(FreadMp4.Length), StringResolver.drc(81940), strLastUploadResponse))
+                            subLog(String.Concat(strNewHTTPPostData, StringResolver.drc(15300), CStr(intDataLen), StringResolver.drc(81913), CStr(longOverallRead), StringResolver.drc(7821), CStr(FreadMp4.Length), StringResolver.drc(81940), strLastUploadResponse))
 
                             If strLastUploadResponse = StringResolver.drc(24186) Then
 
@@ -175,7 +175,7 @@ Partial Public Class frmMain
                                 If Not indBasics.GetBase64UTF8StringDecoded(strLastUploadResponse).ToLower.Contains(StringResolver.drc(80508)) Then
                                     strLastUploadResponse = String.Concat(StringResolver.drc(82047), strLastUploadResponse)
                                 End If
-                                LogInternal(strLastUploadResponse)
+                                subLog(strLastUploadResponse)
                                 boolFileError = True
                                 Exit Do
                             End If
@@ -192,10 +192,10 @@ Partial Public Class frmMain
                     FreadMp4.Dispose()
                     End Using
                     If boolFileError Then
-                        LogInternal(String.Concat(StringResolver.drc(82080), CStr(Date.Now.Subtract(dtStart).TotalMilliseconds), StringResolver.drc(82141), CStr(subNewQuality)))
+                        subLog(String.Concat(StringResolver.drc(82080), CStr(Date.Now.Subtract(dtStart).TotalMilliseconds), StringResolver.drc(82141), CStr(subNewQuality)))
                         Exit For
                     End If
-                    LogInternal(String.Concat(StringResolver.drc(82166), CStr(Date.Now.Subtract(dtStart).TotalMilliseconds), StringResolver.drc(82141), CStr(subNewQuality)))
+                    subLog(String.Concat(StringResolver.drc(82166), CStr(Date.Now.Subtract(dtStart).TotalMilliseconds), StringResolver.drc(82141), CStr(subNewQuality)))
                 End If
             Next
 
@@ -204,7 +204,7 @@ Partial Public Class frmMain
             ' logged.
             If Not globBoolPublishStopClicked Then
                 Prop.CurrentQueueItem.Status = String.Concat(StringResolver.drc(82217), indBasics.ExtractExceptionMessage(ex))
-                LogInternal(ex, "")
+                subLogErr(ex, "")
             End If
         End Try
     End Sub
@@ -278,7 +278,7 @@ Partial Public Class frmMain
             If strSubtitleHash <> "" Then
                 strSubtitleFile = String.Concat(strCurrentDataEvneren, StringResolver.drc(82687))
                 If Not indBasics.funcFileExists(strSubtitleFile) Then
-                    LogInternal(New Exception(String.Concat(StringResolver.drc(82702), IO.Path.GetFileName(strMP4File), StringResolver.drc(82751))), "")
+                    subLogErr(New Exception(String.Concat(StringResolver.drc(82702), IO.Path.GetFileName(strMP4File), StringResolver.drc(82751))), "")
                     strSubtitleFile = ""
                 End If
             End If
@@ -319,10 +319,10 @@ Partial Public Class frmMain
             strNextStatus = String.Concat(strNextStatus, StringResolver.drc(82946), Date.Now.Subtract(dtStart).TotalMilliseconds.ToString(StringResolver.drc(7771)))
         Catch ex As Exception
             strErrorMsg = String.Concat(StringResolver.drc(82949), indBasics.ExtractExceptionMessage(ex))
-            LogInternal(ex, "")
+            subLogErr(ex, "")
         End Try
 
-        LogInternal(String.Concat(StringResolver.drc(82974), strPMSfilePath, StringResolver.drc(15300), strErrorMsg, StringResolver.drc(7928), strNextStatus, StringResolver.drc(1461)))
+        subLog(String.Concat(StringResolver.drc(82974), strPMSfilePath, StringResolver.drc(15300), strErrorMsg, StringResolver.drc(7928), strNextStatus, StringResolver.drc(1461)))
 
         Return strErrorMsg
     End Function
@@ -369,7 +369,7 @@ Partial Public Class frmMain
                 objRow.Cells(colLink.Index).ReadOnly = IntConstants.dqv(35276) <> 0
             End If
         Catch ex As Exception
-            LogInternal(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -448,7 +448,7 @@ Partial Public Class frmMain
                 End If
             End If
         Catch ex As Exception
-            LogInternal(ex, "")
+            subLogErr(ex, "")
             ShowMessageBox(String.Concat(StringResolver.drc(84023), indBasics.ExtractExceptionMessage(ex)), CType(IntConstants.dqv(35376), MessageBoxButtons), CType(IntConstants.dqv(35380), MessageBoxIcon), IntConstants.dqv(35384) <> 0)
         End Try
 
@@ -477,14 +477,6 @@ Partial Public Class frmMain
             Return Me
         End Get
     End Property
-
-    Private Sub LogInternal(ByVal ex As Exception, ByVal strInfo As String)
-        subLogErr(ex, strInfo)
-    End Sub
-
-    Private Sub LogInternal(ByVal strText As String)
-        subLog(strText)
-    End Sub
 
     Private Function getStreamReader(ByVal objStream As Stream) As StreamReader
         Return New StreamReader(objStream)

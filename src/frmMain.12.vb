@@ -41,7 +41,7 @@ Partial Public Class frmMain
                         'encoding failed 
                         Prop.CurrentQueueItem.MoveProgressCell.Value = CStr(Prop.CurrentQueueItem.UploadProgress) & " %"
                         Prop.CurrentQueueItem.StatusCell.Value = Prop.CurrentQueueItem.Status
-                        subLogToFile("Encoding failed!")
+                        subLog("Encoding failed!")
                     Else
                         Prop.CurrentQueueItem.MoveProgressCell.Value = CStr(Prop.CurrentQueueItem.UploadProgress) & " %"
                         Prop.CurrentQueueItem.StatusCell.Value = Prop.CurrentQueueItem.Status
@@ -52,7 +52,7 @@ Partial Public Class frmMain
 
             Loop 'loop until thread no longer alive
 
-            subLogToFile("Upload thread stopped...")
+            subLog("Upload thread stopped...")
 
             ' The status can change after the last pass and before the thread ends, so the cells take
             ' the item's final status and progress here.
@@ -64,7 +64,7 @@ Partial Public Class frmMain
                 Prop.CurrentQueueItem.MoveProgressCell.Value = CStr(Prop.CurrentQueueItem.UploadProgress) & " %"
                 Prop.CurrentQueueItem.StatusCell.Value = Prop.CurrentQueueItem.Status
                 dgvEncodingQueue.Refresh()
-                subLogToFile("Encoding failed!")
+                subLog("Encoding failed!")
 
             End If
             'update queue grid
@@ -104,7 +104,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-            subExceptionManager(New Exception("Exception: " & ex.ToString()), "")
+            subLogErr(New Exception("Exception: " & ex.ToString()), "")
             Prop.CurrentQueueItem.StatusCell.Value = "Exception: " & ex.Message
             Return False
 
@@ -129,7 +129,7 @@ Partial Public Class frmMain
             localCell.Value = CStr(str)
 
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
 
         End Try
 
@@ -156,7 +156,7 @@ Partial Public Class frmMain
             localCell.VisitedLinkColor = Color.FromArgb(0, 102, 204)
 
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
 
         End Try
 
@@ -223,7 +223,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
 
         End Try
 
@@ -245,7 +245,7 @@ Partial Public Class frmMain
 
             Dim strRequest As String = String.Concat(strRequestParameters)
             ' The encoder key is masked before the URL is logged.
-            subWriteLog(Replace(strRequest, Prop.EncoderKey, "***"))
+            subLog(Replace(strRequest, Prop.EncoderKey, "***"))
 
             ' This sets TLS 1.2 for the whole process and affects every later request.
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
@@ -277,7 +277,7 @@ Partial Public Class frmMain
             Using myHttpWebResponse As HttpWebResponse = CType(myHttpWebRequest.GetResponse(), HttpWebResponse)
 
                 ' The response text is read but never used. Only HTTP errors, which GetResponse
-                ' raises as exceptions, reach subExceptionManager.
+                ' raises as exceptions, reach subLogErr.
                 Dim strResponse As String = New StreamReader(myHttpWebResponse.GetResponseStream()).ReadToEnd()
 
                 myHttpWebResponse.Close()
@@ -286,7 +286,7 @@ Partial Public Class frmMain
             myHttpWebRequest = Nothing
 
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
 
         End Try
 
@@ -314,7 +314,7 @@ Partial Public Class frmMain
             Catch exConnect As Exception
             End Try
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
         Return blnConnected
     End Function
@@ -325,7 +325,7 @@ Partial Public Class frmMain
                 OnRefreshClick(Nothing, Nothing)
             End If
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -333,7 +333,7 @@ Partial Public Class frmMain
         Try
             txtServerAddress.Text = RemoveUrlPrefix(txtServerAddress.Text, "http://", True)
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -376,7 +376,7 @@ Partial Public Class frmMain
             Catch exConnect As Exception
             End Try
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
         Return blnConnected
     End Function
@@ -396,7 +396,7 @@ Partial Public Class frmMain
             thrdErrorReport.IsBackground = True
             thrdErrorReport.Start(GetServerUrl())
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -480,7 +480,7 @@ Partial Public Class frmMain
                 WebRequest.DefaultWebProxy = New WebProxy()
             End If
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -488,7 +488,7 @@ Partial Public Class frmMain
         Try
             RefreshEncodingQueue()
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -496,7 +496,7 @@ Partial Public Class frmMain
         Try
             tsProgressBar.Visible = False
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -544,7 +544,7 @@ Partial Public Class frmMain
             End If
             subShowSection(grbEncodingManagerCommands, True, False)
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
             Dim dlgRes As DialogResult = ShowMessageBox("Erreur : " & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
         End Try
     End Sub
@@ -572,7 +572,7 @@ Partial Public Class frmMain
 
             StartRestrictionsTimer(Nothing, Nothing)
 
-            subWriteLog("4: GalbeVan Encoder Started")
+            subLog("4: GalbeVan Encoder Started")
 
             ' This has its own handler so that a permission failure does not stop the update check
             ' or the autostart.
@@ -581,7 +581,7 @@ Partial Public Class frmMain
                 ApplyPermissionRestriction(Nothing, Nothing)
 
             Catch ex As Exception
-                subExceptionManager(ex, "")
+                subLogErr(ex, "")
 
             End Try
 
@@ -613,7 +613,7 @@ Partial Public Class frmMain
                 End If
 
             Catch ex As Exception
-                subExceptionManager(ex, "")
+                subLogErr(ex, "")
             End Try
 
             subPopulatePartnerCompaniesList()
@@ -625,7 +625,7 @@ Partial Public Class frmMain
             StopPreview(0)
 
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
 
             Dim dlgRes As DialogResult = ShowMessageBox("Erreur : " & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
         End Try
@@ -657,18 +657,6 @@ Partial Public Class frmMain
         End Get
     End Property
 
-    Private Sub subExceptionManager(ByVal ex As Exception, ByVal strInfo As String)
-        subLogErr(ex, strInfo)
-    End Sub
-
-    Private Sub subLogToFile(ByVal strText As String)
-        subLog(strText)
-    End Sub
-
-    Private Sub subWriteLog(ByVal strText As String)
-        subLog(strText)
-    End Sub
-
     Private Function RemoveUrlPrefix(ByVal strUrl As String, ByVal strPrefix As String, ByVal blnIgnoreCase As Boolean) As String
         If strUrl.StartsWith(strPrefix, If(blnIgnoreCase, StringComparison.OrdinalIgnoreCase, StringComparison.Ordinal)) Then
             Return strUrl.Substring(strPrefix.Length)
@@ -680,7 +668,7 @@ Partial Public Class frmMain
         Try
             Process.Start(strFnPOrUrl)
         Catch ex As Exception
-            subExceptionManager(ex, strFnPOrUrl)
+            subLogErr(ex, strFnPOrUrl)
         End Try
     End Sub
 
@@ -750,10 +738,10 @@ Partial Public Class frmMain
             End If
             Prop.EncoderKey = strKey
             subSaveEncoderFile()
-            subWriteLog("Encoder registered.")
+            subLog("Encoder registered.")
             Return True
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
             ShowMessageBox("Erreur : " & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
             Return False
         End Try
@@ -790,7 +778,7 @@ Partial Public Class frmMain
             If strToken = "" OrElse Prop.EncoderKey = "" Then Return False
             Dim arrAnswer As String() = Split(funcServerRequest("Login.aspx", "EncoderKey=" & Uri.EscapeDataString(Prop.EncoderKey) & "&Token=" & Uri.EscapeDataString(strToken)), vbCrLf)
             If arrAnswer.Length < 5 OrElse arrAnswer(0) <> StringResolver.drc(24186) Then
-                subWriteLog("Automatic sign-in refused: " & indBasics.GetBase64UTF8StringDecoded(arrAnswer(0)))
+                subLog("Automatic sign-in refused: " & indBasics.GetBase64UTF8StringDecoded(arrAnswer(0)))
                 globStrAuthToken = ""
                 Prop.UserCanAutoAuth = False
                 subSaveEncoderFile()
@@ -804,7 +792,7 @@ Partial Public Class frmMain
             subSaveEncoderFile()
             Return True
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
             Return False
         End Try
     End Function
@@ -824,7 +812,7 @@ Partial Public Class frmMain
         Try
             funcServerRequest("Logout.aspx", "EncoderKey=" & Uri.EscapeDataString(Prop.EncoderKey) & "&Token=" & Uri.EscapeDataString(globStrAuthToken))
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
         globStrAuthToken = ""
         Prop.UserCanAutoAuth = False
@@ -855,7 +843,7 @@ Partial Public Class frmMain
                 subOpenFileInDefaultApp(arrAnswer(1))
             End If
         Catch ex As Exception
-            subExceptionManager(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 

@@ -25,7 +25,7 @@ Partial Public Class frmMain
 			End If
 
 		Catch ex As Exception
-			LogException(ex, "")
+			subLogErr(ex, "")
 
 		End Try
 	End Sub
@@ -35,7 +35,7 @@ Partial Public Class frmMain
 			mnuMonitoringDisplay.Text = frmMonitoringDisplay.Text
 
 		Catch ex As Exception
-			LogException(ex, "")
+			subLogErr(ex, "")
 
 		End Try
 	End Sub
@@ -47,7 +47,7 @@ Partial Public Class frmMain
 			Dim boolDummy As Boolean = SetFormAutoSize(Me)
 
 		Catch ex As Exception
-			LogException(ex, "")
+			subLogErr(ex, "")
 
 		End Try
 	End Sub
@@ -90,7 +90,7 @@ Partial Public Class frmMain
 
 		Catch ex As Exception
 			PlaySoundError()
-			LogException(ex, "")
+			subLogErr(ex, "")
 
 		End Try
 	End Sub
@@ -173,8 +173,8 @@ Partial Public Class frmMain
 				cboPlayerSkin1.Items.Add(New ComboboxItem(strSkinName, "", Nothing, Nothing))
 				cboPlayerSkin2.Items.Add(New ComboboxItem(strSkinName, "", Nothing, Nothing))
 			Next
-			SelectComboItemByValue(cboPlayerSkin1, StringResolver.GetString(108918))
-			SelectComboItemByValue(cboPlayerSkin2, StringResolver.GetString(108918))
+			subSelectComboboxItemByValue(cboPlayerSkin1, StringResolver.GetString(108918))
+			subSelectComboboxItemByValue(cboPlayerSkin2, StringResolver.GetString(108918))
 
 			'Options
 			strOptions = StringResolver.GetString(108927)
@@ -192,7 +192,7 @@ Partial Public Class frmMain
 			For Each strLanguage As String In StringResolver.GetString(108999).Split(ChrW(IntConstants.GetInt(43516)))
 				cboLanguage.Items.Add(New ComboboxItem(strLanguage, "", Nothing, Nothing))
 			Next
-			SelectComboItemByValue(cboLanguage, StringResolver.GetString(109096))
+			subSelectComboboxItemByValue(cboLanguage, StringResolver.GetString(109096))
 
 			cboRecordMode.Items.Add(New ComboboxItem(StringResolver.GetString(94916), StringResolver.GetString(94916), IntConstants.GetInt(43528), Nothing))
 			cboRecordMode.Items.Add(New ComboboxItem(StringResolver.GetString(72654), StringResolver.GetString(72654), IntConstants.GetInt(43532), Nothing))
@@ -230,23 +230,23 @@ Partial Public Class frmMain
 			cboAudioQuality.Items.Add(New ComboboxItem(StringResolver.GetString(109103), StringResolver.GetString(109130), IntConstants.GetInt(43604), Nothing))
 			cboAudioQuality.Items.Add(New ComboboxItem(StringResolver.GetString(109145), StringResolver.GetString(109174), IntConstants.GetInt(43608), Nothing))
 			cboAudioQuality.Items.Add(New ComboboxItem(StringResolver.GetString(109191), StringResolver.GetString(109222), IntConstants.GetInt(43612), Nothing))
-			SelectComboItemByValue(cboAudioQuality, StringResolver.GetString(109174))
+			subSelectComboboxItemByValue(cboAudioQuality, StringResolver.GetString(109174))
 
 			cboVideoQuality1.Items.Add(New ComboboxItem(StringResolver.GetString(109103), StringResolver.GetString(109235), IntConstants.GetInt(43616), Nothing))
 			cboVideoQuality1.Items.Add(New ComboboxItem(StringResolver.GetString(109145), StringResolver.GetString(109256), IntConstants.GetInt(43620), Nothing))
 			cboVideoQuality1.Items.Add(New ComboboxItem(StringResolver.GetString(109191), StringResolver.GetString(109277), IntConstants.GetInt(43624), Nothing))
-			SelectComboItemByValue(cboVideoQuality1, StringResolver.GetString(109256))
+			subSelectComboboxItemByValue(cboVideoQuality1, StringResolver.GetString(109256))
 
 			cboVideoQuality2.Items.Add(New ComboboxItem(StringResolver.GetString(109103), StringResolver.GetString(109235), IntConstants.GetInt(43628), Nothing))
 			cboVideoQuality2.Items.Add(New ComboboxItem(StringResolver.GetString(109145), StringResolver.GetString(109256), IntConstants.GetInt(43632), Nothing))
 			cboVideoQuality2.Items.Add(New ComboboxItem(StringResolver.GetString(109191), StringResolver.GetString(109277), IntConstants.GetInt(43636), Nothing))
-			SelectComboItemByValue(cboVideoQuality2, StringResolver.GetString(109256))
+			subSelectComboboxItemByValue(cboVideoQuality2, StringResolver.GetString(109256))
 
 			cboBitrate2.Items.Add(New ComboboxItem(StringResolver.GetString(108563), CStr(IntConstants.GetLong(43640)), IntConstants.GetInt(43648), Nothing))
 			cboBitrate2.Items.Add(New ComboboxItem(StringResolver.GetString(108594), CStr(IntConstants.GetLong(43652)), IntConstants.GetInt(43660), Nothing))
 			cboBitrate2.Items.Add(New ComboboxItem(StringResolver.GetString(108601), CStr(IntConstants.GetLong(43664)), IntConstants.GetInt(43672), Nothing))
 			cboBitrate2.Items.Add(New ComboboxItem(StringResolver.GetString(108608), CStr(IntConstants.GetLong(43676)), IntConstants.GetInt(43684), Nothing))
-			SelectComboItemByValue(cboBitrate2, StringResolver.GetString(109302))
+			subSelectComboboxItemByValue(cboBitrate2, StringResolver.GetString(109302))
 
 			'Planning
 			For intHour As Integer = IntConstants.GetInt(43688) To IntConstants.GetInt(43696)
@@ -271,7 +271,7 @@ Partial Public Class frmMain
 			Next
 
 		Catch ex As Exception
-			LogException(ex, "")
+			subLogErr(ex, "")
 
 		End Try
 	End Sub
@@ -312,7 +312,7 @@ Partial Public Class frmMain
 				CStr(objItem.Value).Split(ChrW(IntConstants.GetInt(43836)))(IntConstants.GetInt(43840)) & StringResolver.GetString(109376)
 
 		Catch ex As Exception
-			LogException(ex, "")
+			subLogErr(ex, "")
 
 		End Try
 	End Sub
@@ -328,7 +328,7 @@ Partial Public Class frmMain
 				CStr(objItem.Value).Split(ChrW(IntConstants.GetInt(43892)))(IntConstants.GetInt(43896)) & StringResolver.GetString(109463)
 
 		Catch ex As Exception
-			LogException(ex, "")
+			subLogErr(ex, "")
 
 		End Try
 	End Sub
@@ -363,7 +363,7 @@ Partial Public Class frmMain
 			End If
 
 		Catch ex As Exception
-			LogException(ex, "")
+			subLogErr(ex, "")
 
 		End Try
 	End Sub
@@ -425,7 +425,7 @@ Partial Public Class frmMain
 			End If
 
 		Catch ex As Exception
-			LogException(ex, "")
+			subLogErr(ex, "")
 
 		End Try
 	End Sub

@@ -20,9 +20,9 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub subShineLight(strColour As String, Optional boolAlways As Boolean = False)
         If boolAlways OrElse strColour <> globStrCurrentColour Then
-            subDebugLog(TextResourcesRM.GetString("strShiningLight_") & FunctionPleaseWait.strColourName(strColour))
+            subLog(TextResourcesRM.GetString("strShiningLight_") & FunctionPleaseWait.strColourName(strColour))
             ' An empty current colour is logged as unknown.
-            subDebugLog(TextResourcesRM.GetString("strChangingThingiesColour") & If(String.IsNullOrEmpty(globStrCurrentColour), TextResourcesRM.GetString("strUnknown"), globStrCurrentColour) & TextResourcesRM.GetString("strAColour") & strColour)
+            subLog(TextResourcesRM.GetString("strChangingThingiesColour") & If(String.IsNullOrEmpty(globStrCurrentColour), TextResourcesRM.GetString("strUnknown"), globStrCurrentColour) & TextResourcesRM.GetString("strAColour") & strColour)
             globStrCurrentColour = strColour
             If strColour = Color_PleaseWait Then
                 FunctionPleaseWait.Busylight_PleaseWait(busylight)
@@ -51,8 +51,8 @@ Partial Public Class frmMain
         Try
             strConfigFnP = Path.Combine(Application.StartupPath, "str110504")
             subStatus("str110533")
-            subDebugLog("str110558")
-            subDebugLog("str110593" & Application.ProductVersion)
+            subLog("str110558")
+            subLog("str110593" & Application.ProductVersion)
             ' The browser is set up before any switch is handled, so it is created even on an
             ' uninstall run.
             Await InitializeWebViewAsync()
@@ -95,7 +95,7 @@ Partial Public Class frmMain
                         Try
                             Directory.CreateDirectory(strTestFolder)
                         Catch ex As Exception
-                            subDebugLog("str110908" & strTestFolder & "str15300" & ex.Message)
+                            subLog("str110908" & strTestFolder & "str15300" & ex.Message)
                             ShowMessageBox("str110987", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
                         End Try
                     End If
@@ -108,7 +108,7 @@ Partial Public Class frmMain
                             Try
                                 File.Delete(strTestFile)
                             Catch ex As Exception
-                                subDebugLog("str111166" & strTestFile & "str15300" & ex.Message)
+                                subLog("str111166" & strTestFile & "str15300" & ex.Message)
                                 ShowMessageBox("str111235", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
                             End Try
                         End If
@@ -116,14 +116,14 @@ Partial Public Class frmMain
                             Try
                                 My.Computer.FileSystem.WriteAllText(strTestFile, "str111401", False)
                             Catch ex As Exception
-                                subDebugLog("str111410" & strTestFile & "str15300" & ex.Message)
+                                subLog("str111410" & strTestFile & "str15300" & ex.Message)
                                 ShowMessageBox("str111477", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
                             End Try
                             If File.Exists(strTestFile) Then
                                 Try
                                     File.Delete(strTestFile)
                                 Catch ex As Exception
-                                    subDebugLog("str111641" & strTestFile & "str15300" & ex.Message)
+                                    subLog("str111641" & strTestFile & "str15300" & ex.Message)
                                     ShowMessageBox("str111235", MessageBoxButtons.OK, MessageBoxIcon.Error, False)
                                 End Try
                                 If Not File.Exists(strTestFile) Then
@@ -158,7 +158,7 @@ Partial Public Class frmMain
                 End If
             End If
             If File.Exists(strConfigFnP) Then
-                subDebugLog("str111727")
+                subLog("str111727")
                 My.Settings.ConfigFileImported = True
             End If
             ' Without the Pro version, encode testing and the test schedule are off, OBS windows
@@ -213,7 +213,7 @@ Partial Public Class frmMain
             subLoadSettings()
             Dim boolMissingFiles As Boolean = False
             If Not File.Exists(Path.Combine(Application.StartupPath, "str91007")) OrElse Not File.Exists(Path.Combine(Application.StartupPath, "str91234")) OrElse Not File.Exists(Path.Combine(Application.StartupPath, "str6141", "str78580")) Then
-                subDebugLog("str112311")
+                subLog("str112311")
                 boolMissingFiles = True
             End If
             MenuStrip1.BackColor = SystemColors.Control
@@ -223,7 +223,7 @@ Partial Public Class frmMain
             ' next normal start loads the configuration again. If the delete fails, the file stays
             ' and the setup panel is not forced below.
             If File.Exists(strConfigFnP) Then
-                subDebugLog("str112352")
+                subLog("str112352")
                 Try
                     File.Delete(strConfigFnP)
                 Catch ex As Exception
@@ -242,13 +242,13 @@ Partial Public Class frmMain
             ' The same file is removed when startup fails, so a later start does not skip
             ' configuration loading because of it.
             If File.Exists(strConfigFnP) Then
-                subDebugLog("str112407")
+                subLog("str112407")
                 Try
                     File.Delete(strConfigFnP)
                 Catch exDelete As Exception
                 End Try
             End If
-            subLogError(ex, "")
+            subLogErr(ex, "")
             ShowMessageBox("str112462" & ex.Message, MessageBoxButtons.OK, MessageBoxIcon.Error, False)
             Me.Close()
         End Try
@@ -285,18 +285,18 @@ Partial Public Class frmMain
             strResult = strResult.Remove(strResult.Length - 1, 1)
             ' An error page ends the handler here, so the redirect check below never runs for it.
             If Not String.IsNullOrEmpty(strResult) AndAlso strCurrentUrl.Contains(UCase("str106165")) AndAlso strResult.Contains("str112697") Then
-                subDebugLog("str112708")
+                subLog("str112708")
                 pnlError.Visible = True
                 Return
             End If
             If uriTarget IsNot Nothing AndAlso (uriTarget.Host = "str7821" OrElse UCase(uriTarget.Host) = "str112783") AndAlso strResult.Contains("str112808") Then
                 Dim strUrl As String = GetServerUrl() & "str112837"
-                subDebugLog("str112884" & strUrl & "str112927" & strCurrentUrl & "str112940" & GetServerUrl())
+                subLog("str112884" & strUrl & "str112927" & strCurrentUrl & "str112940" & GetServerUrl())
                 WebView21.Source = New Uri(strUrl)
                 Return
             End If
         Catch ex As Exception
-            subLogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -332,7 +332,7 @@ Partial Public Class frmMain
             ' The script runs in every document the view creates from now on.
             Await WebView21.CoreWebView2.AddScriptToExecuteOnDocumentCreatedAsync(strScript)
         Catch ex As Exception
-            subLogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 

@@ -33,27 +33,27 @@ Partial Public Class frmMain
             ddAudioDevices2_SelectedIndexChanged(Nothing, Nothing)
             ddOutputDestinations_SelectedIndexChanged(Nothing, Nothing)
 
-            If Not IO.File.Exists(prCombinePath(appResourcesDir, "", "", "", "", "", "")) Then
+            If Not IO.File.Exists(funcCombinePath(appResourcesDir, "", "", "", "", "", "")) Then
                 Try
-                    My.Resources.imgLogo.Save(prCombinePath(appResourcesDir, "", "", "", "", "", ""), ImageFormat.Png)
+                    My.Resources.imgLogo.Save(funcCombinePath(appResourcesDir, "", "", "", "", "", ""), ImageFormat.Png)
                 Catch
                 End Try
             End If
 
             ' Errors from saving the logo are swallowed above. This re-check turns a still-missing
             ' file into an exception, which the outer catch handles by exiting.
-            If Not IO.File.Exists(prCombinePath(appResourcesDir, "", "", "", "", "", "")) Then
+            If Not IO.File.Exists(funcCombinePath(appResourcesDir, "", "", "", "", "", "")) Then
                 Throw New Exception("")
             End If
 
-            If Not IO.File.Exists(prCombinePath(appResourcesDir, "", "", "", "", "", "")) Then
+            If Not IO.File.Exists(funcCombinePath(appResourcesDir, "", "", "", "", "", "")) Then
                 Try
-                    My.Resources.imgLogoSmall.Save(prCombinePath(appResourcesDir, "", "", "", "", "", ""), ImageFormat.Png)
+                    My.Resources.imgLogoSmall.Save(funcCombinePath(appResourcesDir, "", "", "", "", "", ""), ImageFormat.Png)
                 Catch
                 End Try
             End If
 
-            Image1.BackgroundImage = Image.FromFile(prCombinePath(appResourcesDir, "", "", "", "", "", ""))
+            Image1.BackgroundImage = Image.FromFile(funcCombinePath(appResourcesDir, "", "", "", "", "", ""))
             Image1.BackgroundImageLayout = ImageLayout.None
             Image1.Cursor = Cursors.Hand
 
@@ -63,12 +63,12 @@ Partial Public Class frmMain
             End Try
 
             Try
-                Dim diStreamSettings As IO.DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(prCombinePath(appDataDir, "StreamSettings", "", "", "", "", ""))
+                Dim diStreamSettings As IO.DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(funcCombinePath(appDataDir, "StreamSettings", "", "", "", "", ""))
             Catch
             End Try
 
             Try
-                Dim diTempFiles As IO.DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(prCombinePath(appDataDir, "TempFiles", "", "", "", "", ""))
+                Dim diTempFiles As IO.DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(funcCombinePath(appDataDir, "TempFiles", "", "", "", "", ""))
             Catch
             End Try
 
@@ -95,7 +95,7 @@ Partial Public Class frmMain
                 ' settings, saves defaults and restarts the application.
                 Dim strSettingsVersion As String = My.Settings.SettingsVersion
             Catch ex As Exception
-                prExceptionHandler(ex, "")
+                subLogErr(ex, "")
                 Dim resultSettings As DialogResult = ShowMessageBox("The selected network printer is currently unavailable. A screenshot will be saved in your profile directory instead." & vbCrLf & vbCrLf & "Do you wish to continue?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, True)
                 If resultSettings = DialogResult.No Then
                     ' Not going on: the program ends with its settings file left as it is.
@@ -163,7 +163,7 @@ Partial Public Class frmMain
 
             UpdateDisplayState()
         Catch ex As Exception
-            prExceptionHandler(ex, "")
+            subLogErr(ex, "")
             Dim result As DialogResult = ShowMessageBox("Exiting the application. An error has occurred:" & funcFormatException(ex.ToString()), MessageBoxButtons.OK, MessageBoxIcon.Error, True)
             prRuntimeLoggerClearSettingsAndExit()
         End Try
@@ -187,7 +187,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-            prExceptionHandler(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -204,7 +204,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-            prExceptionHandler(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -315,7 +315,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             ' After logging, End stops the process at once, so no later shutdown code runs.
-            prExceptionHandler(ex, "")
+            subLogErr(ex, "")
             End
         End Try
     End Sub
@@ -464,7 +464,7 @@ Partial Public Class frmMain
             End If
 
         Catch ex As Exception
-            prExceptionHandler(ex, "")
+            subLogErr(ex, "")
         End Try
 
         globBoolRefreshingDevices = False

@@ -785,7 +785,7 @@ Partial Public Class frmMain
             globActiveRecording.NextStreamOKToStart = True
             Return ""
         Catch ex As Exception
-            subLogError(ex, "")
+            subLogErr(ex, "")
             Return ex.Message
         End Try
     End Function
@@ -825,7 +825,7 @@ Partial Public Class frmMain
                 If Not objProcess.WaitForExit(10000) Then objProcess.Kill()
             End If
         Catch ex As Exception
-            subLogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -864,7 +864,7 @@ Partial Public Class frmMain
                 Next
             End If
         Catch ex As Exception
-            subLogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -959,7 +959,7 @@ Partial Public Class frmMain
                 Return wcX.UploadString(If(strServerUrl = "", frm.GetServerUrl(), strServerUrl) & "LiveBroadcast.aspx", "EncoderKey=" & Uri.EscapeDataString(Prop.EncoderKey) & "&UID=" & Uri.EscapeDataString(frm.globActiveRecording.BroadcastUID) & "&Url=" & Uri.EscapeDataString(frm.funcGetRTMPLiveBroadcastURL_External() & strStream))
             End Using
         Catch ex As Exception
-            subLogError(ex, "")
+            subLogErr(ex, "")
             Return ex.Message
         End Try
     End Function

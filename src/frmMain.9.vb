@@ -96,12 +96,12 @@ Partial Public Class frmMain
                 Try
                     If Process.GetProcessById(globActiveRecording.EncodeProcessID(Idx)) Is Nothing Then
                         blnEncodingStoppedExternally = True
-                        subLogError(New Exception("VR Error - Encoding has stopped unintentionally (probably queue item " & CStr(Idx) & " was incorrectly moved in Premiere Pro). Temporarily pausing to setup new encoding process, and will try to resume automatically. You should dismiss other move queue item warning messages and check that the queue order is correct to avoid errors from being shown in the future."), "")
+                        subLogErr(New Exception("VR Error - Encoding has stopped unintentionally (probably queue item " & CStr(Idx) & " was incorrectly moved in Premiere Pro). Temporarily pausing to setup new encoding process, and will try to resume automatically. You should dismiss other move queue item warning messages and check that the queue order is correct to avoid errors from being shown in the future."), "")
                     End If
                 Catch ex As Exception
                     If chkRecordMeeting.Checked Then
                         blnEncodingStoppedExternally = True
-                        subLogError(New Exception("VR Error - Encoding has stopped unintentionally (probably queue item " & CStr(Idx) & "); temporarily pausing to setup new encoding process and will try to resume automatically"), "")
+                        subLogErr(New Exception("VR Error - Encoding has stopped unintentionally (probably queue item " & CStr(Idx) & "); temporarily pausing to setup new encoding process and will try to resume automatically"), "")
                     End If
                 End Try
 
@@ -187,7 +187,7 @@ Partial Public Class frmMain
                         End If
                     End If
                 Catch ex As Exception
-                    subLogError(ex, "")
+                    subLogErr(ex, "")
                     intEncStopped = 6
                 End Try
 
@@ -246,7 +246,7 @@ Partial Public Class frmMain
                 Exit Sub
             End If
         Catch ex As Exception
-            subLogError(ex, "")
+            subLogErr(ex, "")
         End Try
         tmrEncode.Enabled = True
     End Sub
@@ -274,7 +274,7 @@ Partial Public Class frmMain
                         End If
                         Dim strMessage As String = ""
                         Dim intProcessId As Integer = m.LParam.ToInt32()
-                        subLogError(New Exception(strMessage & intProcessId.ToString()), "")
+                        subLogErr(New Exception(strMessage & intProcessId.ToString()), "")
                     End If
                 End If
             ElseIf m.Msg = &H8002 Then
@@ -367,7 +367,7 @@ Partial Public Class frmMain
             ' here.
             If globBoolWndProcErrorLogCount < 10 Then
                 globBoolWndProcErrorLogCount += 1
-                subLogError(ex, "")
+                subLogErr(ex, "")
             End If
         End Try
     End Sub
@@ -424,7 +424,7 @@ Partial Public Class frmMain
                 picPeak.Visible = False
             End If
         Catch ex As Exception
-            subLogError(ex, "")
+            subLogErr(ex, "")
         End Try
     End Sub
 
@@ -435,7 +435,7 @@ Partial Public Class frmMain
             Dim strSubFolder As String = ""
             Dim strPrefix As String = ""
             Dim strLogFnP As String
-            strLogFnP = fnCombinePath(strFolder, strSubFolder, strPrefix, DateTime.UtcNow.ToString("") & "", "", "", "")
+            strLogFnP = funcCombinePath(strFolder, strSubFolder, strPrefix, DateTime.UtcNow.ToString("") & "", "", "", "")
             ' The first builder that returns a non-empty string wins. The diagnostics report is
             ' only the last fallback.
             strResult = TryBuildPrimaryMessage(intStreamIdx, blnPaused, strLogFnP)
@@ -448,7 +448,7 @@ Partial Public Class frmMain
             End If
             strResult = BuildDiagnosticsReport(intStreamIdx, blnPaused, strLogFnP)
         Catch ex As Exception
-            subLogError(ex, "")
+            subLogErr(ex, "")
         End Try
         Return strResult
     End Function
@@ -465,9 +465,9 @@ Partial Public Class frmMain
             Try
                 ' Read failures are ignored, and an empty or missing template falls back to the
                 ' default encoder settings.
-                If File.Exists(fnCombinePath(fnGetSettingsFolder(), "", "", "", "", "", "")) Then
+                If File.Exists(funcCombinePath(fnGetSettingsFolder(), "", "", "", "", "", "")) Then
                     subLog("")
-                    strSettings = My.Computer.FileSystem.ReadAllText(fnCombinePath(fnGetSettingsFolder(), "", "", "", "", "", ""), System.Text.Encoding.UTF8)
+                    strSettings = My.Computer.FileSystem.ReadAllText(funcCombinePath(fnGetSettingsFolder(), "", "", "", "", "", ""), System.Text.Encoding.UTF8)
                 End If
             Catch ex As Exception
             End Try
@@ -523,7 +523,7 @@ Partial Public Class frmMain
             strSettings = Replace(strSettings, "", intMenuValue.ToString())
             ' The result is the temp file write's return value. A non-empty result is prefixed and
             ' logged below.
-            strResult = funcSaveTextFile(fnCombinePath(fnGetTempFolder(), "", "", "", "", "", ""), strSettings, System.Text.Encoding.UTF8, False)
+            strResult = funcSaveTextFile(funcCombinePath(fnGetTempFolder(), "", "", "", "", "", ""), strSettings, System.Text.Encoding.UTF8, False)
             ' The copy to the log file is best effort, and its failures are ignored.
             Try
                 Dim strLogResult As String = funcSaveTextFile(strLogFnP, strSettings, System.Text.Encoding.UTF8, False)
@@ -531,7 +531,7 @@ Partial Public Class frmMain
             End Try
         Catch ex As Exception
             strResult = ex.Message
-            subLogError(ex, "")
+            subLogErr(ex, "")
         End Try
         If strResult <> "" Then
             strResult = "" & strResult
