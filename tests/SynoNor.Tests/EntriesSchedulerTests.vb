@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports SynoNor
 
 ''' <summary>
-''' Job 4 (output entries editor, frmMain.14) and job 11 (scheduler, frmMain.15), through the form's
+''' The output entries editor (frmMain.OutputEntries) and the scheduler (frmMain.Scheduler), through the form's
 ''' controls and handlers. Dialogs are answered before FormRunner's closer reaches them.
 ''' </summary>
 Public Class EntriesSchedulerTests

@@ -3,7 +3,7 @@ Imports System.Drawing
 Imports SynoNor
 
 ''' <summary>
-''' Jobs 6-9 and 15: preview, record (pause, stop, maximum length, checks), VU meter, post-recording
+''' Preview, record (pause, stop, maximum length, checks), VU meter, post-recording
 ''' join and live-broadcast registration, through the form's own buttons, timers and messages.
 ''' </summary>
 Public Class RecordingTests
@@ -65,7 +65,7 @@ Public Class RecordingTests
             Assert.False(objRec.IsPreview)
             Assert.True(New IO.FileInfo(objRec.FnP(0)).Length > 0)
             Assert.NotEqual("00:00", frm.lblEncodingTimeElapsed.Text)
-            ' Job 8: the encoder's levels (its tone beeps once a second) move the bars, drawn in their colour.
+            ' The encoder's levels (its tone beeps once a second) move the bars, drawn in their colour.
             Dim lstWidths As New List(Of Integer)
             For intTry As Integer = 1 To 40
                 Pump(50)
@@ -90,7 +90,7 @@ Public Class RecordingTests
                 Click(frm.btnStartRecording)
             End Using
             Assert.True(Date.UtcNow.Subtract(dtStop).TotalSeconds < 60)
-            ' Job 9: the two parts are joined into one file, whose blank picture ends with the sound; the parts are removed.
+            ' The two parts are joined into one file, whose blank picture ends with the sound; the parts are removed.
             Assert.True(IO.File.Exists(objRec.FnP_PostFlatten(0)))
             Assert.InRange(Seconds(objRec.FnP_PostFlatten(0)), 3.0, 12.0)
             Assert.InRange(Seconds(objRec.FnP_PostFlatten(0), "v") - Seconds(objRec.FnP_PostFlatten(0), "a"), -0.5, 0.5)

@@ -3,7 +3,7 @@ Imports System.Drawing
 Imports SynoNor
 
 ''' <summary>
-''' Job 3 (capture sources) and job 5 (screen region).
+''' The capture sources and the screen region.
 ''' </summary>
 Public Class SourcesTests
 
@@ -148,7 +148,7 @@ Public Class SourcesTests
     End Sub
 
     ''' <summary>
-    ''' Job 18's uninstall switch leaves by Application.Exit while the rest of the start still asks its
+    ''' The uninstall switch leaves by Application.Exit while the rest of the start still asks its
     ''' questions: the close that follows must end the form once the open dialog is answered.
     ''' </summary>
     <Fact>

@@ -1,14 +1,14 @@
 Imports SynoNor
 
 ''' <summary>
-''' Job 1: the program starts. The main form is made as My.MyApplication makes it, loads and shows
+''' The program starts. The main form is made as My.MyApplication makes it, loads and shows
 ''' (its device lists: SourcesTests).
 ''' </summary>
 Public Class StartTests
 
     ''' <summary>
     ''' A later start, with the files shipped beside the program, skips the setup panel and shows the login page; with
-    ''' a proxy typed at the first start (job 14), the page is asked through it from the saved address.
+    ''' a proxy typed at the first start, the page is asked through it from the saved address.
     ''' </summary>
     <Theory>
     <InlineData(False)>

@@ -5,7 +5,7 @@ Imports System.Reflection
 Imports SynoNor
 
 ''' <summary>
-''' Jobs 16, 17, 19 and 20: drag and drop, the status light, closing, the window's menus.
+''' Drag and drop, the status light, closing, the window's menus.
 ''' </summary>
 Public Class WindowTests
 

@@ -4,10 +4,10 @@ Imports System.Reflection
 Imports SynoNor
 
 ''' <summary>
-''' Jobs 2, 10, 12, 13 and 14: sign-in and sign-out, the publishing queue, settings kept between runs,
+''' Sign-in and sign-out, the publishing queue, settings kept between runs,
 ''' error reports and the proxy, each through the main form against the server replacement.
 ''' </summary>
-Public Class ServerJobsTests
+Public Class ServerTests
 
     ''' <summary>A first start: no encoder key, no saved interface.</summary>
     Private Shared Function StartClean() As frmMain
@@ -103,7 +103,7 @@ Public Class ServerJobsTests
     End Function
 
     <Fact>
-    Public Sub Job2_RegistersSignsInOnTheLoginPageAndSignsOut()
+    Public Sub RegistersSignsInOnTheLoginPageAndSignsOut()
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartClean()
             Try
@@ -125,7 +125,7 @@ Public Class ServerJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job2_AnUnknownTokenIsRefusedAndForgotten()
+    Public Sub AnUnknownTokenIsRefusedAndForgotten()
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartClean()
             Try
@@ -139,7 +139,7 @@ Public Class ServerJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job10_PublishesTheTickedRecordingsAndTheDeleteCellRemovesAWaitingOne()
+    Public Sub PublishesTheTickedRecordingsAndTheDeleteCellRemovesAWaitingOne()
         Using srv As New ServerRunner()
             Dim lstBoxes As New List(Of Form)
             Dim tmrBoxes As Timer = Nothing
@@ -192,7 +192,7 @@ Public Class ServerJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job10_AfterAStopPublishingAgainCompletesAndFinishedRowsEndWithTheirState()
+    Public Sub AfterAStopPublishingAgainCompletesAndFinishedRowsEndWithTheirState()
         Using srv As New ServerRunner()
             Dim lstBoxes As New List(Of Form)
             Dim tmrBoxes As Timer = Nothing
@@ -233,7 +233,7 @@ Public Class ServerJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job12_ChangedControlsAndMenuChecksComeBackAfterARestart()
+    Public Sub ChangedControlsAndMenuChecksComeBackAfterARestart()
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartClean()
             frm.txtChannel.Text = "canal-7"
@@ -262,7 +262,7 @@ Public Class ServerJobsTests
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
-    Public Sub Job13_ErrorsLoggedDuringARecordingReachTheServerAtItsStopWhenReportsAreOn(ByVal blnSend As Boolean)
+    Public Sub ErrorsLoggedDuringARecordingReachTheServerAtItsStopWhenReportsAreOn(ByVal blnSend As Boolean)
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartClean()
             Try
@@ -290,7 +290,7 @@ Public Class ServerJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job14_AManualProxyAppliesToWebRequestsButNotToLocalOnes()
+    Public Sub AManualProxyAppliesToWebRequestsButNotToLocalOnes()
         Using frm As New frmMain()
             frm.chkUseProxy.Checked = True
             frm.txtProxyHost.Text = "http://proxy.example"
@@ -306,7 +306,7 @@ Public Class ServerJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job14_AProxyTypedOnTheSetupPanelCarriesTheLoginPageAtStart()
+    Public Sub AProxyTypedOnTheSetupPanelCarriesTheLoginPageAtStart()
         Dim queRequests As New Concurrent.ConcurrentQueue(Of String)
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartMainForm()
@@ -327,7 +327,7 @@ Public Class ServerJobsTests
     <InlineData("open", True)>
     <InlineData("closed", False)>
     <InlineData("none", False)>
-    Public Sub Job14_CheckProxyConnectionReachesTheHostAndPort(ByVal strCase As String, ByVal blnExpected As Boolean)
+    Public Sub CheckProxyConnectionReachesTheHostAndPort(ByVal strCase As String, ByVal blnExpected As Boolean)
         Using srv As New ServerRunner()
             Dim frm As frmMain = StartClean()
             Dim strLog As String = Path.Combine(Utils.funcLogFileFnP2(), "Logs", Date.Now.ToString("yyyy-MM-dd") & "_LogFile.txt")
