@@ -254,10 +254,7 @@ Public Class Registry64
     <DllImport("advapi32.dll", CharSet:=CharSet.Unicode, SetLastError:=True)>
     Public Shared Function RegDisableReflectionKey(ByVal hBase As UIntPtr) As UInteger
     End Function
-    Public Sub Dispose()
-        Close()
-    End Sub
-    Public Sub Dispose1() Implements IDisposable.Dispose
+    Public Sub Dispose() Implements IDisposable.Dispose
         Close()
     End Sub
 End Class

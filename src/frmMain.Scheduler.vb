@@ -192,7 +192,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub OnGridCellClick2(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs)
+    Private Sub OnScheduleGridCellClick(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs)
         Try
             ' Clicks on header cells are ignored.
             If e.RowIndex = IntConstants.GetValue(41032) OrElse e.ColumnIndex = IntConstants.GetValue(41036) Then

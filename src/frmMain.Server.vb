@@ -63,7 +63,7 @@ Partial Public Class frmMain
                 'encoding failed 
                 Prop.CurrentQueueItem.MoveProgressCell.Value = CStr(Prop.CurrentQueueItem.UploadProgress) & " %"
                 Prop.CurrentQueueItem.StatusCell.Value = Prop.CurrentQueueItem.Status
-                dgvEncodingQueue.Refresh()
+                dgvListView.Refresh()
                 subLog("Encoding failed!")
 
             End If
@@ -76,10 +76,10 @@ Partial Public Class frmMain
             If Prop.CurrentQueueItem.Status = "Termine" Then
                 Prop.CurrentQueueItem.MoveProgressCell.Value = "Terminé"
                 Prop.CurrentQueueItem.StatusCell.Value = "Termine" & vbNewLine & If(Prop.CurrentQueueItem.ApprovalRequired = True, "En attente d'approbation.", "")
-                TryCast(drgr.Cells(colToEncodeItem.Index), DataGridViewCheckBoxCell).Value = True
+                TryCast(drgr.Cells(colSelect.Index), DataGridViewCheckBoxCell).Value = True
                 ' A read-only check box does not toggle, so a finished row can no longer be
                 ' unticked.
-                TryCast(drgr.Cells(colToEncodeItem.Index), DataGridViewCheckBoxCell).ReadOnly = True
+                TryCast(drgr.Cells(colSelect.Index), DataGridViewCheckBoxCell).ReadOnly = True
 
                 drgr.Cells(colID.Index).Value = Prop.CurrentQueueItem.ClipDataID
                 'MP4
@@ -122,7 +122,7 @@ Partial Public Class frmMain
 
         Dim localCell As New DataGridViewTextBoxCell
         Try
-            localCell.Style.Font = New Font(dgvEncodingQueue.DefaultCellStyle.Font.Name, dgvEncodingQueue.DefaultCellStyle.Font.Size, FontStyle.Regular)
+            localCell.Style.Font = New Font(dgvListView.DefaultCellStyle.Font.Name, dgvListView.DefaultCellStyle.Font.Size, FontStyle.Regular)
             localCell.Style.BackColor = SystemColors.Window
             localCell.Style.SelectionBackColor = SystemColors.Window
 
@@ -171,7 +171,7 @@ Partial Public Class frmMain
             If e.RowIndex = -1 Then Exit Sub
             If e.ColumnIndex = -1 Then Exit Sub
 
-            Dim drgr As DataGridViewRow = dgvEncodingQueue.Rows(e.RowIndex)
+            Dim drgr As DataGridViewRow = dgvListView.Rows(e.RowIndex)
 
             Select Case True
                 Case TypeOf drgr.Cells(e.ColumnIndex) Is DataGridViewCheckBoxCell
@@ -203,7 +203,7 @@ Partial Public Class frmMain
                 ' Only Yes continues. Any other answer leaves files and row untouched.
                 If ShowMessageBox("Supprimer tous les fichiers(s) encodés sélectionnés?", MessageBoxButtons.YesNo, MessageBoxIcon.Question, False) <> DialogResult.Yes Then Exit Sub
 
-                subAllowPublish(CStr(drgr.Cells(colFilePath.Index).Value), True)
+                subAllowPublish(CStr(drgr.Cells(colMP4File.Index).Value), True)
 
                 ' The server is told only about numeric IDs. SubmitEncodeRequest handles its own
                 ' errors, so the row is removed even if the request fails.
@@ -215,11 +215,11 @@ Partial Public Class frmMain
 
                 ' Mono's grid still reads the clicked cell after this handler, so the row goes once
                 ' the click has ended.
-                BeginInvoke(Sub() dgvEncodingQueue.Rows.Remove(drgr))
+                BeginInvoke(Sub() dgvListView.Rows.Remove(drgr))
 
             ElseIf clm Is colMove Then
                 ' The path is quoted so Explorer's /select handles paths containing spaces.
-                Dim procManageProg As Process = Process.Start("explorer.exe", CStr("/select,""" & drgr.Cells(colFilePath.Index).Value & """"))
+                Dim procManageProg As Process = Process.Start("explorer.exe", CStr("/select,""" & drgr.Cells(colMP4File.Index).Value & """"))
             End If
 
         Catch ex As Exception
@@ -500,7 +500,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnFormLoadSignIn(ByVal sender As Object, ByVal e As EventArgs)
         Try
             tsProgressBar.Visible = False
             InitializeEncoderSettings()

@@ -48,15 +48,15 @@ Partial Public Class frmMain
 				chkTwitterSettings.Checked = IntConstants.GetValue(38616) <> 0
 				LoadSchedulerSettings()
 				' The recognised prefix is stripped from the server URL and turned into a
-				' selection in cblLivestreamIN.
+				' selection in cboProtocol.
 				If LCase(Ini.SERVER_URL).StartsWith(StringResolver.GetString(92862)) Then
 					Ini.SERVER_URL = Mid(Ini.SERVER_URL, Len(StringResolver.GetString(92862)) + 1)
-					cblLivestreamIN.SelectedIndex = IntConstants.GetValue(38620)
-					tbCompanyServerURL.Text = Ini.SERVER_URL
+					cboProtocol.SelectedIndex = IntConstants.GetValue(38620)
+					txtServerAddress.Text = Ini.SERVER_URL
 				ElseIf LCase(Ini.SERVER_URL).StartsWith(StringResolver.GetString(92879)) Then
 					Ini.SERVER_URL = Mid(Ini.SERVER_URL, Len(StringResolver.GetString(92879)) + 1)
-					cblLivestreamIN.SelectedIndex = IntConstants.GetValue(38624)
-					tbCompanyServerURL.Text = Ini.SERVER_URL
+					cboProtocol.SelectedIndex = IntConstants.GetValue(38624)
+					txtServerAddress.Text = Ini.SERVER_URL
 				End If
 				If IsNumeric(Ini.AUDIO_SYNC_ADJUSTMENT) Then
 					tbAudioSyncAdjustment.Text = Ini.AUDIO_SYNC_ADJUSTMENT
@@ -98,13 +98,13 @@ Partial Public Class frmMain
 								DirectCast(ctrl, TextBox).Text = funcDecrypt2(CStr(dr("Value")), IntConstants.GetValue(38656))
 							Else
 								DirectCast(ctrl, TextBox).Text = CStr(dr("Value"))
-								If ctrl.Name = tbCompanyServerURL.Name Then
+								If ctrl.Name = txtServerAddress.Name Then
 									If CStr(dr("Value")).StartsWith(StringResolver.GetString(92862)) Then
-										cblLivestreamIN.SelectedIndex = IntConstants.GetValue(38664)
-										tbCompanyServerURL.Text = Replace(tbCompanyServerURL.Text, StringResolver.GetString(92862), "")
+										cboProtocol.SelectedIndex = IntConstants.GetValue(38664)
+										txtServerAddress.Text = Replace(txtServerAddress.Text, StringResolver.GetString(92862), "")
 									ElseIf CStr(dr("Value")).StartsWith(StringResolver.GetString(92879)) Then
-										cblLivestreamIN.SelectedIndex = IntConstants.GetValue(38668)
-										tbCompanyServerURL.Text = Replace(tbCompanyServerURL.Text, StringResolver.GetString(92879), "")
+										cboProtocol.SelectedIndex = IntConstants.GetValue(38668)
+										txtServerAddress.Text = Replace(txtServerAddress.Text, StringResolver.GetString(92879), "")
 									End If
 								End If
 							End If

@@ -207,11 +207,6 @@ Partial Class frmMain
     Friend WithEvents colPVR As DataGridViewLinkColumn
     Friend WithEvents colMP4FH As DataGridViewLinkColumn
     Friend WithEvents colMove As DataGridViewLinkColumn
-    Friend tbCompanyServerURL As TextBox
-    Friend cblLivestreamIN As ComboBox
-    Friend dgvEncodingQueue As DataGridView
-    Friend colToEncodeItem As DataGridViewCheckBoxColumn
-    Friend colFilePath As DataGridViewTextBoxColumn
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -2626,7 +2621,7 @@ Partial Class frmMain
         AddHandler Me.btn_AddScheduledItem_Add.Click, AddressOf Me.OnStartClick
         AddHandler Me.btn_Scheduler_AddNewItem.Click, AddressOf Me.OnApplyClick
         AddHandler Me.btnScheduleToggle.Click, AddressOf Me.OnScheduleToggle
-        AddHandler Me.monScheduleGrid.CellMouseClick, AddressOf Me.OnGridCellClick2
+        AddHandler Me.monScheduleGrid.CellMouseClick, AddressOf Me.OnScheduleGridCellClick
         AddHandler Me.monScheduleGrid.Resize, AddressOf Me.UpdateColumnWidth
         AddHandler Me.monMainCalendar.DateSelected, AddressOf Me.OnDateRangeSelected
         AddHandler Me.monMainCalendar.DateChanged, AddressOf Me.OnDateChanged
@@ -2749,17 +2744,12 @@ Partial Class frmMain
         Me.pnlSetup.PerformLayout()
         Me.pnlMain.ResumeLayout(False)
         Me.pnlMain.PerformLayout()
-        Me.tbCompanyServerURL = Me.txtServerAddress
-        Me.cblLivestreamIN = Me.cboProtocol
-        Me.dgvEncodingQueue = Me.dgvListView
-        Me.colToEncodeItem = Me.colSelect
-        Me.colFilePath = Me.colMP4File
         AddHandler Me.Load, AddressOf OnStartup
         ' The rest of the start follows OnStartup, unless one of its switches has already closed the program.
         AddHandler Me.Load, Sub(sender As Object, e As EventArgs)
                                 If Me.IsDisposed Then Exit Sub
                                 OnFormLoad(sender, e)
-                                OnFormLoad2(sender, e)
+                                OnFormLoadSignIn(sender, e)
                             End Sub
         AddHandler Me.Shown, AddressOf HandleWindowStateChanged
         AddHandler Me.FormClosing, AddressOf OnFormClosing
@@ -2790,8 +2780,8 @@ Partial Class frmMain
         AddHandler Me.btnStartPreview.Click, AddressOf PrepareNewRecording
         AddHandler Me.btnPublish.Click, AddressOf OnPublishStopClick
         AddHandler Me.tabMain.SelectedIndexChanged, AddressOf OnRefreshRequested
-        AddHandler Me.dgvEncodingQueue.CellMouseClick, AddressOf OnGridCellClick
-        AddHandler Me.dgvEncodingQueue.KeyDown, AddressOf OnGridKeyDown
+        AddHandler Me.dgvListView.CellMouseClick, AddressOf OnGridCellClick
+        AddHandler Me.dgvListView.KeyDown, AddressOf OnGridKeyDown
         AddHandler Me.txtServerAddress.Leave, AddressOf ShowOptionsDialog
         AddHandler Me.cboAddPermission.SelectedIndexChanged, AddressOf ApplyPermissionRestriction
         AddHandler Me.pnlBottomCornerLogo.Resize, AddressOf ApplyOffsetShift

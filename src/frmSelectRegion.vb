@@ -16,7 +16,7 @@ Public Class frmSelectRegion
     End Sub
 
 
-    Private Sub Form66_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub frmSelectRegion_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.CenterToScreen()
 
         ptResizeStart = New Point(Me.Width, Me.Height)

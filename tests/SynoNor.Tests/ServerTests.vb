@@ -65,7 +65,7 @@ Public Class ServerTests
             ' The queue lists the recording once its processing has ended, later on a busy machine.
             For intTry As Integer = 1 To 60
                 Pump(500)
-                If intTry >= 2 AndAlso frm.dgvEncodingQueue.Rows.Count >= intRecording Then Exit For
+                If intTry >= 2 AndAlso frm.dgvListView.Rows.Count >= intRecording Then Exit For
             Next
         Next
         frm.tabMain.SelectedTab = frm.tp_Publish
@@ -99,7 +99,7 @@ Public Class ServerTests
     End Function
 
     Private Shared Function RowFile(ByVal frm As frmMain, ByVal intRow As Integer) As String
-        Return CStr(frm.dgvEncodingQueue.Rows(intRow).Cells(frm.colMP4File.Index).Value)
+        Return CStr(frm.dgvListView.Rows(intRow).Cells(frm.colMP4File.Index).Value)
     End Function
 
     <Fact>
@@ -145,7 +145,7 @@ Public Class ServerTests
             Dim tmrBoxes As Timer = Nothing
             Dim frm As frmMain = RecordForPublishing(2, lstBoxes, tmrBoxes)
             Try
-                Dim dgv As DataGridView = frm.dgvEncodingQueue
+                Dim dgv As DataGridView = frm.dgvListView
                 Assert.Equal(2, dgv.Rows.Count)
                 ' Each cell stands in its own column, the Info column holds its text.
                 Assert.Equal(dgv.Columns.Count, dgv.Rows(0).Cells.Count)
@@ -165,7 +165,7 @@ Public Class ServerTests
                     Assert.Equal(If(bytX Is bytChanged, "str83008str82780", "str82993"), drgrChanged.Cells(frm.colStatus.Index).Value)
                 Next
                 Dim strWaiting As String = RowFile(frm, 1)
-                ClickCell(dgv, 1, frm.colToEncodeItem.Index)
+                ClickCell(dgv, 1, frm.colSelect.Index)
                 ClickPublish(frm)
 
                 Dim drgr As DataGridViewRow = dgv.Rows(0)
@@ -202,7 +202,7 @@ Public Class ServerTests
             ' waits on its first request (str81426), is stopped there, then the server is let go.
             Dim tcpHold As New Net.Sockets.TcpClient("127.0.0.1", srv.Port)
             Try
-                Dim dgv As DataGridView = frm.dgvEncodingQueue
+                Dim dgv As DataGridView = frm.dgvListView
                 Dim bytHold As Byte() = Text.Encoding.ASCII.GetBytes("POST / HTTP/1.0" & vbCrLf & "Host: 127.0.0.1:" & srv.Port & vbCrLf & "Content-Length: 1" & vbCrLf & vbCrLf)
                 tcpHold.GetStream().Write(bytHold, 0, bytHold.Length)
                 AddHandler tmrStop.Tick, Sub()
