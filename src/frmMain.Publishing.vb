@@ -127,7 +127,7 @@ Partial Public Class frmMain
 
                         ' This setting applies to the whole process, for every connection
                         ' opened after it, not only this request.
-                        ServicePointManager.SecurityProtocol = CType(CType((System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11), System.Net.SecurityProtocolType) Or System.Net.SecurityProtocolType.Tls12, System.Net.SecurityProtocolType)
+                        ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
                         'Use temp var for better debug
                         Dim objTempHttpWebRequest As System.Net.HttpWebRequest = CType(System.Net.HttpWebRequest.Create(strNewHTTPPostData), System.Net.HttpWebRequest)
 
