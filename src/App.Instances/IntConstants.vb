@@ -720,28 +720,29 @@ Namespace Global.App.Instances
             {43952, 1}
         }
 
-        Public Shared Function dqv(ByVal intId As Integer) As Integer
+        Public Shared Function GetValue(ByVal intId As Integer) As Integer
             Return CInt(dicValues(intId))
         End Function
 
-        Public Shared Function dqy(ByVal intId As Integer) As Long
-            Return CLng(dicValues(intId))
-        End Function
-
-        Public Shared Function GetValue(ByVal intId As Integer) As Integer
-            Return dqv(intId)
-        End Function
-
-        Public Shared Function GetInt(ByVal intId As Integer) As Integer
-            Return dqv(intId)
-        End Function
-
         Public Shared Function GetLong(ByVal intId As Integer) As Long
-            Return dqy(intId)
+            Return CLng(dicValues(intId))
         End Function
 
         Public Shared Function GetDouble(ByVal intId As Integer) As Double
             Return dicValues(intId)
+        End Function
+
+        ' The names some pieces of the form call the table by.
+        Public Shared Function GetInt(ByVal intId As Integer) As Integer
+            Return GetValue(intId)
+        End Function
+
+        Public Shared Function dqv(ByVal intId As Integer) As Integer
+            Return GetValue(intId)
+        End Function
+
+        Public Shared Function dqy(ByVal intId As Integer) As Long
+            Return GetLong(intId)
         End Function
     End Class
 End Namespace

@@ -3,12 +3,13 @@ Namespace Global.App.Instances
     ''' The program's own strings, each under its key: a call answers "str" and its number.
     ''' </summary>
     Friend NotInheritable Class StringResolver
-        Public Shared Function drc(ByVal intId As Integer) As String
+        Public Shared Function GetString(ByVal intId As Integer) As String
             Return "str" & intId
         End Function
 
-        Public Shared Function GetString(ByVal intId As Integer) As String
-            Return drc(intId)
+        ' The name some pieces of the form call the table by.
+        Public Shared Function drc(ByVal intId As Integer) As String
+            Return GetString(intId)
         End Function
     End Class
 End Namespace
