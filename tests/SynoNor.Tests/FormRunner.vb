@@ -9,6 +9,9 @@ Imports SynoNor
 ''' </summary>
 Friend Module FormRunner
 
+    ''' <summary>The answer the next dialog gets from the closer of StartMainForm; None closes it unanswered.</summary>
+    Friend DialogAnswer As DialogResult = DialogResult.None
+
     Friend Sub Pump(ByVal intMilliseconds As Integer)
         Dim dtEnd As Date = Date.Now.AddMilliseconds(intMilliseconds)
         Do While Date.Now < dtEnd
@@ -37,7 +40,13 @@ Friend Module FormRunner
         Dim tmrDialogs As New Timer With {.Interval = 300}
         AddHandler tmrDialogs.Tick, Sub()
                                         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                            If frm.Modal Then frm.Close()
+                                            If Not frm.Modal Then Continue For
+                                            If DialogAnswer = DialogResult.None Then
+                                                frm.Close()
+                                            Else
+                                                frm.DialogResult = DialogAnswer
+                                                DialogAnswer = DialogResult.None
+                                            End If
                                         Next
                                     End Sub
         tmrDialogs.Start()

@@ -172,25 +172,16 @@ Public Class RecordingTests
         Process.Start("mount", "-t tmpfs -o size=16m tmpfs " & strSmallDrive).WaitForExit()
         Dim objOut As IO.TextWriter = Console.Out
         Dim objLog As New IO.StringWriter()
-        ' Started before the form, this timer answers No before FormRunner's closer reaches the question.
-        Dim blnNo As Boolean = False
-        Dim tmrNo As New Timer With {.Interval = 1}
-        AddHandler tmrNo.Tick, Sub()
-                                   For Each frmX As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) blnNo AndAlso f.Modal).ToList()
-                                       blnNo = False
-                                       frmX.DialogResult = DialogResult.No
-                                   Next
-                               End Sub
-        tmrNo.Start()
         Dim frm As frmMain = ReadyForm("t7")
         Try
             Prop.BaseMP4Path = strSmallDrive & "/"
-            frm.mi_EnableDiskSpaceChecking.PerformClick()
+            ' An earlier test may have left the check on in the saved settings.
+            If Not frm.mi_EnableDiskSpaceChecking.Checked Then frm.mi_EnableDiskSpaceChecking.PerformClick()
             ' Answered No, the question cancels the start and the record button is enabled again.
-            blnNo = True
+            DialogAnswer = DialogResult.No
             Click(frm.btnStartRecording)
             Pump(500)
-            Assert.False(blnNo)
+            Assert.Equal(DialogResult.None, DialogAnswer)
             Assert.Null(Rec(frm))
             Assert.True(frm.btnStartRecording.Enabled)
             Console.SetOut(objLog)
@@ -199,7 +190,7 @@ Public Class RecordingTests
             Pump(1000)
             Assert.Contains("str62323str61970" & strSmallDrive, objLog.ToString())
         Finally
-            tmrNo.Dispose()
+            DialogAnswer = DialogResult.None
             Console.SetOut(objOut)
             CloseForm(frm)
             Prop.BaseMP4Path = ""
