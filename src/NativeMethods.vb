@@ -13,10 +13,6 @@ Friend NotInheritable Class NativeMethods
     End Function
 
     <DllImport("user32.dll")>
-    Private Shared Function GetWindowThreadProcessId(ByVal hWnd As IntPtr, ByRef intProcessId As Integer) As Integer
-    End Function
-
-    <DllImport("user32.dll")>
     Private Shared Function MoveWindow(ByVal hWnd As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal intWidth As Integer, ByVal intHeight As Integer, ByVal boolRepaint As Boolean) As Boolean
     End Function
 
@@ -33,11 +29,6 @@ Friend NotInheritable Class NativeMethods
             hWnd = FindWindowEx(hWndParent, hWnd, strClass, Nothing)
         Loop
         Return lstHandles
-    End Function
-
-    ''' <summary>The window's thread; intProcessId gets the id of the process that owns it.</summary>
-    Friend Shared Function GetWindowThreadProcessId(ByVal hWnd As Integer, ByRef intProcessId As Integer) As Integer
-        Return GetWindowThreadProcessId(New IntPtr(hWnd), intProcessId)
     End Function
 
     ''' <summary>Moves and sizes a window; 1 on success, 0 on failure.</summary>

@@ -22,7 +22,7 @@ Partial Public Class Utils
     Private Declare Function FindWindowA Lib "user32" (ByVal p0 As String, ByVal p1 As String) As Integer
 
     ''' <summary>GetWindowThreadProcessId http://msdn2.microsoft.com/en-us/library/ms633522.aspx</summary>
-    Private Declare Function GetWindowThreadProcessId Lib "user32" (ByVal p0 As Integer, ByRef p1 As Integer) As Integer
+    Friend Declare Function GetWindowThreadProcessId Lib "user32" (ByVal p0 As Integer, ByRef p1 As Integer) As Integer
 
     ''' <summary>OpenProcess http://msdn2.microsoft.com/en-us/library/ms684320.aspx</summary>
     Private Declare Function OpenProcess Lib "Kernel32" (ByVal p0 As Integer, ByVal p1 As Integer, ByVal p2 As Integer) As Integer

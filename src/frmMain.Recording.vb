@@ -138,7 +138,7 @@ Partial Public Class frmMain
             For Each intProfile As Integer In NativeMethods.FindChildWindows(NativeMethods.GetDesktopWindow(), StringResolver.drc(63139))
 
                 intDeviceState = IntConstants.dqv(30076)
-                Dim intStateResult As Integer = NativeMethods.GetWindowThreadProcessId(intProfile, intDeviceState)
+                Dim intStateResult As Integer = Utils.GetWindowThreadProcessId(intProfile, intDeviceState)
 
                 If intDeviceState > IntConstants.dqv(30080) Then
                     If Process.GetProcessById(intDeviceState).ProcessName = StringResolver.drc(63152) Then
