@@ -405,7 +405,7 @@ Partial Public Class frmMain
             pnl_PTZ1.Visible = IntConstants.dqv(30396) <> 0
             pnl_PTZ2.Visible = IntConstants.dqv(30400) <> 0
 
-            For intProfileIndex As Integer = IntConstants.dqv(30404) To CInt(If(globActiveRecording.IsDualEncode, "1", "0")) Step IntConstants.dqv(30436)
+            For intProfileIndex As Integer = IntConstants.dqv(30404) To If(globActiveRecording.IsDualEncode, 1, 0) Step IntConstants.dqv(30436)
 
                 ' Index 0 is handled only when hf.fkp is shown and kf.fqk is checked. Any
                 ' other index must equal the second profile index and pass both of its own
