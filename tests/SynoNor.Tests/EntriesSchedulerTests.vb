@@ -8,40 +8,19 @@ Imports SynoNor
 Public Class EntriesSchedulerTests
 
     ''' <summary>
-    ''' The started form, its slots emptied (an earlier test's plan files bring them back), and a
-    ''' timer that answers its dialogs with dlgAnswer; started before the form, it ticks
-    ''' before this test's FormRunner closer.
+    ''' The started form, its slots emptied (an earlier test's plan files bring them back), its dialogs
+    ''' from then on answered with dlgAnswer by FormRunner's closer.
     ''' </summary>
-    Private Shared Function StartForm(ByVal dlgAnswer As DialogResult, ByRef tmrX As Timer) As frmMain
-        Dim blnOn As Boolean = False
-        Dim lstSeen As New List(Of Form)
-        tmrX = New Timer With {.Interval = 1}
-        AddHandler tmrX.Tick, Sub()
-                                  If Not blnOn Then Exit Sub
-                                  For Each frmX As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                      If frmX.Modal AndAlso Not lstSeen.Contains(frmX) Then
-                                          lstSeen.Add(frmX)
-                                          frmX.DialogResult = dlgAnswer
-                                      End If
-                                  Next
-                              End Sub
-        tmrX.Start()
+    Private Shared Function StartForm(ByVal dlgAnswer As DialogResult) As frmMain
         Dim frm As frmMain = StartMainForm()
-        blnOn = True
+        DialogAnswer = dlgAnswer
         frm.monScheduleGrid.Rows.Clear()
         Return frm
     End Function
 
-    ''' <summary>
-    ''' Clicks a remove link and confirms, until the list is one shorter: the closer of an earlier test's
-    ''' FormRunner, still ticking, may answer the confirmation first.
-    ''' </summary>
-    Private Shared Sub ClickRemoveLink(ByVal llX As LinkLabel, ByVal cboX As ComboBox)
-        Dim intCount As Integer = cboX.Items.Count
-        For intTry As Integer = 1 To 5
-            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(llX, {New LinkLabelLinkClickedEventArgs(llX.Links(0))})
-            If cboX.Items.Count < intCount Then Exit Sub
-        Next
+    ''' <summary>Clicks a remove link; its confirmation gets the answer StartForm set.</summary>
+    Private Shared Sub ClickRemoveLink(ByVal llX As LinkLabel)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(llX, {New LinkLabelLinkClickedEventArgs(llX.Links(0))})
     End Sub
 
     ''' <summary>A user's choice in a list: the selection and the SelectionChangeCommitted that only a user's choice raises.</summary>
@@ -52,8 +31,7 @@ Public Class EntriesSchedulerTests
 
     <Fact>
     Public Sub PresetEntryIsAddedChangedAppliedAndRemoved()
-        Dim tmrX As Timer = Nothing
-        Dim frm As frmMain = StartForm(DialogResult.Yes, tmrX)
+        Dim frm As frmMain = StartForm(DialogResult.Yes)
         Try
             Dim cboList As ComboBox = frm.cb_VideoSource1_Quality_PresetEditor
             Choose(cboList, 0)
@@ -83,13 +61,13 @@ Public Class EntriesSchedulerTests
             Assert.False(frm.pnl_TPVideoQuality1_PresetEditor.Visible)
 
             Choose(cboList, 1)
-            ClickRemoveLink(frm.ll_VideoSource1_Quality_RemovePreset, cboList)
+            ClickRemoveLink(frm.ll_VideoSource1_Quality_RemovePreset)
             Assert.Equal(1, cboList.Items.Count)
             Assert.Equal(0, cboList.SelectedIndex)
             Assert.Equal("str92985", frm.cb_VideoSource1_Preset_Framerate.Text)
             Assert.False(frm.ll_VideoSource1_Quality_RemovePreset.Enabled)
         Finally
-            tmrX.Stop()
+            DialogAnswer = DialogResult.None
             frm.Close()
             frm.Dispose()
         End Try
@@ -99,8 +77,7 @@ Public Class EntriesSchedulerTests
     <InlineData("", 1)>
     <InlineData(" hd ", 2)>
     Public Sub PresetNameEmptyOrRepeatedIsRefused(ByVal strName As String, ByVal intCount As Integer)
-        Dim tmrX As Timer = Nothing
-        Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
+        Dim frm As frmMain = StartForm(DialogResult.OK)
         Try
             Dim cboList As ComboBox = frm.cb_VideoSource2_Quality_PresetEditor
             If intCount > 1 Then
@@ -113,7 +90,7 @@ Public Class EntriesSchedulerTests
             Click(frm.btn_VideoSource2_Quality_AddPreset_Save)
             Assert.Equal(intCount, cboList.Items.Count)
         Finally
-            tmrX.Stop()
+            DialogAnswer = DialogResult.None
             frm.Close()
             frm.Dispose()
         End Try
@@ -121,8 +98,7 @@ Public Class EntriesSchedulerTests
 
     <Fact>
     Public Sub NetworkEntryIsAddedChangedAndRemovedFromBothLists()
-        Dim tmrX As Timer = Nothing
-        Dim frm As frmMain = StartForm(DialogResult.Yes, tmrX)
+        Dim frm As frmMain = StartForm(DialogResult.Yes)
         Try
             Dim cboEdit As ComboBox = frm.cb_VideoSource1_Network_EditPresets_AddressList
             cboEdit.SelectedIndex = 0
@@ -145,7 +121,7 @@ Public Class EntriesSchedulerTests
             Click(frm.btn_VideoSource1_Network_EditPresets_Device_SaveDevice)
             Assert.Equal("Cam 2", CType(frm.cb_VideoSource2_Network_AddressList.Items(0), ComboboxItem).Text)
 
-            ClickRemoveLink(frm.ll_VideoSource1_Network_EditPresets_RemovePreset, cboEdit)
+            ClickRemoveLink(frm.ll_VideoSource1_Network_EditPresets_RemovePreset)
             Assert.Equal(1, cboEdit.Items.Count)
             Assert.Empty(frm.cb_VideoSource1_Network_AddressList.Items)
             Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
@@ -161,12 +137,12 @@ Public Class EntriesSchedulerTests
             For Each cboX As ComboBox In {frm.cb_VideoSource1_Network_AddressList, frm.cb_VideoSource2_Network_AddressList}
                 Assert.Equal("Cam C", cboX.Items.Cast(Of ComboboxItem)().Single().Text)
             Next
-            ClickRemoveLink(frm.ll_VideoSource2_Network_EditPresets_RemovePreset, frm.cb_VideoSource2_Network_EditPresets_AddressList)
+            ClickRemoveLink(frm.ll_VideoSource2_Network_EditPresets_RemovePreset)
             Assert.Equal(1, frm.cb_VideoSource2_Network_EditPresets_AddressList.Items.Count)
             Assert.Empty(frm.cb_VideoSource1_Network_AddressList.Items)
             Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
         Finally
-            tmrX.Stop()
+            DialogAnswer = DialogResult.None
             frm.Close()
             frm.Dispose()
         End Try
@@ -177,8 +153,7 @@ Public Class EntriesSchedulerTests
     <InlineData("Cam", "rtsp://cam", "", "")>
     <InlineData("Cam", "rtsp:str64740cam", "user", "")>
     Public Sub NetworkEntryWithMissingPartsIsRefused(ByVal strName As String, ByVal strUrl As String, ByVal strUser As String, ByVal strPassword As String)
-        Dim tmrX As Timer = Nothing
-        Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
+        Dim frm As frmMain = StartForm(DialogResult.OK)
         Try
             frm.cb_VideoSource2_Network_EditPresets_AddressList.SelectedIndex = 0
             frm.txt_VideoSource2_Network_EditPresets_DeviceName.Text = strName
@@ -189,7 +164,7 @@ Public Class EntriesSchedulerTests
             Assert.Equal(1, frm.cb_VideoSource2_Network_EditPresets_AddressList.Items.Count)
             Assert.Empty(frm.cb_VideoSource2_Network_AddressList.Items)
         Finally
-            tmrX.Stop()
+            DialogAnswer = DialogResult.None
             frm.Close()
             frm.Dispose()
         End Try
@@ -208,8 +183,7 @@ Public Class EntriesSchedulerTests
     ''' </summary>
     <Fact>
     Public Sub ActiveScheduleStartsAndStopsTheRecordingOfASlotAndTheSlotIsDeleted()
-        Dim tmrX As Timer = Nothing
-        Dim frm As frmMain = StartForm(DialogResult.Yes, tmrX)
+        Dim frm As frmMain = StartForm(DialogResult.Yes)
         Try
             frm.txtChannel.Text = "chan"
             frm.txtParamTitle.Text = "Cours"
@@ -245,7 +219,7 @@ Public Class EntriesSchedulerTests
             Assert.Equal(0, frm.monScheduleGrid.Rows.Count)
             Assert.False(IO.File.Exists(strPlan), "plan")
         Finally
-            tmrX.Stop()
+            DialogAnswer = DialogResult.None
             frm.Close()
             frm.Dispose()
         End Try
@@ -257,8 +231,7 @@ Public Class EntriesSchedulerTests
     ''' </summary>
     <Fact>
     Public Sub SlotWithEmptyNameInThePastOrOverlappingIsRefusedAndASlotIsAddedAndEdited()
-        Dim tmrX As Timer = Nothing
-        Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
+        Dim frm As frmMain = StartForm(DialogResult.OK)
         Try
             frm.txtPlanName.Text = ""
             Click(frm.btn_Scheduler_AddNewItem)
@@ -285,7 +258,7 @@ Public Class EntriesSchedulerTests
             Assert.Equal(dtStart.AddDays(1).Ticks.ToString(), CStr(frm.monScheduleGrid.Rows(0).Cells(frm.colScheduleId.Index).Value))
             ClickCell(frm, frm.colBtnDelete)
         Finally
-            tmrX.Stop()
+            DialogAnswer = DialogResult.None
             frm.Close()
             frm.Dispose()
         End Try
@@ -293,15 +266,14 @@ Public Class EntriesSchedulerTests
 
     <Fact>
     Public Sub EmptyScheduleIsNotSwitchedOn()
-        Dim tmrX As Timer = Nothing
-        Dim frm As frmMain = StartForm(DialogResult.OK, tmrX)
+        Dim frm As frmMain = StartForm(DialogResult.OK)
         Try
             Click(frm.btnScheduleToggle)
             Pump(1500)
             Assert.False(frm.tmr_ScheduleActive.Enabled)
             Assert.True(frm.btnStartRecording.Enabled)
         Finally
-            tmrX.Stop()
+            DialogAnswer = DialogResult.None
             frm.Close()
             frm.Dispose()
         End Try

@@ -9,8 +9,13 @@ Imports SynoNor
 ''' </summary>
 Friend Module FormRunner
 
-    ''' <summary>The answer the next dialog gets from the closer of StartMainForm; None closes it unanswered.</summary>
+    ''' <summary>
+    ''' The answer the closer of StartMainForm gives each dialog the program opens; None closes it unanswered.
+    ''' A test that answers its dialogs sets it, so that no timer of its own races the closer.
+    ''' </summary>
     Friend DialogAnswer As DialogResult = DialogResult.None
+    ''' <summary>Each dialog a closer has answered or closed.</summary>
+    Friend ReadOnly Dialogs As New List(Of Form)
 
     Friend Sub Pump(ByVal intMilliseconds As Integer)
         Dim dtEnd As Date = Date.Now.AddMilliseconds(intMilliseconds)
@@ -40,13 +45,9 @@ Friend Module FormRunner
         Dim tmrDialogs As New Timer With {.Interval = 300}
         AddHandler tmrDialogs.Tick, Sub()
                                         For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                            If Not frm.Modal Then Continue For
-                                            If DialogAnswer = DialogResult.None Then
-                                                frm.Close()
-                                            Else
-                                                frm.DialogResult = DialogAnswer
-                                                DialogAnswer = DialogResult.None
-                                            End If
+                                            If Not frm.Modal OrElse Dialogs.Contains(frm) Then Continue For
+                                            Dialogs.Add(frm)
+                                            If DialogAnswer = DialogResult.None Then frm.Close() Else frm.DialogResult = DialogAnswer
                                         Next
                                     End Sub
         tmrDialogs.Start()

@@ -179,9 +179,11 @@ Public Class RecordingTests
             If Not frm.mi_EnableDiskSpaceChecking.Checked Then frm.mi_EnableDiskSpaceChecking.PerformClick()
             ' Answered No, the question cancels the start and the record button is enabled again.
             DialogAnswer = DialogResult.No
+            Dim intDialogs As Integer = Dialogs.Count
             Click(frm.btnStartRecording)
             Pump(500)
-            Assert.Equal(DialogResult.None, DialogAnswer)
+            DialogAnswer = DialogResult.None
+            Assert.Equal(intDialogs + 1, Dialogs.Count)
             Assert.Null(Rec(frm))
             Assert.True(frm.btnStartRecording.Enabled)
             Console.SetOut(objLog)

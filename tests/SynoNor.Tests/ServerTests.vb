@@ -33,18 +33,10 @@ Public Class ServerTests
 
     ''' <summary>
     ''' Signed in, records intCount recordings kept with "Enregistrer la réunion" and opens the tab that
-    ''' lists them to publish; lstBoxes gets each box the program shows, answered Yes (started before the
-    ''' form, the timer ticks before FormRunner's closer).
+    ''' lists them to publish; each box the program shows, from the start on, is answered Yes by FormRunner's closer.
     ''' </summary>
-    Private Shared Function RecordForPublishing(ByVal intCount As Integer, ByVal lstBoxes As List(Of Form), ByRef tmrBoxes As Timer) As frmMain
-        tmrBoxes = New Timer With {.Interval = 1}
-        AddHandler tmrBoxes.Tick, Sub()
-                                      For Each frmX As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not lstBoxes.Contains(f)).ToList()
-                                          lstBoxes.Add(frmX)
-                                          frmX.DialogResult = DialogResult.Yes
-                                      Next
-                                  End Sub
-        tmrBoxes.Start()
+    Private Shared Function RecordForPublishing(ByVal intCount As Integer) As frmMain
+        DialogAnswer = DialogResult.Yes
         Dim frm As frmMain = StartClean()
         ServerRunner.SignIn(frm)
         Prop.BaseMP4Path = Path.Combine(Path.GetTempPath(), "synonor-mp4-" & Guid.NewGuid().ToString("N"))
@@ -141,9 +133,7 @@ Public Class ServerTests
     <Fact>
     Public Sub PublishesTheTickedRecordingsAndTheDeleteCellRemovesAWaitingOne()
         Using srv As New ServerRunner()
-            Dim lstBoxes As New List(Of Form)
-            Dim tmrBoxes As Timer = Nothing
-            Dim frm As frmMain = RecordForPublishing(2, lstBoxes, tmrBoxes)
+            Dim frm As frmMain = RecordForPublishing(2)
             Try
                 Dim dgv As DataGridView = frm.dgvListView
                 Assert.Equal(2, dgv.Rows.Count)
@@ -179,13 +169,13 @@ Public Class ServerTests
                 Assert.Empty(Uploaded(srv, frm, 1))
 
                 ' The waiting row's delete cell asks, then removes the recording and its row.
-                Dim intBoxes As Integer = lstBoxes.Count
+                Dim intBoxes As Integer = Dialogs.Count
                 ClickCell(dgv, 1, frm.colMP4FH.Index)
-                Assert.Equal(intBoxes + 1, lstBoxes.Count)
+                Assert.Equal(intBoxes + 1, Dialogs.Count)
                 Assert.False(File.Exists(strWaiting))
                 Assert.Equal(1, dgv.Rows.Count)
             Finally
-                tmrBoxes.Dispose()
+                DialogAnswer = DialogResult.None
                 Finish(frm)
             End Try
         End Using
@@ -194,10 +184,8 @@ Public Class ServerTests
     <Fact>
     Public Sub AfterAStopPublishingAgainCompletesAndFinishedRowsEndWithTheirState()
         Using srv As New ServerRunner()
-            Dim lstBoxes As New List(Of Form)
-            Dim tmrBoxes As Timer = Nothing
             Dim tmrStop As New Timer With {.Interval = 1}
-            Dim frm As frmMain = RecordForPublishing(1, lstBoxes, tmrBoxes)
+            Dim frm As frmMain = RecordForPublishing(1)
             ' The server, one request at a time, is held by a request whose body has not come: the upload
             ' waits on its first request (str81426), is stopped there, then the server is let go.
             Dim tcpHold As New Net.Sockets.TcpClient("127.0.0.1", srv.Port)
@@ -226,7 +214,7 @@ Public Class ServerTests
             Finally
                 tcpHold.Close()
                 tmrStop.Dispose()
-                tmrBoxes.Dispose()
+                DialogAnswer = DialogResult.None
                 Finish(frm)
             End Try
         End Using
